@@ -1,0 +1,50 @@
+Partial Class AddMacro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cbVoiceActivated As System.Windows.Forms.CheckBox
+    Friend WithEvents cbShortcut As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents txtRecocnitionText As System.Windows.Forms.TextBox
+    Friend WithEvents cbRepeatMacro As System.Windows.Forms.CheckBox
+    Friend WithEvents btnShortCut As System.Windows.Forms.Button
+    Friend WithEvents txtShortCut As System.Windows.Forms.TextBox
+    Friend WithEvents cbOnlyIfTargetWinActive As System.Windows.Forms.CheckBox
+    Friend WithEvents cbActivateTargetWin As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents btnTestMacro As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cbInsertPause As System.Windows.Forms.CheckBox
+    Friend WithEvents btnStartRecord As System.Windows.Forms.Button
+    Friend WithEvents cbRelativeWinPos As System.Windows.Forms.CheckBox
+    Friend WithEvents dgSubComds As System.Windows.Forms.DataGridView
+    Friend WithEvents btnClear As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteCom As System.Windows.Forms.Button
+    Friend WithEvents btnEdit As System.Windows.Forms.Button
+    Friend WithEvents btnDown As System.Windows.Forms.Button
+    Friend WithEvents btnUp As System.Windows.Forms.Button
+    Friend WithEvents tsbAddKeyboard As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbAddMouse As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbAddPause As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbMacroRecorder As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmDropDown As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tsmAddExecuteFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddWaitForWin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddMakeWinTopMost As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddKillProcess As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddPlaySound As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmVoiceMacroControl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddChangeKeyboardShortcuts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddStartStopListen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddStartStopExecute As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddStartStopAutoSwtiching As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmMinimizeAppWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents nudRepeatCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tsmAddInsertText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddCopyPasteClipboard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmAddCopyClipboard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmPasteClipboard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,55 @@
+Partial Class AddMacro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmAdvanced As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmWindowManipulation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddChangeWinTitle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddResizeMoveWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddChangeDisplayStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmCloseWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cbWindowCorner As System.Windows.Forms.ComboBox
+    Friend WithEvents paneldgSubComds As System.Windows.Forms.Panel
+    Friend WithEvents tsmAddChangeTargetWin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddSpeakText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtDescription As System.Windows.Forms.TextBox
+    Friend WithEvents cbStartFrom As System.Windows.Forms.CheckBox
+    Friend WithEvents tsmAddInsertComment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddSwitchProfile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddRunOtherMacro As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cbOnlyOneThread As System.Windows.Forms.CheckBox
+    Friend WithEvents TimerRecorderPoll As System.Windows.Forms.Timer
+    Friend WithEvents tsmAddWaitForPixel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnClone As System.Windows.Forms.Button
+    Friend WithEvents tsmSpeechToText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cbGroup As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents StatementsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddLoop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddToggle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmToggleOn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmToggleOff As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddRotate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmRotateEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddResetAllToggleRotateStates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmExitLoop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmExitMacro As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmIfElseEndif As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddIfElseIf As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddElse As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddEndIf As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddOnTimeOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmGotoLabel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmInsertLabel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmSetVariable As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cbShowRunning As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbToggleActive As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,57 @@
+Partial Class AddMacro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmEndOnTimeOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctmMacros As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmCopySelectedToClip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmCopyAllToClip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddStartStopIgnoreCommands As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ctmCopyGUIDs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddShowDialog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddShowOSD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmHideOSD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ctmCopyAction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ctmPasteAction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lblLine As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmAddSetState As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents nudRealTime As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudPause As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cbRealtime As System.Windows.Forms.CheckBox
+    Friend WithEvents cbKeysOnly As System.Windows.Forms.CheckBox
+    Friend WithEvents TimerUpdate As System.Windows.Forms.Timer
+    Friend WithEvents tsmGetKeyState As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlpRecorder As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnScheduler As System.Windows.Forms.Button
+    Friend WithEvents cbScheduler As System.Windows.Forms.CheckBox
+    Friend WithEvents txtScheduler As System.Windows.Forms.TextBox
+    Friend WithEvents StartstopschedulerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel6 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tsmLoopEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmContinue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmChangeRecognizerEngine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnPrevMacro As System.Windows.Forms.Button
+    Friend WithEvents btnNextMacro As System.Windows.Forms.Button
+    Friend WithEvents StopSoundToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmBlockInput As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmBlockInputOn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmBlockInputOff As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblDuplicateHotkeyWarning As System.Windows.Forms.Label
+    Friend WithEvents ctmCutAction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddSendToPlugin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As VoiceMacro.ToolStripEx
+    Friend WithEvents tsmAddWriteToLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAbort As ToolStripMenuItem
+    Friend WithEvents addAbortMacros As ToolStripMenuItem
+    Friend WithEvents addAbortMacrosProfile As ToolStripMenuItem
+End Class
