@@ -9,7 +9,270 @@ Partial Public Class ExecuteMacro
     Implements IDisposable
 
 #Region "Variables"
+    ' Names ending in _g (global), _p (profile, by GUIDP) and _s (saved) live in Main; all others
+    ' are local to this run and live in Variables_l. An empty value is kept as two quote characters
+    ' (""""""); setting "" deletes the variable.
+    Private evaluatingVariable As Boolean = False
+    ' Transparency (0 visible - 255 invisible) set by ChangeDisplayStyle, per window, for
+    ' {WinTransparency}.
+    Private Shared WindowTransparency As New Dictionary(Of IntPtr, Integer)
 
+    ''' <summary>
+    ''' The value of a built-in name or variable; "" when it is neither, so callers fall back to
+    ''' the literal text.
+    ''' </summary>
+    Private Function GetVariable(ByVal name As String) As String
+        If name Is Nothing OrElse name = "" Then Return ""
+        Dim v As String = GetInternal(name)
+        If v IsNot Nothing Then Return v
+        Return GetStoredVariable(name)
+    End Function
+
+    Private Function IsMainVariable(ByVal name As String) As Boolean
+        Return name.EndsWith("_g") Or name.EndsWith("_p") Or name.EndsWith("_s")
+    End Function
+
+    Private Function GetStoredVariable(ByVal name As String) As String
+        If IsMainVariable(name) Then Return "" & f.Invoke(New GetVariableG(AddressOf f.GetVariable), name, GUIDP)
+        If Variables_l IsNot Nothing Then
+            For Each v As _variables In Variables_l
+                If v.Name = name Then Return v.Value
+            Next
+        End If
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Stores a variable. During a SetVariable action the value is evaluated first: placeholders,
+    ''' string functions, brackets and arithmetic. GETARRAY[] inside it sets further variables and
+    ''' points currentvariablename back at the variable that receives the count.
+    ''' </summary>
+    Private Sub SetVariable(ByVal name As String, ByVal value As String)
+        If name Is Nothing OrElse name.Trim = "" Then Exit Sub
+        name = name.Trim
+        If value <> "" AndAlso value <> """""" AndAlso Not evaluatingVariable AndAlso MacroActions(CurrentIndex).MacroType = Commands.setvariable Then
+            evaluatingVariable = True
+            Try
+                currentvariablename = name
+                value = CheckBracks(TextPlaceHolder(value))
+                name = currentvariablename
+            Finally
+                evaluatingVariable = False
+            End Try
+            ' A value that evaluates to nothing sets the variable empty instead of deleting it.
+            If value = "" Then value = """"""
+        End If
+        Select Case name
+            Case "RepeatCounter"
+                If IsNumeric(value) Then Repeats = CLng(value)
+            Case "LoopCounter"
+                If IsNumeric(value) Then
+                    LastLoopIndex = CInt(value)
+                    If Loops IsNot Nothing Then Loops(Loops.Count - 1).total = LastLoopIndex
+                End If
+            Case "LoopIndex"
+                ' LoopIndex counts the runs left after the current one, down to 0.
+                If IsNumeric(value) AndAlso Loops IsNot Nothing Then Loops(Loops.Count - 1).count = CLng(value) + 1
+            Case "Clipboard"
+                Dim clip As String = If(value = """""", "", value)
+                f.Invoke(New Action(Sub()
+                                        If clip = "" Then Clipboard.Clear() Else Clipboard.SetText(clip)
+                                    End Sub))
+            Case "IgnoreExceptions", "DisabledGroups"
+                f.Invoke(New SetVariableG(AddressOf f.SetVariables), name, value, GUIDP)
+            Case Else
+                If IsMainVariable(name) Then
+                    f.Invoke(New SetVariableG(AddressOf f.SetVariables), name, value, GUIDP)
+                    Exit Sub
+                End If
+                Dim i As Integer = -1
+                If Variables_l IsNot Nothing Then i = Array.FindIndex(Variables_l, Function(v) v.Name = name)
+                If value = "" Then
+                    If i > -1 Then Variables_l = RemoveAt(Variables_l, i)
+                ElseIf i > -1 Then
+                    Variables_l(i).Value = value
+                Else
+                    If Variables_l Is Nothing Then ReDim Variables_l(0) Else ReDim Preserve Variables_l(Variables_l.Length)
+                    Variables_l(Variables_l.Length - 1).Name = name
+                    Variables_l(Variables_l.Length - 1).Value = value
+                End If
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Replaces every {Name} whose name is a built-in or a set variable; other braces stay as
+    ''' written. Nested placeholders resolve from the inside: {File://{path_g}}.
+    ''' </summary>
+    Private Function TextPlaceHolder(ByVal text As String) As String
+        If text Is Nothing OrElse Not text.Contains("{") Then Return text
+        Dim floor As Integer = 0
+        Dim close As Integer = text.IndexOf("}"c)
+        While close > -1
+            Dim open As Integer = text.LastIndexOf("{"c, close)
+            Dim value As String = Nothing
+            If open >= floor Then value = ResolvePlaceHolder(text.Substring(open + 1, close - open - 1))
+            If value Is Nothing Then
+                floor = close + 1
+                close = text.IndexOf("}"c, floor)
+            Else
+                text = text.Substring(0, open) & value & text.Substring(close + 1)
+                close = text.IndexOf("}"c, open + value.Length)
+            End If
+        End While
+        Return text
+    End Function
+
+    ''' <summary>
+    ''' For conditions and arithmetic: bare names (without braces) of built-ins and set variables
+    ''' are replaced by their values. Numbers and the operator markers (&amp;vM..) are left alone.
+    ''' </summary>
+    Private Function VariablePlaceHolder(ByVal text As String) As String
+        If text Is Nothing OrElse text = "" Then Return text
+        Return System.Text.RegularExpressions.Regex.Replace(text, "(?<![&\w])[A-Za-z_]\w*",
+                                                     Function(m As System.Text.RegularExpressions.Match)
+                                                         Dim v As String = ResolvePlaceHolder(m.Value)
+                                                         Return If(v Is Nothing, m.Value, v)
+                                                     End Function)
+    End Function
+
+    ''' <summary>Nothing when name is neither a built-in nor a set variable.</summary>
+    Private Function ResolvePlaceHolder(ByVal name As String) As String
+        Dim v As String = GetInternal(name)
+        If v Is Nothing Then
+            v = GetStoredVariable(name)
+            If v = "" Then Return Nothing
+        End If
+        If v = """""" Then Return ""
+        Return v
+    End Function
+
+    ''' <summary>
+    ''' The built-in placeholders of Modules.FillToolStrip; Nothing when name is none of them.
+    ''' </summary>
+    Private Function GetInternal(ByVal name As String) As String
+        Dim n As DateTime = Now
+        Select Case name
+            Case "ProfileName" : Return "" & ProfileName
+            Case "MacroName" : Return "" & MacroName
+            Case "ProfileMacroGUID" : Return GUIDP & "/" & GUID
+            Case "RotateNumber" : Return CStr(RotateIndex)
+            Case "ToggleState" : Return CStr(ToggleState)
+            Case "ErrorLevel" : Return "" & ErrorLevel
+            Case "DialogResult" : Return "" & DialogResult
+            Case "ActivatedBy" : Return CStr(ActivatedBy)
+            Case "RecCommand" : Return "" & RecCommand
+            Case "OnlyCommand"
+                ' The recognized text without the group prefix and suffix.
+                Dim c As String = "" & RecCommand
+                If Prefix <> "" AndAlso c.StartsWith(Prefix) Then c = c.Substring(Prefix.Length)
+                If Suffix <> "" AndAlso c.EndsWith(Suffix) Then c = c.Substring(0, c.Length - Suffix.Length)
+                Return c.Trim
+            Case "CommandPrefix" : Return "" & Prefix
+            Case "CommandSuffix" : Return "" & Suffix
+            Case "RepeatCounter" : Return CStr(Repeats)
+            Case "LoopCounter" : Return CStr(LastLoopIndex)
+            Case "LoopIndex"
+                If Loops Is Nothing Then Return "0"
+                Return CStr(Math.Max(Loops(Loops.Count - 1).count - 1, -1))
+            Case "Clipboard" : Return "" & f.Invoke(New Func(Of String)(Function() Clipboard.GetText()))
+            Case "MicLevel", "VMWindowState", "LastRecognized", "IgnoreExceptions", "DisabledGroups"
+                Return "" & f.Invoke(New GetVariableG(AddressOf f.GetVariable), name, GUIDP)
+            Case "UserIdleTime" : Return CStr(GetLastInputTime())
+            Case "CurrentWinTitle"
+                Dim sb As New System.Text.StringBuilder(256)
+                NativeMethods.GetWindowText(NativeMethods.GetForegroundWindow, sb, sb.Capacity)
+                Return sb.ToString
+            Case "CurrentWinProc"
+                Try
+                    Return "" & GetProcessName(NativeMethods.GetForegroundWindow)
+                Catch ex As Exception
+                    Return "(AccessDenied)"
+                End Try
+            Case "CurrentExePath"
+                Try
+                    Return IO.Path.GetDirectoryName(GetProcessByHandle(NativeMethods.GetForegroundWindow).MainModule.FileName)
+                Catch ex As Exception
+                    Return ""
+                End Try
+            Case "WinPosX", "WinPosY", "WinWidth", "WinHeight"
+                Dim r As RECT
+                NativeMethods.GetWindowRectY(NativeMethods.GetForegroundWindow, r)
+                Return CStr(If(name = "WinPosX", r.Left, If(name = "WinPosY", r.Top, If(name = "WinWidth", r.Right - r.Left, r.Bottom - r.Top))))
+            Case "WinTransparency"
+                Dim t As Integer = 0
+                SyncLock WindowTransparency
+                    WindowTransparency.TryGetValue(NativeMethods.GetForegroundWindow, t)
+                End SyncLock
+                Return CStr(t)
+            Case "MouseX" : Return CStr(Cursor.Position.X)
+            Case "MouseY" : Return CStr(Cursor.Position.Y)
+            Case "DialogGetFile", "DialogSaveFile", "DialogGetFolder"
+                ' Shown on the main window's thread; Cancel gives "".
+                Return "" & f.Invoke(New Func(Of String)(Function()
+                                                               If name = "DialogGetFolder" Then
+                                                                   Using d As New FolderBrowserDialog
+                                                                       If d.ShowDialog(f) = System.Windows.Forms.DialogResult.OK Then Return d.SelectedPath
+                                                                   End Using
+                                                                   Return ""
+                                                               End If
+                                                               Using d As FileDialog = If(name = "DialogGetFile", CType(New OpenFileDialog, FileDialog), New SaveFileDialog)
+                                                                   If d.ShowDialog(f) = System.Windows.Forms.DialogResult.OK Then Return d.FileName
+                                                               End Using
+                                                               Return ""
+                                                           End Function))
+            Case "&TAB" : Return vbTab
+            Case "&CR" : Return vbCr
+            Case "&LF" : Return vbLf
+            Case "&CRLF" : Return vbCrLf
+            Case "&QUOTE" : Return ControlChars.Quote
+            Case "Time" : Return n.ToShortTimeString
+            Case "Date" : Return n.ToShortDateString
+            Case "FullTime" : Return n.ToLongTimeString
+            Case "FullDate" : Return n.ToLongDateString
+            Case "DateTime" : Return n.ToString
+            Case "DayNumeric" : Return CStr(n.Day)
+            Case "DayNumeric00" : Return Format(n, "dd")
+            Case "DayOfWeek" : Return CStr(CInt(n.DayOfWeek))
+            Case "FullDay" : Return Format(n, "dddd")
+            Case "ShortDay" : Return Format(n, "ddd")
+            Case "MonthNumeric" : Return CStr(n.Month)
+            Case "MonthNumeric00" : Return Format(n, "MM")
+            Case "FullMonth" : Return Format(n, "MMMM")
+            Case "ShortMonth" : Return Format(n, "MMM")
+            Case "Year" : Return Format(n, "yy")
+            Case "FullYear" : Return CStr(n.Year)
+            Case "Hours" : Return CStr(n.Hour)
+            Case "Hours00" : Return Format(n, "HH")
+            Case "Minutes" : Return CStr(n.Minute)
+            Case "Minutes00" : Return Format(n, "mm")
+            Case "Seconds" : Return CStr(n.Second)
+            Case "Seconds00" : Return Format(n, "ss")
+            Case "Milliseconds" : Return CStr(n.Millisecond)
+            Case "ElapsedMilliseconds" : Return CStr(n.Ticks \ TimeSpan.TicksPerMillisecond)
+        End Select
+        ' {AudioDeviceName#}: the name of output device # (counted from 1).
+        If name.StartsWith("AudioDeviceName") AndAlso IsNumeric(name.Substring(15)) Then
+            Try
+                Return WaveOut.GetCapabilities(CInt(name.Substring(15)) - 1).ProductName
+            Catch ex As Exception
+                Return ""
+            End Try
+        End If
+        Try
+            If name.StartsWith("File://", StringComparison.OrdinalIgnoreCase) Then Return IO.File.ReadAllText(ResolveFilePath(name.Substring(7)))
+            If name.StartsWith("http://", StringComparison.OrdinalIgnoreCase) Or name.StartsWith("https://", StringComparison.OrdinalIgnoreCase) Then
+                Using wc As New Net.WebClient With {.Encoding = System.Text.Encoding.UTF8}
+                    Return wc.DownloadString(name)
+                End Using
+            End If
+        Catch ex As ThreadAbortException
+            Throw
+        Catch ex As Exception
+            f.Invoke(New SendExecuteEvent(AddressOf f.ReceiveExecuterEvent), Nothing, CommandIndex, "Error: can't read {" & name & "}: " & ex.Message, GUIDP, GUID)
+            Return ""
+        End Try
+        Return Nothing
+    End Function
 #End Region
 
 #Region "Calculations"
@@ -243,7 +506,7 @@ Partial Public Class ExecuteMacro
         If fop.firstOpIndex < 2 Then Return cond
         ' pret is any text before the left operand. It is set aside and put back in front of the
         ' result.
-        Dim prelen As Integer = cond.LastIndexOf(ControlChars.Space, fop.firstOpIndex - 2) + 1
+        Dim prelen As Integer = cond.LastIndexOf(" "c, fop.firstOpIndex - 2) + 1
         Dim pret As String = Left(cond, prelen)
         Dim tm As String = cond.Substring(0, sop.firstOpIndex).Trim
         Dim tm1 As String = cond.Replace(tm, "")

@@ -6,6 +6,85 @@ Partial Public Class ExecuteMacro
     Implements IDisposable
 
 #Region "Command declare"
+    ''' <summary>
+    ''' Action codes (MacroAction.MacroType) as the runner names them. The codes Main handles share
+    ''' one Case in t(): 5 to 9, 10, 13, 14, 18 to 21, 23, 31, 59, 64 and 68.
+    ''' </summary>
+    Public Enum Commands As Integer
+        keymanagement = 1
+        mouseaction = 2
+        pause = 3
+        findwindowandactivate = 4
+        [Private] = 5
+        sortwindow = 9
+        message = 10
+        close = 11
+        waitforwindow = 12
+        sleep = 13
+        pwrschm = 14
+        killprocess = 15
+        commandIDD = 18
+        Analyzewave = 19
+        commandDDD = 20
+        commandDDE = 21
+        runothermacro = 22
+        commandDDF = 23
+        changetargetwindow = 25
+        changewindowtitle = 26
+        resizemovewindow = 27
+        changedisplaystyle = 28
+        BlockInput = 30
+        GetCurrentPosition = 31
+        speechtotext = 40
+        WriteToLog = 45
+        OpenFileAction = 50
+        PlaySound = 53
+        SpeakText = 54
+        inserttext = 55
+        ClipboardCom = 56
+        DialogCom = 57
+        ShowOSD = 58
+        passwordprompt = 59
+        loopaction = 60
+        toggleexitsafe = 62
+        roundrobinstart = 63
+        JoystickMove = 64
+        roundrobinstop = 65
+        intellicmdexit = 66
+        exitsafe = 67
+        JoystickButton = 68
+        waitforpixel = 70
+        GetKeyState = 80
+        SendVirtualKeys = 81
+        ShowUI = 90
+        setlabel = 100
+        GotoLabel = 101
+        exitmacro = 102
+        ' 103 leaves the loop (Exit loop), 104 jumps to its end marker (Continue).
+        continue_ = 103
+        [Exit] = 104
+        ifconditionalelseif = 120
+        ifconditionalelse = 121
+        ifconditionalend = 122
+        SendToPlugin = 150
+        setvariable = 200
+    End Enum
+
+    ''' <summary>Toggle.ToggleOnOff: 1 marks the ON block, 0 the OFF block.</summary>
+    Public Enum Status As Short
+        OFF = 0
+        [ON] = 1
+        TOGGLE = 2
+    End Enum
+
+    ''' <summary>RelativePosCorner, in the order of the corner combo boxes.</summary>
+    Public Enum MacroCornerSelection As Short
+        TopLeft = 0
+        TopRight = 1
+        BottomLeft = 2
+        BottomRight = 3
+        Center = 4
+    End Enum
 #End Region
 
     Private Function FindWindowAndActivateY(ByVal WindowTitle As String) As Boolean

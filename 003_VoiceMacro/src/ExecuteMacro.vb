@@ -91,5 +91,25 @@ Partial Public Class ExecuteMacro
 
 #Region " IDisposable Support "
     Private disposedValue As Boolean = False        ' To detect redundant calls
+
+    Protected Overridable Sub Dispose(ByVal disposing As Boolean)
+        If Not disposedValue Then
+            If disposing Then
+                If speaker IsNot Nothing Then
+                    speaker.SpeakAsyncCancelAll()
+                    speaker.Dispose()
+                    speaker = Nothing
+                End If
+                If ShowUIForm IsNot Nothing AndAlso Not ShowUIForm.IsDisposed Then ShowUIForm.Dispose()
+                ShowUIForm = Nothing
+            End If
+            disposedValue = True
+        End If
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dispose(True)
+        GC.SuppressFinalize(Me)
+    End Sub
 #End Region
 End Class

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports VoiceMacro.Main
 Public Class HookHandler
 

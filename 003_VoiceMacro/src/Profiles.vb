@@ -308,9 +308,9 @@ Public Class Profiles
                 End If
             Case Main.MacroType.SwitchToProfile
                 If Not onlyValues Then
-                    Return "Switch Profile """ & GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID) & """"
+                    Return "Switch Profile """ & GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID, CurrentProfiles) & """"
                 Else
-                    Return GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID)
+                    Return GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID, CurrentProfiles)
                 End If
             Case Main.MacroType.AbortThis
                 If Not onlyValues Then
@@ -533,7 +533,7 @@ Public Class Profiles
     ''' <summary>
     ''' Returns the first profile with a matching GUID, or a warning text if none matches.
     ''' </summary>
-    Private Function GetProfileNameFromGuid(ByVal GUID As String) As String
+    Friend Shared Function GetProfileNameFromGuid(ByVal GUID As String, ByVal CurrentProfiles As Main.VoiceMacroProfile()) As String
         For i As Integer = 0 To CurrentProfiles.Length - 1
             If GUID = CurrentProfiles(i).GUID Then
                 Return CurrentProfiles(i).ProfileName
@@ -545,7 +545,7 @@ Public Class Profiles
     ''' <summary>
     ''' 0 is Stop, 1 Start, 2 Toggle. Any other value shows "error".
     ''' </summary>
-    Private Function GetStartStopToggleText(ByVal value As Int16)
+    Friend Shared Function GetStartStopToggleText(ByVal value As Int16)
         If value = 0 Then Return "Stop"
         If value = 1 Then Return "Start"
         If value = 2 Then Return "Toggle"
@@ -555,7 +555,7 @@ Public Class Profiles
     ''' <summary>
     ''' 0 is Minimize, 1 Restore, 2 Toggle. Any other value shows "error".
     ''' </summary>
-    Private Function GetMinRestToggleText(ByVal value As Int16)
+    Friend Shared Function GetMinRestToggleText(ByVal value As Int16)
         If value = 0 Then Return "Minimize"
         If value = 1 Then Return "Restore"
         If value = 2 Then Return "Toggle"

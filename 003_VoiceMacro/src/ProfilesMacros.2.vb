@@ -182,7 +182,7 @@ Partial Public Class ProfilesMacros
 
         ' A missing controller still returns a full string, which is "Controller: None" unless
         ' onlyValues is True.
-        If JoyGpad Is Nothing Then
+        If JoyGpad = Nothing Then
             ReturnString += "None"
             Return ReturnString
         End If

@@ -138,37 +138,37 @@ Partial Public Class ProfilesMacros
 
             Case 5 'Listen Start / Stop
                 If onlyValues = False Then
-                    Return "Listen " & GetStartStopToggleText(MacroAction.StartStopListen)
+                    Return "Listen " & Profiles.GetStartStopToggleText(MacroAction.StartStopListen)
                 Else
-                    Return GetStartStopToggleText(MacroAction.StartStopListen)
+                    Return Profiles.GetStartStopToggleText(MacroAction.StartStopListen)
                 End If
 
             Case 6 'Execute Start / Stop
                 If onlyValues = False Then
-                    Return "Execute " & GetStartStopToggleText(MacroAction.StartStopExecute)
+                    Return "Execute " & Profiles.GetStartStopToggleText(MacroAction.StartStopExecute)
                 Else
-                    Return GetStartStopToggleText(MacroAction.StartStopExecute)
+                    Return Profiles.GetStartStopToggleText(MacroAction.StartStopExecute)
                 End If
 
             Case 7 'AutoProfile Start / Stop
                 If onlyValues = False Then
-                    Return "AutoProfile " & GetStartStopToggleText(MacroAction.StartStopAutoProfile)
+                    Return "AutoProfile " & Profiles.GetStartStopToggleText(MacroAction.StartStopAutoProfile)
                 Else
-                    Return GetStartStopToggleText(MacroAction.StartStopAutoProfile)
+                    Return Profiles.GetStartStopToggleText(MacroAction.StartStopAutoProfile)
                 End If
 
             Case 8 'ShortCuts Start / Stop
                 If onlyValues = False Then
-                    Return "ShortCuts " & GetStartStopToggleText(MacroAction.StartStopShortCuts)
+                    Return "ShortCuts " & Profiles.GetStartStopToggleText(MacroAction.StartStopShortCuts)
                 Else
-                    Return GetStartStopToggleText(MacroAction.StartStopShortCuts)
+                    Return Profiles.GetStartStopToggleText(MacroAction.StartStopShortCuts)
                 End If
 
             Case 9 'Minimize /Restore VM
                 If onlyValues = False Then
-                    Return "VMWindow: " & GetMinRestToggleText(MacroAction.MinRestToggleVM)
+                    Return "VMWindow: " & Profiles.GetMinRestToggleText(MacroAction.MinRestToggleVM)
                 Else
-                    Return GetMinRestToggleText(MacroAction.MinRestToggleVM)
+                    Return Profiles.GetMinRestToggleText(MacroAction.MinRestToggleVM)
                 End If
 
             Case 10 'Abort ALL Macros
@@ -216,16 +216,16 @@ Partial Public Class ProfilesMacros
 
             Case 13 'Stop/ start scheduler
                 If onlyValues = False Then
-                    Return "Scheduler " & GetStartStopToggleText(MacroAction.StartStopScheduler)
+                    Return "Scheduler " & Profiles.GetStartStopToggleText(MacroAction.StartStopScheduler)
                 Else
-                    Return GetStartStopToggleText(MacroAction.StartStopScheduler)
+                    Return Profiles.GetStartStopToggleText(MacroAction.StartStopScheduler)
                 End If
 
             Case 14 'Stop/ start ignore commands
                 If onlyValues = False Then
-                    Return "Ignore commands " & GetStartStopToggleText(MacroAction.StartStopIgnoreCommands)
+                    Return "Ignore commands " & Profiles.GetStartStopToggleText(MacroAction.StartStopIgnoreCommands)
                 Else
-                    Return GetStartStopToggleText(MacroAction.StartStopIgnoreCommands)
+                    Return Profiles.GetStartStopToggleText(MacroAction.StartStopIgnoreCommands)
                 End If
 
             Case 15 'Kill Process
@@ -237,9 +237,9 @@ Partial Public Class ProfilesMacros
 
             Case 18 'Start/Stop Controllers
                 If onlyValues = False Then
-                    Return "Controllers " & GetStartStopToggleText(MacroAction.StartStopControllers)
+                    Return "Controllers " & Profiles.GetStartStopToggleText(MacroAction.StartStopControllers)
                 Else
-                    Return GetStartStopToggleText(MacroAction.StartStopControllers)
+                    Return Profiles.GetStartStopToggleText(MacroAction.StartStopControllers)
                 End If
 
             Case 19 'Change Engine
@@ -251,9 +251,9 @@ Partial Public Class ProfilesMacros
 
             Case 20 'Switch profile
                 If onlyValues = False Then
-                    Return "Switch profile """ & GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID) & """"
+                    Return "Switch profile """ & Profiles.GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID, CurrentProfiles) & """"
                 Else
-                    Return GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID)
+                    Return Profiles.GetProfileNameFromGuid(MacroAction.SwitchToProfile.ProfileGUID, CurrentProfiles)
                 End If
 
             Case 21 'Abort this macro

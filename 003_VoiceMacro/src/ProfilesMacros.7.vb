@@ -74,10 +74,9 @@ Partial Public Class ProfilesMacros
                 _saved = False
             Else
                 For i As Integer = 0 To Main._Profiles.Count - 1
-                    ' IsNot compares object identity, not contents. A profile replaced by a new
-                    ' object counts as unsaved even when its values are equal, and a profile
-                    ' changed in place on the same object counts as saved.
-                    If Main._Profiles(i) IsNot CurrentProfiles(i) Then
+                    ' <> compares the saved values of the two profiles, so a profile counts as
+                    ' unsaved only when one of its values differs.
+                    If Main._Profiles(i) <> CurrentProfiles(i) Then
                         _saved = False
                         Exit For
                     End If

@@ -37,8 +37,8 @@ Public Class RemapControllers
                     If p <> Main.CurrentProfileIndex Then Continue For
                 End If
                 For c As Integer = 0 To Main._Profiles(p).Commands.Count - 1
-                    If Main._Profiles(p).Commands(c) Is Nothing Then Continue For
-                    If Main._Profiles(p).Commands(c).Controller Is Nothing Then Continue For
+                    If Main._Profiles(p).Commands(c) = Nothing Then Continue For
+                    If Main._Profiles(p).Commands(c).Controller = Nothing Then Continue For
                     For a As Integer = 0 To fromto.Count - 1
                         If Main._Profiles(p).Commands(c).Controller.ID = fromto.Item(a).FromID Then
                             Main._Profiles(p).Commands(c).Controller.ID = fromto.Item(a).ToID
@@ -107,8 +107,8 @@ Public Class RemapControllers
                 If p <> Main.CurrentProfileIndex Then Continue For
             End If
             For c As Integer = 0 To Main._Profiles(p).Commands.Count - 1
-                If Main._Profiles(p).Commands(c) Is Nothing Then Continue For
-                If Main._Profiles(p).Commands(c).Controller Is Nothing Then Continue For
+                If Main._Profiles(p).Commands(c) = Nothing Then Continue For
+                If Main._Profiles(p).Commands(c).Controller = Nothing Then Continue For
                 AddController(Main._Profiles(p).Commands(c).Controller.ID)
             Next
         Next

@@ -1,4 +1,8 @@
 Class ToolStripEx : Inherits ToolStrip
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
     ''' <summary>Gives the tool strip focus when a mouse button activates it.</summary>
     ''' <param name="m">The message to be received.</param>
     ''' <remarks>Overrides the WndProc method within the ToolStrip.</remarks>
