@@ -13,6 +13,9 @@ Partial Public Class AddMacro
 
     Public Sub New()
         InitializeComponent()
+        ' .NET clears the designer's column ReadOnly when the grid's ReadOnly is set, Mono does not;
+        ' so the Value column follows the grid's ReadOnly for the in-place edits on both.
+        Column2.ReadOnly = False
     End Sub
 
     'Form overrides dispose to clean up the component list.

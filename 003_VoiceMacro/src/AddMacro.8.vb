@@ -443,9 +443,9 @@ Partial Public Class AddMacro
         ' refreshed.
         If e.KeyCode = Keys.ShiftKey Then shift = True
         If e.KeyCode = Keys.Escape And e.Shift = False Then
-            ' Escape closes the window only when CheckChanges allows it, and this assumes a macro
-            ' row is selected in the profiles list.
-            If CheckChanges(ProfilesMacros.dgMacros.SelectedRows(0).Tag) = False Then Exit Sub
+            ' Escape closes the window only when CheckChanges allows it. With no macro row selected
+            ' in the profiles list, the check is left to FormClosing.
+            If ProfilesMacros.dgMacros.SelectedRows.Count > 0 AndAlso CheckChanges(ProfilesMacros.dgMacros.SelectedRows(0).Tag) = False Then Exit Sub
             btnCancel_Click(Me, Nothing)
         End If
         If e.KeyCode = Keys.F2 Then btnEdit_Click(Me, Nothing)

@@ -248,7 +248,7 @@ Partial Class AddMouse
         Me.lblScroll.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.lblScroll.Name = "lblScroll"
         Me.lblScroll.Size = New System.Drawing.Size(200, 13)
-        Me.lblScroll.Text = "Distance (120 = one notch up, -120 down)"
+        Me.lblScroll.Text = "Distance (120 per notch, negative = down)"
         Me.lblScroll.AutoSize = True
         Me.TableLayoutPanel1.SetColumnSpan(Me.lblScroll, 3)
         '

@@ -247,6 +247,8 @@ Public Class AddShowUI
     End Sub
 
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
+        ' Dropping the selection first removes its handles, so Controls holds only the elements.
+        canvas.worker.deselectAll(False)
         Dim t As String = cbNewControl.Text
         Dim n As Integer = 1
         While canvas.ctrlsPanel.Controls.ContainsKey(t & n)

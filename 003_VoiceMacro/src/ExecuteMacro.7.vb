@@ -159,7 +159,7 @@ Partial Public Class ExecuteMacro
                                 found = False
                             End If
                         End If
-                    Else
+                    ElseIf WindowExeName <> "" Then
                         Continue For
                     End If
                 Catch TAex As ThreadAbortException

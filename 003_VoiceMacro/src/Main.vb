@@ -202,8 +202,7 @@ Partial Public Class Main
         _Profiles = Nothing
         If Not ReadXml(MyStartupPath & ProfilesFile, _Profiles) AndAlso Not File.Exists(MyStartupPath & ProfilesFile) Then
             _Profiles = {New VoiceMacroProfile With {.GUID = Guid.NewGuid.ToString, .ProfileName = "Default",
-                         .TargetWindow = "", .TargetExecutable = "", .TargetProfiles = "", .AutoActivateMacro = "", .AutoDeactivateMacro = "",
-                         .Groups = {New Group With {.Name = ""}}, .Commands = {}}}
+                         .TargetWindow = "", .TargetExecutable = "", .TargetProfiles = "", .AutoActivateMacro = "", .AutoDeactivateMacro = "", .Commands = {}}}
             WriteXml(MyStartupPath & ProfilesFile, _Profiles)
         End If
         If _Profiles IsNot Nothing AndAlso _Profiles.Length = 0 Then _Profiles = Nothing
@@ -430,12 +429,16 @@ Partial Public Class Main
     Private Sub Main_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If MainStarting Then Return
         If Me.WindowState = FormWindowState.Minimized Then
-            Me.Hide()
-            WindowStateText = "Tray"
-            UpdateSwitches()
+            MinimizeToTray()
         Else
             WindowStateText = Me.WindowState.ToString
         End If
+    End Sub
+
+    Public Sub MinimizeToTray()
+        Me.Hide()
+        WindowStateText = "Tray"
+        UpdateSwitches()
     End Sub
 
     Public Sub RestoreWindow()
@@ -466,7 +469,8 @@ Partial Public Class Main
         AllowProfileSwitch = False
         With ProfilesMacros
             .CurrentProfiles = If(_Profiles Is Nothing, New VoiceMacroProfile() {}, CType(_Profiles.Clone, VoiceMacroProfile()))
-            .CurrentProfileIndex = Math.Min(CurrentProfileIndex, .CurrentProfiles.Length - 1)
+            ' Profiles_Shown looks the macro up in the grid of the profile shown, so show its profile.
+            .CurrentProfileIndex = Math.Min(If(pIndex >= 0, pIndex, CurrentProfileIndex), .CurrentProfiles.Length - 1)
             If .CurrentProfileIndex < 0 AndAlso .CurrentProfiles.Length > 0 Then .CurrentProfileIndex = 0
             .DefaultProfile = _AppConfig.DefaultProfile
             .GlobalProfile = _AppConfig.GlobalProfile
@@ -904,7 +908,7 @@ Partial Public Class Main
             Case MacroType.MinRestToggleVM
                 ' 0 minimize (to the tray), 1 restore, 2 toggle.
                 Dim shown As Boolean = Me.Visible AndAlso Me.WindowState <> FormWindowState.Minimized
-                If MacroAction.MinRestToggleVM = 0 OrElse (MacroAction.MinRestToggleVM = 2 AndAlso shown) Then Me.WindowState = FormWindowState.Minimized Else RestoreWindow()
+                If MacroAction.MinRestToggleVM = 0 OrElse (MacroAction.MinRestToggleVM = 2 AndAlso shown) Then MinimizeToTray() Else RestoreWindow()
             Case MacroType.AbortAll
                 AbortMacros(Function(th) True)
                 StopSounds(Nothing, Nothing)

@@ -45,8 +45,11 @@ Partial Public Class ProfilesMacros
                 Dim h As Integer = dgMacros.Rows.Add("  " & name, "(" & n & " macros" & If(g.Hidden, ", collapsed)", ")"))
                 dgMacros.Rows(h).Tag = -1
                 dgMacros.Item(1, h).Tag = name
-                dgMacros.Rows(h).DefaultCellStyle.BackColor = Color.LightSteelBlue
-                dgMacros.Rows(h).DefaultCellStyle.Font = New Font(dgMacros.Font, FontStyle.Bold)
+                ' Cell styles, not the row's: Mono shares one row style among all rows.
+                For Each cell As DataGridViewCell In dgMacros.Rows(h).Cells
+                    cell.Style.BackColor = Color.LightSteelBlue
+                    cell.Style.Font = New Font(dgMacros.Font, FontStyle.Bold)
+                Next
                 If g.Hidden Then Continue For
             End If
             For i As Integer = 0 To p.Commands.Length - 1
@@ -128,7 +131,11 @@ Partial Public Class ProfilesMacros
         Dim r As Integer = dgMacros.Rows.Add(Selector, Actions, item.Description)
         dgMacros.Rows(r).Tag = index
         dgMacros.Item(0, r).Style.BackColor = Color.Gainsboro
-        If item.Inactive Then dgMacros.Rows(r).DefaultCellStyle.ForeColor = Color.Gray
+        If item.Inactive Then
+            For Each cell As DataGridViewCell In dgMacros.Rows(r).Cells
+                cell.Style.ForeColor = Color.Gray
+            Next
+        End If
         If tsmHighlightCoords.Checked And coords Then dgMacros.Item(1, r).Style.BackColor = Color.Khaki
     End Sub
 

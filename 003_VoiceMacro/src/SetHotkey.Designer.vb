@@ -84,6 +84,7 @@ Partial Class SetHotkey
         '
         'btnClearAll
         '
+        Me.btnClearAll.Anchor = System.Windows.Forms.AnchorStyles.Left
         Me.btnClearAll.AutoSize = True
         Me.btnClearAll.Location = New System.Drawing.Point(3, 220)
         Me.btnClearAll.Name = "btnClearAll"
@@ -94,7 +95,7 @@ Partial Class SetHotkey
         '
         'btnOk
         '
-        Me.btnOk.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btnOk.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.btnOk.AutoSize = True
         Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnOk.Location = New System.Drawing.Point(112, 220)
@@ -439,11 +440,11 @@ Partial Class SetHotkey
         Me.TableLayoutPanel3.AutoSize = True
         Me.TableLayoutPanel3.ColumnCount = 5
         Me.TableLayoutPanel1.SetColumnSpan(Me.TableLayoutPanel3, 3)
-        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
-        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
-        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
-        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
-        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel3.Controls.Add(Me.cbLeftMouse, 0, 0)
         Me.TableLayoutPanel3.Controls.Add(Me.cbRightMouse, 1, 0)
         Me.TableLayoutPanel3.Controls.Add(Me.cbMiddleMouse, 2, 0)
@@ -463,10 +464,10 @@ Partial Class SetHotkey
         Me.TableLayoutPanel4.AutoSize = True
         Me.TableLayoutPanel4.ColumnCount = 4
         Me.TableLayoutPanel1.SetColumnSpan(Me.TableLayoutPanel4, 3)
-        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
-        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
-        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
-        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
+        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelUp, 0, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelDown, 1, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelLeft, 2, 0)
@@ -505,8 +506,8 @@ Partial Class SetHotkey
         Me.TableLayoutPanel6.AutoSize = True
         Me.TableLayoutPanel6.ColumnCount = 2
         Me.TableLayoutPanel1.SetColumnSpan(Me.TableLayoutPanel6, 3)
-        Me.TableLayoutPanel6.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel6.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel6.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel6.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel6.Controls.Add(Me.cbPassThrough, 0, 0)
         Me.TableLayoutPanel6.Controls.Add(Me.cbIgnoreModifiers, 1, 0)
         Me.TableLayoutPanel6.Location = New System.Drawing.Point(3, 196)
