@@ -184,7 +184,8 @@ Partial Public Class AddMacro
     ''' <summary>Adds a comment and opens it for editing in place, as btnEdit does.</summary>
     Private Sub tsmAddInsertComment_Click(sender As Object, e As EventArgs) Handles tsmAddInsertComment.Click
         AddActionWithoutDialog(New Main.MacroAction With {.MacroType = Main.MacroType.Comment, .Comment = ""})
-        btnEdit_Click(Me, Nothing)
+        ' Deferred until the menu has closed, so the cell editor gets the keyboard focus.
+        BeginInvoke(New MethodInvoker(Sub() btnEdit_Click(Me, Nothing)))
     End Sub
 
     ''' <summary>
@@ -197,7 +198,7 @@ Partial Public Class AddMacro
             n += 1
         End While
         AddActionWithoutDialog(New Main.MacroAction With {.MacroType = Main.MacroType.Label, .Label = "Label" & n})
-        btnEdit_Click(Me, Nothing)
+        BeginInvoke(New MethodInvoker(Sub() btnEdit_Click(Me, Nothing)))
     End Sub
 
     Private Sub tsmAddChangeDisplayStyle_Click(sender As Object, e As EventArgs) Handles tsmAddChangeDisplayStyle.Click

@@ -248,7 +248,7 @@ Partial Class AddMouse
         Me.lblScroll.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.lblScroll.Name = "lblScroll"
         Me.lblScroll.Size = New System.Drawing.Size(200, 13)
-        Me.lblScroll.Text = "Distance (120 per notch, negative = down)"
+        Me.lblScroll.Text = "Distance (+/-120 per notch)"
         Me.lblScroll.AutoSize = True
         Me.TableLayoutPanel1.SetColumnSpan(Me.lblScroll, 3)
         '
@@ -262,6 +262,7 @@ Partial Class AddMouse
         Me.nudScrollDistance.Increment = New Decimal(New Integer() {120, 0, 0, 0})
         Me.nudScrollDistance.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         Me.nudScrollDistance.TabIndex = 15
+        Me.ToolTip1.SetToolTip(Me.nudScrollDistance, "Positive scrolls up, negative down")
         '
         'cbReturn
         '

@@ -137,6 +137,11 @@ Public Class AddProfile
         Dim index As Integer = CurrentProfileIndex
         If MsgBox("Delete the profile """ & CurrentProfiles(index).ProfileName & """ with all its macros?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "VoiceMacro") <> MsgBoxResult.Yes Then Exit Sub
 
+        Dim pm As ProfilesMacros = TryCast(Owner, ProfilesMacros)
+        If pm IsNot Nothing Then
+            If IsProfile(pm.DefaultProfile, CurrentProfiles(index)) Then pm.DefaultProfile = ""
+            If IsProfile(pm.GlobalProfile, CurrentProfiles(index)) Then pm.GlobalProfile = ""
+        End If
         CurrentProfiles = RemoveAt(CurrentProfiles, index)
         ProfileList.Items.RemoveAt(index)
         ' The caller clears its macro list when no profile is left.

@@ -201,6 +201,13 @@ Public Class AddShowUI
             End With
         End If
         If cbNewControl.SelectedIndex < 0 Then cbNewControl.SelectedIndex = 0
+        ' The canvas opens from a posted call, inside this dialog's modal loop: a window shown
+        ' before the loop starts may be disabled with the other windows and take no input.
+        BeginInvoke(New MethodInvoker(AddressOf ShowCanvas))
+    End Sub
+
+    Private Sub ShowCanvas()
+        If canvas Is Nothing Then Return
         ' Showing the canvas loads it, which creates its worker.
         canvas.Show(Me)
         RebindCanvas()

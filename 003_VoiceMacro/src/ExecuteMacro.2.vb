@@ -609,7 +609,7 @@ ForError:
                         Case Commands.roundrobinstart
                             If rotateitered Then
                                 Dim temp As Integer = j
-                                j = MacroActions.Length
+                                terminatefindendif = MacroActions.Length - 1
                                 For j2 As Integer = temp To MacroActions.Length - 1
                                     If MacroActions(j2).MacroType = Commands.roundrobinstop Then
                                         terminatefindendif = j2

@@ -148,9 +148,13 @@ Partial Public Class ProfilesMacros
         If SplitContainer1.Panel1Collapsed = False Then populateSearch()
     End Sub
 
-    ''' <summary>Closes the window; FormClosing asks before unsaved changes are discarded.</summary>
+    ''' <summary>
+    ''' Closes the window; FormClosing asks before unsaved changes are discarded. The button itself
+    ''' closes the window through its DialogResult, so only the other callers (Escape, AddMacro)
+    ''' close it here.
+    ''' </summary>
     Public Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Me.Close()
+        If sender IsNot btnCancel Then Me.Close()
     End Sub
 
     ''' <summary>

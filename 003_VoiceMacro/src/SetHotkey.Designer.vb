@@ -24,6 +24,7 @@ Partial Class SetHotkey
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.btnKeypress = New System.Windows.Forms.Button()
+        Me.lblWheel = New System.Windows.Forms.Label()
         Me.btnClearAll = New System.Windows.Forms.Button()
         Me.btnOk = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
@@ -81,6 +82,15 @@ Partial Class SetHotkey
         Me.btnKeypress.TabIndex = 0
         Me.btnKeypress.Text = "Please press a key"
         Me.btnKeypress.UseVisualStyleBackColor = False
+        '
+        'lblWheel
+        '
+        Me.lblWheel.Anchor = System.Windows.Forms.AnchorStyles.Left
+        Me.lblWheel.AutoSize = True
+        Me.lblWheel.Location = New System.Drawing.Point(3, 5)
+        Me.lblWheel.Name = "lblWheel"
+        Me.lblWheel.Size = New System.Drawing.Size(40, 13)
+        Me.lblWheel.Text = "Wheel"
         '
         'btnClearAll
         '
@@ -287,7 +297,7 @@ Partial Class SetHotkey
         Me.cbMouseWheelUp.Name = "cbMouseWheelUp"
         Me.cbMouseWheelUp.Size = New System.Drawing.Size(60, 17)
         Me.cbMouseWheelUp.TabIndex = 7
-        Me.cbMouseWheelUp.Text = "Wheel up"
+        Me.cbMouseWheelUp.Text = "Up"
         '
         'cbMouseWheelDown
         '
@@ -297,7 +307,7 @@ Partial Class SetHotkey
         Me.cbMouseWheelDown.Name = "cbMouseWheelDown"
         Me.cbMouseWheelDown.Size = New System.Drawing.Size(60, 17)
         Me.cbMouseWheelDown.TabIndex = 7
-        Me.cbMouseWheelDown.Text = "Wheel down"
+        Me.cbMouseWheelDown.Text = "Down"
         '
         'cbMouseWheelLeft
         '
@@ -307,7 +317,7 @@ Partial Class SetHotkey
         Me.cbMouseWheelLeft.Name = "cbMouseWheelLeft"
         Me.cbMouseWheelLeft.Size = New System.Drawing.Size(60, 17)
         Me.cbMouseWheelLeft.TabIndex = 7
-        Me.cbMouseWheelLeft.Text = "Wheel left"
+        Me.cbMouseWheelLeft.Text = "Left"
         '
         'cbMouseWheelRight
         '
@@ -317,7 +327,7 @@ Partial Class SetHotkey
         Me.cbMouseWheelRight.Name = "cbMouseWheelRight"
         Me.cbMouseWheelRight.Size = New System.Drawing.Size(60, 17)
         Me.cbMouseWheelRight.TabIndex = 7
-        Me.cbMouseWheelRight.Text = "Wheel right"
+        Me.cbMouseWheelRight.Text = "Right"
         '
         'rbSingleClick
         '
@@ -462,16 +472,18 @@ Partial Class SetHotkey
         '
         Me.TableLayoutPanel4.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TableLayoutPanel4.AutoSize = True
-        Me.TableLayoutPanel4.ColumnCount = 4
+        Me.TableLayoutPanel4.ColumnCount = 5
         Me.TableLayoutPanel1.SetColumnSpan(Me.TableLayoutPanel4, 3)
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelUp, 0, 0)
-        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelDown, 1, 0)
-        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelLeft, 2, 0)
-        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelRight, 3, 0)
+        Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.TableLayoutPanel4.Controls.Add(Me.lblWheel, 0, 0)
+        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelUp, 1, 0)
+        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelDown, 2, 0)
+        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelLeft, 3, 0)
+        Me.TableLayoutPanel4.Controls.Add(Me.cbMouseWheelRight, 4, 0)
         Me.TableLayoutPanel4.Location = New System.Drawing.Point(3, 138)
         Me.TableLayoutPanel4.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel4.Name = "TableLayoutPanel4"
@@ -561,6 +573,7 @@ Partial Class SetHotkey
 
     End Sub
     Friend WithEvents btnKeypress As System.Windows.Forms.Button
+    Friend WithEvents lblWheel As System.Windows.Forms.Label
     Friend WithEvents btnClearAll As System.Windows.Forms.Button
     Friend WithEvents btnOk As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
