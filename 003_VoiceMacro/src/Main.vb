@@ -468,7 +468,7 @@ Partial Public Class Main
     Private Sub OpenProfilesMacros(ByVal pIndex As Integer, ByVal cIndex As Integer)
         AllowProfileSwitch = False
         With ProfilesMacros
-            .CurrentProfiles = If(_Profiles Is Nothing, New VoiceMacroProfile() {}, CType(_Profiles.Clone, VoiceMacroProfile()))
+            .CurrentProfiles = If(_Profiles Is Nothing, New VoiceMacroProfile() {}, _Profiles.Select(Function(p) p.Deepclone).ToArray)
             ' Profiles_Shown looks the macro up in the grid of the profile shown, so show its profile.
             .CurrentProfileIndex = Math.Min(If(pIndex >= 0, pIndex, CurrentProfileIndex), .CurrentProfiles.Length - 1)
             If .CurrentProfileIndex < 0 AndAlso .CurrentProfiles.Length > 0 Then .CurrentProfileIndex = 0
