@@ -160,6 +160,12 @@ Partial Public Class Main
         End If
         If TimerSaveData.Enabled Then SaveData() Else SaveConfig()
         NotifyIcon1.Visible = False
+        ' Mono finalizes the undisposed (hidden) forms at exit, and a finalized dialog lays out its owner
+        ' after the owner's font is gone, which crashes: dispose the default instances first.
+        For Each fi As Reflection.FieldInfo In My.Forms.GetType.GetFields
+            Dim f As Form = TryCast(fi.GetValue(My.Forms), Form)
+            If f IsNot Nothing AndAlso f IsNot Me AndAlso Not f.Visible Then f.Dispose()
+        Next
     End Sub
 
     ''' <summary>Copies the HTML export templates from the program folder on the first start.</summary>

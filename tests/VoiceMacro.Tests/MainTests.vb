@@ -1,0 +1,213 @@
+Imports System.IO
+Imports System.Threading
+
+''' <summary>Main's data is Shared, so the start-up tests run alone, after the others.</summary>
+<CollectionDefinition("Main start", DisableParallelization:=True)>
+Public Class MainStartCollection
+End Class
+
+''' <summary>
+''' Start-up, the data files and profile switching of the main window. Each test starts a Main as
+''' the program does (a thread of its own running Application.Run) on a data folder of its own and
+''' closes it as the user does, which saves the configuration.
+''' </summary>
+<Collection("Main start")>
+Public Class MainTests
+
+    Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, "vm-main-" & Guid.NewGuid.ToString("N"))).FullName & Path.DirectorySeparatorChar
+
+    Private Const AlphaGUID As String = "aaaaaaaa-0000-0000-0000-000000000001"
+    Private Const BetaGUID As String = "bbbbbbbb-0000-0000-0000-000000000002"
+
+    Private Function Start() As Main
+        Main.MyStartupPath = Folder
+        Dim f As Main = Nothing
+        Dim shown As New ManualResetEvent(False)
+        Dim ui As New Thread(Sub()
+                                 f = New Main
+                                 AddHandler f.Shown, Sub() shown.Set()
+                                 Application.Run(f)
+                             End Sub) With {.IsBackground = True}
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        Assert.True(shown.WaitOne(30000), "main window did not open")
+        Return f
+    End Function
+
+    Private Shared Function OnUI(Of T)(ByVal f As Main, ByVal fn As Func(Of T)) As T
+        Return CType(f.Invoke(fn), T)
+    End Function
+
+    Private Shared Sub Quit(ByVal f As Main)
+        f.Invoke(New MethodInvoker(AddressOf f.Close))
+    End Sub
+
+    Private Shared Function Logged(ByVal f As Main) As String()
+        Return OnUI(f, Function() (From r As DataGridViewRow In f.LogView.Rows Select CStr(r.Cells(0).Value)).ToArray)
+    End Function
+
+    Private Shared Function Listed(ByVal f As Main) As String()
+        Return OnUI(f, Function() f.cbProfiles.Items.Cast(Of String).ToArray)
+    End Function
+
+    Private Function Read(ByVal name As String) As String
+        Return File.ReadAllText(Folder & name)
+    End Function
+
+    ''' <summary>A configuration and two profiles as the program writes them.</summary>
+    Private Sub WriteSavedData(ByVal config As String, Optional ByVal alpha As String = "", Optional ByVal beta As String = "")
+        File.WriteAllText(Folder & "Config.xml", "<?xml version=""1.0""?><AppConfig>" & config & "</AppConfig>")
+        File.WriteAllText(Folder & "Profiles.xml", "<?xml version=""1.0""?><ArrayOfVoiceMacroProfile>" &
+            "<VoiceMacroProfile><GUID>" & AlphaGUID & "</GUID><ProfileName>Alpha</ProfileName>" & alpha & "</VoiceMacroProfile>" &
+            "<VoiceMacroProfile><GUID>" & BetaGUID & "</GUID><ProfileName>Beta</ProfileName>" & beta & "</VoiceMacroProfile></ArrayOfVoiceMacroProfile>")
+    End Sub
+
+    Private Shared Function MacroXml(ByVal guid As String, ByVal name As String) As String
+        Return "<Commands><Commands><GUID>" & guid & "</GUID><RecocnitionText>" & name & "</RecocnitionText>" &
+            "<MacroActions><MacroAction><MacroType>3</MacroType></MacroAction></MacroActions></Commands></Commands>"
+    End Function
+
+    <Fact>
+    Public Sub FirstStartCreatesADefaultProfileAndSavesTheActiveOne()
+        Dim f As Main = Start()
+        Assert.Equal({"Default"}, Listed(f))
+        Dim guid As String = OnUI(f, Function() Main.GetActiveProfileGUID)
+        Assert.Equal(Main._Profiles(0).GUID, guid)
+        Assert.Contains("<ProfileName>Default</ProfileName>", Read("Profiles.xml"))
+        Assert.True(f.ListenOn AndAlso f.ExecuteOn AndAlso f.ShortCutsOn AndAlso f.SchedulerOn)
+        Assert.Contains("VoiceMacro started, data folder: " & Folder, Logged(f))
+        Quit(f)
+        Assert.Contains("<LastProfile>" & guid & "</LastProfile>", Read("Config.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub StartWithSavedDataRestoresProfilesSwitchesAndTheLastProfile()
+        WriteSavedData("<WasListening>false</WasListening><WasExecuting>false</WasExecuting><WasUsingShortcuts>true</WasUsingShortcuts>" &
+                       "<AlwaysShowTrayIcon>true</AlwaysShowTrayIcon><LastProfile>" & BetaGUID & "</LastProfile>")
+        Dim f As Main = Start()
+        Assert.Equal({"Alpha", "Beta"}, Listed(f))
+        Assert.Equal(1, f.CurrentProfileIndex)
+        Assert.Equal(BetaGUID, OnUI(f, Function() Main.GetActiveProfileGUID))
+        Assert.False(f.ListenOn OrElse f.ExecuteOn OrElse f.SchedulerOn)
+        Assert.True(f.ShortCutsOn AndAlso f.tsmAlwaysShowTrayIcon.Checked)
+        Quit(f)
+    End Sub
+
+    <Fact>
+    Public Sub UnknownLastProfileFallsBackToTheDefaultProfile()
+        WriteSavedData("<DefaultProfile>Beta</DefaultProfile><LastProfile>gone</LastProfile>")
+        Dim f As Main = Start()
+        Assert.Equal(BetaGUID, OnUI(f, Function() Main.GetActiveProfileGUID))
+        Quit(f)
+    End Sub
+
+    <Fact>
+    Public Sub SavedProfileWithSeveralActionTypesLoadsBackUnchanged()
+        Dim actions As Main.MacroAction() = {
+            New Main.MacroAction With {.MacroType = Main.MacroType.Keyboard, .Keyboard = New Main.KeyboardAction With {.Key = Keys.F5, .lCTRL = True, .ClickDuration = 40}},
+            New Main.MacroAction With {.MacroType = Main.MacroType.Mouse, .Mouse = New Main.MouseAction With {.Click = True, .lButton = -1, .Position = New Main.TextPoint With {.X = "{x_g}", .Y = "20"}}},
+            New Main.MacroAction With {.MacroType = 1000 + Main.MacroType.PlaySound, .PlaySound = New Main.PlaySoundAction With {.AudioFile = "a.wav;b.wav", .Volume = "80"}},
+            New Main.MacroAction With {.MacroType = Main.MacroType.ShowOSD, .ShowOSD = New Main.ShowOSDAction With {.OSDName = "hud", .DisplayTime = 1.5,
+                .OSDTextElements = {New Main.OSDTextElement With {.Text = "Shields <up> & ready", .ColorG = 255}}}},
+            New Main.MacroAction With {.MacroType = Main.MacroType.IfElseIf, .IfElseIf = New Main.IfElseIfAction With {.IfOrElseIf = True, .Condition = "{n_g} > 2"}},
+            New Main.MacroAction With {.MacroType = Main.MacroType.RunOtherMacro, .RunOtherMacro = New Main.RunOtherMacroAction With {.ProfileGUID = "[Current profile]", .MacroGUID = "m2", .Sync = True}},
+            New Main.MacroAction With {.MacroType = Main.MacroType.ConditionEnd},
+            New Main.MacroAction With {.MacroType = Main.MacroType.SetVariable, .SetVariable = New Main.SetVariableAction With {.Name = "n_s", .Value = "{n_s}+1"}}}
+        Dim macro As New Main.Commands With {.GUID = "m1", .Group = "Flight", .RecocnitionText = "shields [up;down]", .UseRecognition = True,
+            .ShortCut = New Main.ShortCut With {.Key = Keys.S, .Alt = True, .Clicks = 2}, .UseShortCut = True,
+            .Controller = New Main.Controller With {.ControllerIndex = 2, .Button = 7, .Clicks = 1, .OnBtnAction = 1}, .UseController = True,
+            .Schedulers = {New Main.Scheduler With {.Active = True, .StartDate = #2024-05-01#, .StartTime = #2024-05-01 08:30:00#, .Weekday = 1 Or 64}},
+            .Repeat = True, .RepeatCount = 3, .MacroActions = actions}
+        Dim profile As New Main.VoiceMacroProfile With {.GUID = AlphaGUID, .ProfileName = "Flight", .TargetExecutable = "game*.exe", .LockProfile = True,
+            .Groups = {New Main.Group With {.Name = ""}, New Main.Group With {.Name = "Flight", .Prefixes = "ship;"}}, .Commands = {macro}}
+
+        Dim f As Main = Start()
+        OnUI(f, Function()
+                    Main._Profiles = {profile}
+                    f.SaveData()
+                    Return True
+                End Function)
+        Quit(f)
+        Assert.Contains("<ProfileName>Default</ProfileName>", Read("Profiles.xml.bak"))
+
+        f = Start()
+        Dim loaded As Main.VoiceMacroProfile = Main._Profiles.Single
+        Assert.True(loaded = profile)
+        Assert.Equal(actions.Select(Function(a) a.MacroType), loaded.Commands(0).MacroActions.Select(Function(a) a.MacroType))
+        Assert.Equal("Shields <up> & ready", loaded.Commands(0).MacroActions(3).ShowOSD.OSDTextElements(0).Text)
+        Assert.Equal(Keys.F5, loaded.Commands(0).MacroActions(0).Keyboard.Key)
+        Assert.Equal(2S, loaded.Commands(0).Controller.ControllerIndex)
+        Assert.Equal(#2024-05-01 08:30:00#, loaded.Commands(0).Schedulers(0).StartTime)
+        Assert.Equal({"Flight"}, Listed(f))
+        Quit(f)
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingAProfileMakesItActiveRunsItsAutoMacrosAndTellsThePlugins()
+        WriteSavedData("<WasExecuting>true</WasExecuting><LastProfile>" & AlphaGUID & "</LastProfile>",
+                       "<AutoDeactivateMacro>m-a</AutoDeactivateMacro>" & MacroXml("m-a", "leave alpha"),
+                       "<AutoActivateMacro>m-b</AutoActivateMacro>" & MacroXml("m-b", "enter beta"))
+        Dim f As Main = Start()
+        Assert.Equal(AlphaGUID, OnUI(f, Function() Main.GetActiveProfileGUID))
+        Dim example As vmAPI.vmInterface = PluginLoader.LoadPlugins(Path.Combine(Path.GetDirectoryName(GetType(MainTests).Assembly.Location), "Plugins")).Single
+        OnUI(f, Function()
+                    Main._Plugins(New Main.Plugin With {.ID = example.ID, .DisplayName = example.DisplayName}) = example
+                    f.cbProfiles.SelectedIndex = 1
+                    Return True
+                End Function)
+        Assert.Equal(1, f.CurrentProfileIndex)
+        Assert.Equal(BetaGUID, OnUI(f, Function() Main.GetActiveProfileGUID))
+        Dim log As String() = Logged(f)
+        Assert.Contains("Profile: Beta", log)
+        Assert.Contains("Executing: leave alpha (AutoEx)", log)
+        Assert.Contains("Executing: enter beta (Auto (profile switch))", log)
+        Assert.Contains("Profile switched to Beta " & BetaGUID, log)
+        Quit(f)
+        Main._Plugins.Clear()
+        Assert.Contains("<LastProfile>" & BetaGUID & "</LastProfile>", Read("Config.xml"))
+    End Sub
+
+    ''' <summary>AddMacro sets oldProfileIndex to the new index first when it switches for a test.</summary>
+    <Fact>
+    Public Sub SwitchForAMacroTestRunsNoAutoMacrosAndTellsNoPlugin()
+        WriteSavedData("<WasExecuting>true</WasExecuting><LastProfile>" & AlphaGUID & "</LastProfile>",
+                       "<AutoDeactivateMacro>m-a</AutoDeactivateMacro>" & MacroXml("m-a", "leave alpha"),
+                       "<AutoActivateMacro>m-b</AutoActivateMacro>" & MacroXml("m-b", "enter beta"))
+        Dim f As Main = Start()
+        OnUI(f, Function()
+                    f.oldProfileIndex = 1
+                    f.cbProfiles.SelectedIndex = 1
+                    Return True
+                End Function)
+        Assert.Equal(BetaGUID, OnUI(f, Function() Main.GetActiveProfileGUID))
+        Dim log As String() = Logged(f)
+        Assert.Contains("Profile: Beta", log)
+        Assert.DoesNotContain(log, Function(s) s.Contains("leave alpha") OrElse s.Contains("enter beta") OrElse s.StartsWith("Profile switched"))
+        Quit(f)
+    End Sub
+
+    <Fact>
+    Public Sub DamagedProfileFileIsLeftAloneAndNoProfileLoaded()
+        Const damaged As String = "<?xml version=""1.0""?><ArrayOfVoiceMacroProfile><VoiceMacroProfile><GUID>x"
+        File.WriteAllText(Folder & "Profiles.xml", damaged)
+        Dim f As Main = Start()
+        Assert.Null(Main._Profiles)
+        Assert.Empty(Listed(f))
+        Assert.Equal("", OnUI(f, Function() Main.GetActiveProfileGUID))
+        Assert.Contains(Logged(f), Function(s) s.StartsWith("Could not read " & Folder & "Profiles.xml:"))
+        Quit(f)
+        Assert.Equal(damaged, Read("Profiles.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub DamagedProfileFileIsReadFromItsBackup()
+        WriteSavedData("")
+        File.Move(Folder & "Profiles.xml", Folder & "Profiles.xml.bak")
+        File.WriteAllText(Folder & "Profiles.xml", "not xml")
+        Dim f As Main = Start()
+        Assert.Equal({"Alpha", "Beta"}, Listed(f))
+        Assert.Equal(AlphaGUID, OnUI(f, Function() Main.GetActiveProfileGUID))
+        Quit(f)
+    End Sub
+
+End Class
