@@ -205,7 +205,8 @@ Friend Class RemoteListener
                             End If
                     End Select
                     resp.ContentType = "text/plain"
-
+                    ' The status goes out with the headers at the first write and cannot change after it.
+                    If Not flagrcvd Then resp.StatusCode = 404
                     If _response = Nothing Then _response = "Error!"
                     Dim breply() As Byte = Text.Encoding.UTF8.GetBytes(_response)
                     resp.ContentLength64 = breply.Length
@@ -213,8 +214,10 @@ Friend Class RemoteListener
                     resp.ContentType = "text/plain"
                     resp.OutputStream.Write(breply, 0, breply.Length)
 
+                Case Else
+                    resp.StatusCode = 404
             End Select
-            If Not flagrcvd Then resp.StatusCode = 404
+            resp.Close()
         Catch e As Exception
             'write error in log
             resp.StatusCode = 500

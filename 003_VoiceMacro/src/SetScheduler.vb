@@ -190,7 +190,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
                         'Start next week, on sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     End If
@@ -208,7 +208,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
                         'Start next week, on sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     ElseIf (schedule.Weekday And 2) = 2 Then
@@ -226,7 +226,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
                         'Start next week, on sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     ElseIf (schedule.Weekday And 2) = 2 Then
@@ -244,7 +244,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
                         'Start next week, on sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     ElseIf (schedule.Weekday And 2) = 2 Then
@@ -262,7 +262,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
                         'Start next week, on sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     ElseIf (schedule.Weekday And 2) = 2 Then
@@ -280,7 +280,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
                         'Start next week, on sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     ElseIf (schedule.Weekday And 2) = 2 Then
@@ -297,7 +297,7 @@ Public Class SetScheduler
                 Case DayOfWeek.Sunday
                     If ((schedule.Weekday And 64) = 64) And (nextstart > _CurrentTime) Then
                         'Sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     ElseIf (schedule.Weekday And 2) = 2 Then
@@ -312,7 +312,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
                         'Start next week, on sunday
-                        nextstart = GetNextDateForDay(_CurrentTime, DayOfWeek.Sunday, nextstart)
+                        nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     End If
             End Select
         End If
