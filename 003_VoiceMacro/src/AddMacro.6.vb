@@ -372,7 +372,7 @@ Partial Public Class AddMacro
             For j = 0 To rowcollection.Count - 1
                 dgSubComds.Rows(rowcollection(j).Index - 1).Selected = True
             Next
-            If dgSubComds.FirstDisplayedScrollingRowIndex > 0 And dgSubComds.FirstDisplayedCell.RowIndex >= p - 2 Then dgSubComds.FirstDisplayedScrollingRowIndex = dgSubComds.FirstDisplayedScrollingRowIndex - 1
+            If dgSubComds.FirstDisplayedScrollingRowIndex > 0 And dgSubComds.FirstDisplayedScrollingRowIndex >= p - 2 Then dgSubComds.FirstDisplayedScrollingRowIndex = dgSubComds.FirstDisplayedScrollingRowIndex - 1
             UpdateMe()
         End If
         IsEditing = False
@@ -437,7 +437,7 @@ Partial Public Class AddMacro
             For j = 0 To rowcollection.Count - 1
                 dgSubComds.Rows(rowcollection(j).Index + 1).Selected = True
             Next
-            If dgSubComds.FirstDisplayedCell.RowIndex + dgSubComds.DisplayedRowCount(True) <= p + 4 Then dgSubComds.FirstDisplayedScrollingRowIndex = dgSubComds.FirstDisplayedScrollingRowIndex + 1
+            If dgSubComds.FirstDisplayedScrollingRowIndex + dgSubComds.DisplayedRowCount(True) <= p + 4 Then dgSubComds.FirstDisplayedScrollingRowIndex = dgSubComds.FirstDisplayedScrollingRowIndex + 1
             UpdateMe()
         End If
         IsEditing = False

@@ -1585,7 +1585,7 @@ Partial Class AddMacro
         Me.TableLayoutPanel1.Controls.Add(Me.txtController, 1, 3)
         Me.TableLayoutPanel1.Controls.Add(Me.btnController, 2, 3)
         Me.TableLayoutPanel1.Controls.Add(Me.lblDuplicateControllersWarning, 0, 4)
-        Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Top
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(3, 17)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 6
@@ -1716,7 +1716,7 @@ Partial Class AddMacro
         Me.TableLayoutPanel2.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TableLayoutPanel2.AutoSize = True
+        Me.TableLayoutPanel2.AutoSize = False
         Me.TableLayoutPanel2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.TableLayoutPanel2.ColumnCount = 4
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())

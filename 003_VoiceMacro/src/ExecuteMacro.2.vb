@@ -115,6 +115,7 @@ Partial Public Class ExecuteMacro
                         f.Invoke(New SendExecuteEvent(AddressOf f.ReceiveExecuterEvent), Nothing, j, "REPBCK", GUIDP, GUID)
                     End If
                     stopparsing = False
+                    CurrentIndex = j
                     Select Case MacroActions(j).MacroType
                         Case Commands.keymanagement
                             KeyboardAction(MacroActions(j).Keyboard)

@@ -11,27 +11,44 @@ Namespace ControlHelpers
 
         Private Shared ReadOnly ShownProperties As String() = {"Anchor", "AutoSize", "BackColor", "BorderStyle", "ButtonGroup", "Checked", "CustomFormat", "Dock", "Enabled", "FlatAppearance", "FlatStyle", "Font", "ForeColor", "Format", "Increment", "Items", "Location", "Maximum", "Minimum", "Multiline", "Name", "PasswordChar", "Size", "StartPosition", "TabIndex", "TabStop", "Text", "TextAlign", "ToolTip", "Value"}
 
-        ''' <summary>The edited control or window itself; the grid shows it through a Filter.</summary>
+        Private Shared ReadOnly Filtered As New Runtime.CompilerServices.ConditionalWeakTable(Of Object, Object)
+
+        ''' <summary>
+        ''' The edited control or window itself. From then on it is described through a Filter (a
+        ''' provider added to the object), so the grid lists only the shown properties.
+        ''' </summary>
         Public Shadows Property SelectedObject As Object
             Get
-                Dim f As Filter = TryCast(MyBase.SelectedObject, Filter)
-                If f Is Nothing Then Return MyBase.SelectedObject
-                Return f.Target
+                Return MyBase.SelectedObject
             End Get
             Set(value As Object)
-                If value Is Nothing Then MyBase.SelectedObject = Nothing Else MyBase.SelectedObject = New Filter(value)
+                Dim done As Object = Nothing
+                If value IsNot Nothing AndAlso Not Filtered.TryGetValue(value, done) Then
+                    TypeDescriptor.AddProvider(New FilterProvider(TypeDescriptor.GetProvider(value)), value)
+                    Filtered.Add(value, value)
+                End If
+                MyBase.SelectedObject = value
             End Set
         End Property
 
-        ''' <summary>Describes its target with only the properties in ShownProperties.</summary>
+        Private Class FilterProvider
+            Inherits TypeDescriptionProvider
+
+            Public Sub New(parent As TypeDescriptionProvider)
+                MyBase.New(parent)
+            End Sub
+
+            Public Overrides Function GetTypeDescriptor(objectType As Type, instance As Object) As ICustomTypeDescriptor
+                Return New Filter(MyBase.GetTypeDescriptor(objectType, instance))
+            End Function
+        End Class
+
+        ''' <summary>Describes its object with only the properties in ShownProperties.</summary>
         Private Class Filter
             Inherits CustomTypeDescriptor
 
-            Public ReadOnly Target As Object
-
-            Public Sub New(target As Object)
-                MyBase.New(TypeDescriptor.GetProvider(target).GetTypeDescriptor(target))
-                Me.Target = target
+            Public Sub New(parent As ICustomTypeDescriptor)
+                MyBase.New(parent)
             End Sub
 
             Public Overrides Function GetProperties() As PropertyDescriptorCollection

@@ -110,7 +110,7 @@ Partial Class SetScheduler
 					Or System.Windows.Forms.AnchorStyles.Bottom)  _
 					Or System.Windows.Forms.AnchorStyles.Left)  _
 					Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
-		Me.TableLayoutPanel1.AutoSize = true
+		Me.TableLayoutPanel1.AutoSize = false
 		Me.TableLayoutPanel1.ColumnCount = 1
 		Me.TableLayoutPanel1.ColumnStyles.Add(new System.Windows.Forms.ColumnStyle())
 		Me.TableLayoutPanel1.Controls.Add(Me.lwScheduler, 0, 0)
@@ -188,7 +188,7 @@ Partial Class SetScheduler
 		'
 		Me.btnOk.Anchor = System.Windows.Forms.AnchorStyles.Bottom
 		Me.btnOk.AutoSize = true
-		Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.OK
+		Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.None
 		Me.btnOk.Location = New System.Drawing.Point(215, 3)
 		Me.btnOk.Name = "btnOk"
 		Me.btnOk.Size = New System.Drawing.Size(80, 25)
@@ -251,7 +251,7 @@ Partial Class SetScheduler
 		Me.TableLayoutPanel10.ColumnCount = 1
 		Me.TableLayoutPanel10.ColumnStyles.Add(new System.Windows.Forms.ColumnStyle())
 		Me.TableLayoutPanel10.Controls.Add(Me.TableLayoutPanel11, 0, 0)
-		Me.TableLayoutPanel10.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.TableLayoutPanel10.Dock = System.Windows.Forms.DockStyle.Top
 		Me.TableLayoutPanel10.Location = New System.Drawing.Point(3, 17)
 		Me.TableLayoutPanel10.Name = "TableLayoutPanel10"
 		Me.TableLayoutPanel10.RowCount = 1
@@ -345,7 +345,7 @@ Partial Class SetScheduler
 		Me.TableLayoutPanel2.Controls.Add(Me.TableLayoutPanelWeekdays, 0, 2)
 		Me.TableLayoutPanel2.Controls.Add(Me.Label1, 0, 1)
 		Me.TableLayoutPanel2.Controls.Add(Me.TableLayoutPanel5, 0, 3)
-		Me.TableLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.TableLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Top
 		Me.TableLayoutPanel2.Location = New System.Drawing.Point(3, 17)
 		Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
 		Me.TableLayoutPanel2.RowCount = 4
@@ -679,7 +679,7 @@ Partial Class SetScheduler
 		Me.TableLayoutPanel6.Controls.Add(Me.TableLayoutPanel7, 0, 0)
 		Me.TableLayoutPanel6.Controls.Add(Me.TableLayoutPanelFrom, 0, 1)
 		Me.TableLayoutPanel6.Controls.Add(Me.TableLayoutPanelFor, 1, 0)
-		Me.TableLayoutPanel6.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.TableLayoutPanel6.Dock = System.Windows.Forms.DockStyle.Top
 		Me.TableLayoutPanel6.Location = New System.Drawing.Point(3, 17)
 		Me.TableLayoutPanel6.Name = "TableLayoutPanel6"
 		Me.TableLayoutPanel6.RowCount = 2
