@@ -359,6 +359,9 @@ Partial Public Class ExecuteMacro
                                          btns(i).Text = buttons(i)
                                          btns(i).Visible = buttons(i) <> ""
                                      Next
+                                     ' Mono's auto-size leaves out the right-anchored button row, so the
+                                     ' bottom panel is held at the row's height.
+                                     d.Panel1.MinimumSize = New Size(0, d.TableLayoutPanel1.Bottom + d.TableLayoutPanel1.Margin.Bottom)
                                      Select Case a.StartPosition
                                          Case 0 : d.StartPosition = FormStartPosition.CenterScreen
                                          Case 1 : d.StartPosition = FormStartPosition.WindowsDefaultLocation

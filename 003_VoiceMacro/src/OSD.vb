@@ -200,6 +200,9 @@ Public Class OSD
 
     Private Sub ShowInactiveTopmost(ByVal frm As Form)
         NativeMethods.ShowWindow(frm.Handle, 4)
+        ' On Windows the native show has already made the form Visible (WM_SHOWWINDOW). Mono's WinForms
+        ' does not take it as the form's own show, so it is shown here to create and paint the labels.
+        If Not frm.Visible Then frm.Visible = True
         NativeMethods.SetWindowPos(frm.Handle.ToInt32, -1, 0, 0, 0, 0, 3 + 16 + 64)
         Hidden = False
     End Sub

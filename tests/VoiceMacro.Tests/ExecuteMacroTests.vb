@@ -190,6 +190,48 @@ Public Class ExecuteMacroTests
         Assert.Equal("3 edited", MacroHost.Var("t_g"))
     End Sub
 
+    <Fact>
+    Public Sub ShowOSDShowsItsTextAndHideOSDClosesIt()
+        Dim show As Main.MacroAction = Act(Main.MacroType.ShowOSD)
+        show.ShowOSD = New Main.ShowOSDAction With {.OSDName = "vmt", .Width = 300, .Height = 60, .DisplayTime = 10, .DisplayName = "", .StartPosition = Main.ScreenPosition.Mitte,
+            .ManualPosition = New Main.TextPoint With {.X = "0", .Y = "0"},
+            .OSDTextElements = {New Main.OSDTextElement With {.Text = "osd {ProfileName}", .Align = ContentAlignment.MiddleCenter, .ColorG = 255, .Font = New Main.UIFont With {.Name = "DejaVu Sans", .Size = 14}}}}
+        Run({show})
+        Dim shown As OSD = Nothing
+        Assert.True(MacroHost.Eventually(Function()
+                                             shown = Application.OpenForms.OfType(Of OSD).FirstOrDefault(Function(o) o.Visible AndAlso o.Controls(0).Text = "osd Default")
+                                             Return shown IsNot Nothing AndAlso shown.Controls(0).IsHandleCreated
+                                         End Function))
+
+        Dim hide As Main.MacroAction = Act(Main.MacroType.HideOSD)
+        hide.HideOSD = "vmt"
+        Run({hide})
+        Assert.True(MacroHost.Eventually(Function() shown.IsDisposed))
+    End Sub
+
+    <Fact>
+    Public Sub ShowDialogShowsItsButtonsAndReturnsTheClickedOne()
+        Dim dlg As Main.MacroAction = Act(Main.MacroType.ShowDialog)
+        dlg.ShowDialog = New Main.ShowDialogAction With {.Title = "VMT dialog", .Text = "Pick {ProfileName}", .Button1 = "One", .Button2 = "Two", .Button3 = "", .WaitForClose = True}
+        Dim cmd As Main.Commands = MacroHost.Add({dlg, MacroHost.Parse("set d_g={DialogResult}")(0)})
+        Dim th As Thread = MacroHost.OnUI(Function()
+                                              Assert.True(Main.ExecuteMacro(Main.GetActiveProfileGUID, cmd.GUID))
+                                              Return Modules.ExecuteTaskThread(Modules.ExecuteTaskThread.Count - 1)
+                                          End Function)
+        Dim d As Dialog = Nothing
+        Assert.True(SpinWait.SpinUntil(Function()
+                                           d = Application.OpenForms.OfType(Of Dialog).FirstOrDefault
+                                           Return d IsNot Nothing AndAlso d.Visible
+                                       End Function, 5000))
+        ' The button row must lie inside the bottom panel, which must lie inside the dialog.
+        Assert.Equal("Pick Default|False|True", CStr(d.Invoke(Function() d.lblText.Text & "|" & d.btnButton3.Visible & "|" &
+            (d.Panel1.Height >= d.TableLayoutPanel1.Bottom AndAlso d.Panel1.Bottom <= d.ClientSize.Height))))
+        d.Invoke(New MethodInvoker(AddressOf d.btnButton2.PerformClick))
+        MacroHost.WaitFor(th)
+
+        Assert.Equal("2", MacroHost.Var("d_g"))
+    End Sub
+
     ''' <summary>
     ''' Each macro appends to o_g; it is run the given number of times (toggle and rotate states
     ''' advance per run).
