@@ -237,7 +237,7 @@ Partial Class AddDialog
     Me.TableLayoutPanel4.Controls.Add(Me.nudX, 2, 2)
     Me.TableLayoutPanel4.Controls.Add(Me.Label2, 3, 2)
     Me.TableLayoutPanel4.Controls.Add(Me.Label1, 1, 2)
-    Me.TableLayoutPanel4.Dock = System.Windows.Forms.DockStyle.Fill
+    Me.TableLayoutPanel4.Dock = System.Windows.Forms.DockStyle.Top
     Me.TableLayoutPanel4.Location = New System.Drawing.Point(3, 17)
     Me.TableLayoutPanel4.Name = "TableLayoutPanel4"
     Me.TableLayoutPanel4.RowCount = 3
@@ -278,7 +278,7 @@ Partial Class AddDialog
     Me.TableLayoutPanel1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-    Me.TableLayoutPanel1.AutoSize = True
+    Me.TableLayoutPanel1.AutoSize = False
     Me.TableLayoutPanel1.ColumnCount = 1
     Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
     Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel3, 0, 4)

@@ -249,7 +249,7 @@ Partial Class AddSpeechToText
 		Me.TableLayoutPanel3.Controls.Add(Me.Label3, 0, 2)
 		Me.TableLayoutPanel3.Controls.Add(Me.Label5, 0, 4)
 		Me.TableLayoutPanel3.Controls.Add(Me.txtConfirmChat, 0, 3)
-		Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Top
 		Me.TableLayoutPanel3.Location = New System.Drawing.Point(3, 17)
 		Me.TableLayoutPanel3.Name = "TableLayoutPanel3"
 		Me.TableLayoutPanel3.RowCount = 8
@@ -326,7 +326,7 @@ Partial Class AddSpeechToText
 		Me.TableLayoutPanel1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-		Me.TableLayoutPanel1.AutoSize = True
+		Me.TableLayoutPanel1.AutoSize = False
 		Me.TableLayoutPanel1.ColumnCount = 1
 		Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
 		Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel5, 0, 7)

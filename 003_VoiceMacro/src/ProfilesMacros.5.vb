@@ -356,6 +356,8 @@ Partial Public Class ProfilesMacros
                                         exportStream.WriteLine("          <KillProcess>")
                                         exportStream.WriteLine("            <ProcessName>" & encodeEntry(act.KillProcess.ProcessName) & "</ProcessName>")
                                         exportStream.WriteLine("          </KillProcess>")
+                                    Case 18 'Enable/Disable controllers
+                                        exportStream.WriteLine("          <StartStopControllers>" & act.StartStopControllers & "</StartStopControllers>")
                                     Case 19 'Change Recoginition engine
                                         exportStream.WriteLine("          <ChangeEngine>" & encodeEntry(act.ChangeEngine) & "</ChangeEngine>")
                                     Case 20 'Switch to profile
