@@ -251,7 +251,7 @@ Partial Class AddChangeDisplayStyle
         Me.TableLayoutPanel1.ColumnCount = 1
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel1.Controls.Add(Me.Label2, 0, 4)
-        Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel5, 0, 4)
+        Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel5, 0, 5)
         Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel2, 0, 2)
         Me.TableLayoutPanel1.Controls.Add(Me.Label1, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.cbTarget, 0, 1)
@@ -263,7 +263,7 @@ Partial Class AddChangeDisplayStyle
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle())
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.TableLayoutPanel1.Size = New System.Drawing.Size(424, 323)
         Me.TableLayoutPanel1.TabIndex = 15
         '
@@ -324,7 +324,7 @@ Partial Class AddChangeDisplayStyle
         Me.TableLayoutPanel4.Controls.Add(Me.Panel1, 0, 3)
         Me.TableLayoutPanel4.Controls.Add(Me.TableLayoutPanel6, 1, 3)
         Me.TableLayoutPanel4.Controls.Add(Me.cbSetBorder, 0, 4)
-        Me.TableLayoutPanel4.Controls.Add(Me.TableLayoutPanel7, 2, 5)
+        Me.TableLayoutPanel4.Controls.Add(Me.TableLayoutPanel7, 1, 5)
         Me.TableLayoutPanel4.Location = New System.Drawing.Point(208, 3)
         Me.TableLayoutPanel4.Name = "TableLayoutPanel4"
         Me.TableLayoutPanel4.RowCount = 6

@@ -250,7 +250,7 @@ Partial Class AddDialog
     'nudY
     '
     Me.nudY.Anchor = System.Windows.Forms.AnchorStyles.Left
-    Me.nudY.AutoSize = True
+    Me.nudY.AutoSize = False
     Me.nudY.Location = New System.Drawing.Point(186, 47)
     Me.nudY.Margin = New System.Windows.Forms.Padding(0)
     Me.nudY.Maximum = New Decimal(New Integer() {2147483647, 0, 0, 0})
@@ -263,7 +263,7 @@ Partial Class AddDialog
     'nudX
     '
     Me.nudX.Anchor = System.Windows.Forms.AnchorStyles.Left
-    Me.nudX.AutoSize = True
+    Me.nudX.AutoSize = False
     Me.nudX.Location = New System.Drawing.Point(84, 47)
     Me.nudX.Margin = New System.Windows.Forms.Padding(0)
     Me.nudX.Maximum = New Decimal(New Integer() {2147483647, 0, 0, 0})

@@ -99,7 +99,7 @@ Partial Class AddGetKeyState
         'nudTimeout
         '
         Me.nudTimeout.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.nudTimeout.AutoSize = True
+        Me.nudTimeout.AutoSize = False
         Me.nudTimeout.DecimalPlaces = 3
         Me.nudTimeout.Increment = New Decimal(New Integer() {500, 0, 0, 196608})
         Me.nudTimeout.Location = New System.Drawing.Point(67, 0)

@@ -263,7 +263,7 @@ Partial Class AddKeyboard
         'nudClicksDelay
         '
         Me.nudClicksDelay.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.nudClicksDelay.AutoSize = True
+        Me.nudClicksDelay.AutoSize = False
         Me.nudClicksDelay.DecimalPlaces = 3
         Me.nudClicksDelay.Increment = New Decimal(New Integer() {5, 0, 0, 196608})
         Me.nudClicksDelay.Location = New System.Drawing.Point(133, 0)

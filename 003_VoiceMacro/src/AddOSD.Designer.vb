@@ -177,7 +177,7 @@ Partial Class AddOSD
         'nudDisplayTime
         '
         Me.nudDisplayTime.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.nudDisplayTime.AutoSize = True
+        Me.nudDisplayTime.AutoSize = False
         Me.nudDisplayTime.DecimalPlaces = 3
         Me.nudDisplayTime.Increment = New Decimal(New Integer() {5, 0, 0, 196608})
         Me.nudDisplayTime.Location = New System.Drawing.Point(224, 0)
@@ -578,7 +578,7 @@ Partial Class AddOSD
         'nudOSDHeight
         '
         Me.nudOSDHeight.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.nudOSDHeight.AutoSize = True
+        Me.nudOSDHeight.AutoSize = False
         Me.nudOSDHeight.Location = New System.Drawing.Point(200, 0)
         Me.nudOSDHeight.Margin = New System.Windows.Forms.Padding(0)
         Me.nudOSDHeight.Maximum = New Decimal(New Integer() {2147483647, 0, 0, 0})
@@ -591,7 +591,7 @@ Partial Class AddOSD
         'nudOSDWidth
         '
         Me.nudOSDWidth.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.nudOSDWidth.AutoSize = True
+        Me.nudOSDWidth.AutoSize = False
         Me.nudOSDWidth.Location = New System.Drawing.Point(63, 0)
         Me.nudOSDWidth.Margin = New System.Windows.Forms.Padding(0)
         Me.nudOSDWidth.Maximum = New Decimal(New Integer() {2147483647, 0, 0, 0})

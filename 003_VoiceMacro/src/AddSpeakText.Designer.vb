@@ -112,7 +112,7 @@ Partial Class AddSpeakText
         'nudSpeed
         '
         Me.nudSpeed.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.nudSpeed.AutoSize = True
+        Me.nudSpeed.AutoSize = False
         Me.nudSpeed.Location = New System.Drawing.Point(137, 15)
         Me.nudSpeed.Margin = New System.Windows.Forms.Padding(0)
         Me.nudSpeed.Maximum = New Decimal(New Integer() {7, 0, 0, 0})

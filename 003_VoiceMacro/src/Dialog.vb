@@ -38,6 +38,17 @@ Public Class Dialog
         End If
     End Sub
 
+    ' Mono's auto-size leaves out MinimumSize and the right-anchored button row, so the text is held
+    ' at the width MinimumSize gives the window; and it lays the children out before the window has
+    ' its new size, so they are laid out again once it has.
+    Private Sub Dialog_MinimumSizeChanged(sender As Object, e As EventArgs) Handles Me.MinimumSizeChanged
+        lblText.MinimumSize = New Size(MinimumSize.Width - (Width - ClientSize.Width), 0)
+    End Sub
+
+    Private Sub Dialog_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
+        LayoutEngine.Layout(Me, New LayoutEventArgs(Me, "Bounds"))
+    End Sub
+
     Private Sub Dialog_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Icon = My.Resources.VoiceMacro
         MinimumSize = New System.Drawing.Size(Me.TableLayoutPanel1.Width + 25, 0)

@@ -204,7 +204,7 @@ Partial Class HTMLExport
         Me.TableLayoutPanel3.Controls.Add(Me.rbOnlyTriggers, 0, 1)
         Me.TableLayoutPanel3.Controls.Add(Me.rbNoFilter, 0, 0)
         Me.TableLayoutPanel3.Controls.Add(Me.TableLayoutPanel5, 0, 4)
-        Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Top
         Me.TableLayoutPanel3.Location = New System.Drawing.Point(3, 17)
         Me.TableLayoutPanel3.Name = "TableLayoutPanel3"
         Me.TableLayoutPanel3.RowCount = 5

@@ -645,7 +645,7 @@ Partial Class SetScheduler
 		'nudRepeatTimes
 		'
 		Me.nudRepeatTimes.Anchor = System.Windows.Forms.AnchorStyles.Left
-		Me.nudRepeatTimes.AutoSize = true
+		Me.nudRepeatTimes.AutoSize = false
 		Me.nudRepeatTimes.Location = New System.Drawing.Point(67, 3)
 		Me.nudRepeatTimes.Margin = New System.Windows.Forms.Padding(0)
 		Me.nudRepeatTimes.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
