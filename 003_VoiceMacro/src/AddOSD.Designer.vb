@@ -466,7 +466,7 @@ Partial Class AddOSD
         Me.TableLayoutPanel6.Controls.Add(Me.rbBottomLeft, 0, 2)
         Me.TableLayoutPanel6.Controls.Add(Me.rbTopRight, 2, 0)
         Me.TableLayoutPanel6.Controls.Add(Me.rbCenter, 1, 1)
-        Me.TableLayoutPanel6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel6.Dock = System.Windows.Forms.DockStyle.None
         Me.TableLayoutPanel6.Location = New System.Drawing.Point(1, 1)
         Me.TableLayoutPanel6.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel6.Name = "TableLayoutPanel6"
