@@ -420,8 +420,9 @@ Public Class SetScheduler
             ' On the first pass with repeat enabled, LastEvent is seeded with the current time cut
             ' to the repeat unit, and the first repeat follows one interval later. Example:
             ' minutes, every 5, at 14:37:42 gives LastEvent 14:37:00 and next start 14:42:00. This
-            ' is skipped with From-To, whose start is already set.
-            If schedule.RepeatChecked = True AndAlso schedule.FromToChecked = False Then
+            ' is skipped with From-To, whose start is already set, and for an occurrence that
+            ' starts later: its first run is at its start.
+            If schedule.RepeatChecked = True AndAlso schedule.FromToChecked = False AndAlso nextstart < _CurrentTime Then
                 Select Case schedule.RepeatUnit
                     Case 0
                         'Second, set the last event to the current time, rounded to seconds

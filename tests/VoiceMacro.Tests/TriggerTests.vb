@@ -70,6 +70,8 @@ Public Class TriggerTests
             f.AppIsClosing = True
             mainForm.SetValue(Nothing, oldForm)
             f.Dispose()
+            ' RunSchedules asks the (hidden) default instance, which is disposed here.
+            Global.VoiceMacro.My.MyProject.Forms.SetScheduler = Nothing
             Main._Profiles = oldProfiles
             Main._AppConfig = oldConfig
         End Try
@@ -441,9 +443,27 @@ Public Class TriggerTests
                      Assert.Equal(1, Ran(f, "tick", "Scheduler"))
                      Assert.Equal(0, Ran(f, "later", "Scheduler"))
                      Assert.Contains("Next event: later: " & Date.Today.AddDays(2).ToString, Logged(f))
-                     ' RunSchedules asks the (hidden) default instance, which is disposed here.
-                     Global.VoiceMacro.My.MyProject.Forms.SetScheduler = Nothing
                  End Sub)
+    End Sub
+
+    ''' <summary>A one-off at the next second but one, lasting the given seconds.</summary>
+    Private Shared Function Soon(seconds As Integer) As Main.Scheduler
+        Dim start As Date = Date.Today.AddSeconds(Math.Floor(Now.TimeOfDay.TotalSeconds) + 2)
+        Return New Main.Scheduler With {.Active = True, .StartDayChecked = True, .StartDate = start, .StartTimeChecked = True, .StartTime = start,
+                                        .ForTimeChecked = True, .ForValue = seconds, .ForUnit = 0, .RepeatValue = 1, .RepeatUnit = 0}
+    End Function
+
+    <Fact>
+    Public Sub RepeatingScheduleThatStartsLaterIsNextDueAtItsStart()
+        Dim later As Main.Scheduler = Soon(2)
+        later.StartTime = later.StartTime.AddMinutes(1)
+        later.RepeatChecked = True
+        WithMain({Profile("Game", ScheduledMacro("later", later))}, AddressOf IsDueAtItsStart)
+    End Sub
+
+    Private Shared Sub IsDueAtItsStart(f As Main)
+        CallPrivate(f, "RunSchedules")
+        Assert.Equal(Main._Profiles(0).Commands(0).Schedulers(0).StartTime, Main._Profiles(0).Commands(0).Schedulers(0).NextEvent)
     End Sub
 
     <Fact>
