@@ -376,8 +376,7 @@ Partial Public Class Main
                     Dim key As String = _Profiles(p).GUID & "/" & cmds(c).GUID & "/" & s
                     Dim text As String = SetScheduler.SetNextStart(cmds(c).Schedulers(s))
                     Dim due As DateTime = cmds(c).Schedulers(s).NextEvent
-                    If due <> DateTime.MinValue AndAlso due <= Now Then
-                        If ScheduleStarted.ContainsKey(key) Then Continue For
+                    If due <> DateTime.MinValue AndAlso due <= Now AndAlso Not ScheduleStarted.ContainsKey(key) Then
                         ScheduleStarted(key) = due
                         With cmds(c).Schedulers(s)
                             If .RepeatChecked Then
@@ -386,8 +385,12 @@ Partial Public Class Main
                             End If
                         End With
                         StartMacro(p, c, 6)
-                        Continue For
+                        ' Asked again after the run: a repeat's next step follows the LastEvent just set.
+                        text = SetScheduler.SetNextStart(cmds(c).Schedulers(s))
+                        due = cmds(c).Schedulers(s).NextEvent
                     End If
+                    ' Still due: its event lasts and it has run, so there is nothing ahead of it to count.
+                    If due <> DateTime.MinValue AndAlso due <= Now Then Continue For
                     ScheduleStarted.Remove(key)
                     If due <> DateTime.MinValue AndAlso due < nextEvent Then
                         nextEvent = due

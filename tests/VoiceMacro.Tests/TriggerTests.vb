@@ -453,6 +453,31 @@ Public Class TriggerTests
                                         .ForTimeChecked = True, .ForValue = seconds, .ForUnit = 0, .RepeatValue = 1, .RepeatUnit = 0}
     End Function
 
+    ''' <summary>Runs the scheduler's own timer until a second past the end of the first macro's schedule.</summary>
+    Private Shared Sub RunScheduler(f As Main)
+        Dim schedule As Main.Scheduler = Main._Profiles(0).Commands(0).Schedulers(0)
+        f.MainStarting = False
+        f.SchedulerOn = True
+        CallPrivate(f, "StartScheduler")
+        Do While Now < schedule.StartTime.AddSeconds(schedule.ForValue + 1)
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+        CallPrivate(f, "StopScheduler")
+    End Sub
+
+    <Fact>
+    Public Sub RepeatingScheduleRunsAtItsStartAndAtEachStepUntilItsEnd()
+        Dim steps As Main.Scheduler = Soon(2)
+        steps.RepeatChecked = True
+        WithMain({Profile("Game", ScheduledMacro("step", steps))}, AddressOf RunsAtEachStep)
+    End Sub
+
+    Private Shared Sub RunsAtEachStep(f As Main)
+        RunScheduler(f)
+        Assert.Equal(2, Ran(f, "step", "Scheduler"))
+    End Sub
+
     <Fact>
     Public Sub RepeatingScheduleThatStartsLaterIsNextDueAtItsStart()
         Dim later As Main.Scheduler = Soon(2)
