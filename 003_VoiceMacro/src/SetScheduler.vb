@@ -168,14 +168,14 @@ Public Class SetScheduler
         nextstart = New Date(nextstart.Year, nextstart.Month, nextstart.Day, nextend.Hour, nextend.Minute, nextend.Second)
 
         ' Weekday is a bit mask: Monday 1, Tuesday 2, Wednesday 4, Thursday 8, Friday 16, Saturday
-        ' 32, Sunday 64, as written by SaveGUIEntries. Today's bit counts only if today's start is
-        ' still ahead. Otherwise the following days are checked in order through Sunday, then from
+        ' 32, Sunday 64, as written by SaveGUIEntries. Today's bit counts while today's start is not
+        ' past yet. Otherwise the following days are checked in order through Sunday, then from
         ' Monday on. The last choice is today's weekday one week later.
         If schedule.Weekday > 0 Then
             Select Case Now.DayOfWeek
                 Case DayOfWeek.Monday
 
-                    If ((schedule.Weekday And 1) = 1) And (nextstart > _CurrentTime) Then
+                    If ((schedule.Weekday And 1) = 1) And (nextstart >= _CurrentTime) Then
                         'Monday
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     ElseIf (schedule.Weekday And 2) = 2 Then
@@ -195,7 +195,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Monday, nextstart)
                     End If
                 Case DayOfWeek.Tuesday
-                    If ((schedule.Weekday And 2) = 2) And (nextstart > _CurrentTime) Then
+                    If ((schedule.Weekday And 2) = 2) And (nextstart >= _CurrentTime) Then
                         'Tuesday
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Tuesday, nextstart)
                     ElseIf (schedule.Weekday And 4) = 4 Then
@@ -215,7 +215,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Tuesday, nextstart)
                     End If
                 Case DayOfWeek.Wednesday
-                    If ((schedule.Weekday And 4) = 4) And (nextstart > _CurrentTime) Then
+                    If ((schedule.Weekday And 4) = 4) And (nextstart >= _CurrentTime) Then
                         'Wednesday
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Wednesday, nextstart)
                     ElseIf (schedule.Weekday And 8) = 8 Then
@@ -235,7 +235,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Wednesday, nextstart)
                     End If
                 Case DayOfWeek.Thursday
-                    If ((schedule.Weekday And 8) = 8) And (nextstart > _CurrentTime) Then
+                    If ((schedule.Weekday And 8) = 8) And (nextstart >= _CurrentTime) Then
                         'Thursday
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Thursday, nextstart)
                     ElseIf (schedule.Weekday And 16) = 16 Then
@@ -255,7 +255,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Thursday, nextstart)
                     End If
                 Case DayOfWeek.Friday
-                    If ((schedule.Weekday And 16) = 16) And (nextstart > _CurrentTime) Then
+                    If ((schedule.Weekday And 16) = 16) And (nextstart >= _CurrentTime) Then
                         'Friday
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Friday, nextstart)
                     ElseIf (schedule.Weekday And 32) = 32 Then
@@ -275,7 +275,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Friday, nextstart)
                     End If
                 Case DayOfWeek.Saturday
-                    If ((schedule.Weekday And 32) = 32) And (nextstart > _CurrentTime) Then
+                    If ((schedule.Weekday And 32) = 32) And (nextstart >= _CurrentTime) Then
                         'Saturday
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     ElseIf (schedule.Weekday And 64) = 64 Then
@@ -295,7 +295,7 @@ Public Class SetScheduler
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Saturday, nextstart)
                     End If
                 Case DayOfWeek.Sunday
-                    If ((schedule.Weekday And 64) = 64) And (nextstart > _CurrentTime) Then
+                    If ((schedule.Weekday And 64) = 64) And (nextstart >= _CurrentTime) Then
                         'Sunday
                         nextstart = GetNextDateForDay(nextstart, DayOfWeek.Sunday, nextstart)
                     ElseIf (schedule.Weekday And 1) = 1 Then
@@ -575,13 +575,13 @@ exit_:
 
     ''' <summary>
     ''' Reads _CurrentTime, so this is only meaningful while GetNextStartEnd runs. If today is the
-    ''' wanted day and startTime still lies ahead, startTime is returned as it is. Otherwise the
+    ''' wanted day and startTime is not past yet, startTime is returned as it is. Otherwise the
     ''' date moves to the next such weekday and keeps startDate's time of day.
     ''' </summary>
     Function GetNextDateForDay(ByVal startDate As Date, ByVal desiredDay As DayOfWeek, ByVal startTime As DateTime) _
     As Date
 
-        If _CurrentTime.DayOfWeek = desiredDay And startTime > _CurrentTime Then
+        If _CurrentTime.DayOfWeek = desiredDay And startTime >= _CurrentTime Then
             Return (startTime)
         Else
             Return startDate.AddDays(DaysToAdd(startDate.DayOfWeek, desiredDay))

@@ -492,6 +492,18 @@ Public Class TriggerTests
     End Sub
 
     <Fact>
+    Public Sub ScheduleOnEveryWeekdayRunsOnceAtItsTime()
+        Dim daily As Main.Scheduler = Soon(0)
+        daily.Weekday = 127
+        WithMain({Profile("Game", ScheduledMacro("daily", daily))}, AddressOf RunsOnce)
+    End Sub
+
+    Private Shared Sub RunsOnce(f As Main)
+        RunScheduler(f)
+        Assert.Equal(1, Ran(f, "daily", "Scheduler"))
+    End Sub
+
+    <Fact>
     Public Sub NextEventOfAOneOffScheduleIsItsStartUntilItIsOver()
         Using s As New SetScheduler
             Dim tomorrow As New Main.Scheduler With {.Active = True, .StartDayChecked = True, .StartDate = Date.Today.AddDays(1), .StartTimeChecked = True, .StartTime = Date.Today.AddHours(10.5)}
