@@ -541,11 +541,12 @@ Public Class TriggerTests
     Public Sub NextEventOfAWeekdayScheduleIsThatDayAtItsTime()
         Using s As New SetScheduler
             Dim days As DayOfWeek() = {DayOfWeek.Monday, DayOfWeek.Tuesday, DayOfWeek.Wednesday, DayOfWeek.Thursday, DayOfWeek.Friday, DayOfWeek.Saturday, DayOfWeek.Sunday}
-            For bit As Integer = 0 To 6
-                ' At midnight today's start is always past, so the day comes 1 to 7 days ahead.
+            For ahead As Integer = 1 To 7
+                ' At midnight today's start is always past, so today's own weekday comes a week ahead.
+                Dim bit As Integer = Array.IndexOf(days, Date.Today.AddDays(ahead).DayOfWeek)
                 Dim weekday As New Main.Scheduler With {.Active = True, .Weekday = 1 << bit, .StartTimeChecked = True, .StartTime = Date.Today}
                 s.SetNextStart(weekday)
-                Assert.Equal(Date.Today.AddDays(SetScheduler.DaysToAdd(Date.Today.DayOfWeek, days(bit))), weekday.NextEvent)
+                Assert.Equal(Date.Today.AddDays(ahead), weekday.NextEvent)
             Next
         End Using
     End Sub
