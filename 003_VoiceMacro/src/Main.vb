@@ -1167,12 +1167,12 @@ Partial Public Class Main
         Return ""
     End Function
 
-    ''' <summary>A value of Nothing, "" or ChrW(0) (an empty value from a plug-in) stores the empty value.</summary>
+    ''' <summary>A value of Nothing or "" deletes the variable; ChrW(0) (an empty value from a plug-in) stores the empty value.</summary>
     Public Shared Sub SetVariables(ByVal name As String, ByVal value As String, ByVal GUIDP As String)
         If String.IsNullOrEmpty(name) Then Return
-        If String.IsNullOrEmpty(value) OrElse value = ChrW(0) Then value = """"""
+        If value = ChrW(0) Then value = """"""
         SyncLock VarLock
-            VariableStore(name, GUIDP)(name) = value
+            If String.IsNullOrEmpty(value) Then VariableStore(name, GUIDP).Remove(name) Else VariableStore(name, GUIDP)(name) = value
         End SyncLock
         If name.EndsWith("_s", StringComparison.OrdinalIgnoreCase) Then
             Dim f As Main = MainForm

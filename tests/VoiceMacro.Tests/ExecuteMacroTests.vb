@@ -150,7 +150,19 @@ Public Class ExecuteMacroTests
         Assert.True(MacroHost.Eventually(Function() MacroHost.MainWin.LogView.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(0).Value) = "logged 5 p5")))
         Dim saved As String = Path.Combine(MacroHost.DataDir, "SavedVariables.xml")
         Assert.True(MacroHost.Eventually(Function() File.Exists(saved) AndAlso File.ReadAllText(saved).Contains(">k5<")))
+
+        ' A blank value deletes the variable, in every scope.
+        Run(MacroHost.Parse("set r_g=|set pr_p=|set keep_s="))
+        Assert.Equal("||", MacroHost.Var("r_g") & "|" & MacroHost.Var("pr_p") & "|" & MacroHost.Var("keep_s"))
+        savedFile = saved
+        Assert.True(MacroHost.Eventually(AddressOf SavedVariableGone))
     End Sub
+
+    Private Shared savedFile As String
+
+    Private Shared Function SavedVariableGone() As Boolean
+        Return Not File.ReadAllText(savedFile).Contains("keep_s")
+    End Function
 
     <Fact>
     Public Sub ProgramsAndOtherMacrosRun()
@@ -250,7 +262,7 @@ Public Class ExecuteMacroTests
     <InlineData("wait VoiceMacro 2000|set o_g=found|ontimeout|set o_g=timeout|endontimeout|set o_g={o_g}!", 1, "found!")>
     <InlineData("set o_g=a|exit|set o_g=b", 1, "a")>
     Public Sub FlowActionsSteerTheRun(ByVal macro As String, ByVal runs As Integer, ByVal expected As String)
-        Main.SetVariables("o_g", "", "")
+        Main.SetVariables("o_g", """""", "")
         Dim cmd As Main.Commands = MacroHost.Add(MacroHost.Parse(macro))
         For i As Integer = 1 To runs
             MacroHost.Run(cmd)
