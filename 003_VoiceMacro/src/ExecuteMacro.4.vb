@@ -165,6 +165,8 @@ Partial Public Class ExecuteMacro
                             Dim s1 As String = cond.Substring(cond.IndexOf("REPLACE["))
                             Dim e1 As Integer = s1.IndexOf("]")
                             If e1 = -1 Then Exit Select
+                            s1 = s1.Substring(0, e1 + 1)
+                            Dim s21 As String = s1
                             ' ThreadAbort and ThreadInterrupt are swallowed here so a stopped
                             ' macro is not reported as a syntax error. The same applies to the
                             ' other empty catches.
@@ -175,12 +177,11 @@ Partial Public Class ExecuteMacro
                                     f.Invoke(New SendExecuteEvent(AddressOf f.ReceiveExecuterEvent), Nothing, CommandIndex, "Error: REPLACE[] syntax!", GUIDP, GUID)
                                     Exit Select
                                 End If
-                                Dim s21 As String = s1
                                 Dim strng As String = GetVariable(sparams(0))
                                 If strng = Nothing Then strng = sparams(0)
                                 ' Search and replacement texts are used literally; only the first
                                 ' argument may be a variable.
-                                cond = strng.Replace(sparams(1), sparams(2))
+                                cond = cond.Replace(s21, strng.Replace(sparams(1), sparams(2)))
                             Catch th As Threading.ThreadAbortException
                             Catch th As Threading.ThreadInterruptedException
                             Catch n As Exception

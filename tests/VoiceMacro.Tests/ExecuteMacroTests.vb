@@ -291,6 +291,7 @@ Public Class ExecuteMacroTests
     <InlineData("2 * (3 + 4)", "14")>
     <InlineData("10 / 0", "0")>
     <InlineData("SQRT16", "4")>
+    <InlineData("x REPLACE[hello,l,L] y", "x heLLo y")>
     <InlineData("STRLEN[hello] + TOUPPER[abc]", "5 + ABC")>
     <InlineData("{w_g}{w_g} {ProfileName}", "abab Default")>
     <InlineData("{nosuch} {w_g}", "{nosuch} ab")>
