@@ -860,7 +860,7 @@ ForError:
                                     If counter > 0 AndAlso counter = MacroActions(j).WaitForPixel.Radius + 1 Then Exit Do
 
                                 Loop
-                                If MacroActions(j).WaitForPixel.WaitForDisappear = False And condition Or MacroActions(j).WaitForPixel.WaitForDisappear And Not condition Then Exit While
+                                If MacroActions(j).WaitForPixel.WaitForDisappear = False And condition Or MacroActions(j).WaitForPixel.WaitForDisappear And condition Then Exit While
                                 ' The two half waits add up to one Pollrate between scans.
                                 Sleeper(MacroActions(j).WaitForPixel.Pollrate / 2)
                                 Sleeper(MacroActions(j).WaitForPixel.Pollrate / 2)

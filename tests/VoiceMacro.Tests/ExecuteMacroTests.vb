@@ -244,6 +244,42 @@ Public Class ExecuteMacroTests
         Assert.Equal("2", MacroHost.Var("d_g"))
     End Sub
 
+    Private Shared redSquare As Form
+    Private Shared pixelMacro As Main.Commands
+
+    Private Shared Function ShowRedSquare() As Form
+        redSquare = New Form With {.Text = "VMT red", .FormBorderStyle = FormBorderStyle.None, .BackColor = Color.Red, .StartPosition = FormStartPosition.Manual, .Location = New Point(700, 100), .Size = New Size(100, 100)}
+        redSquare.Show()
+        Return redSquare
+    End Function
+
+    Private Shared Function RedSquareShown() As Boolean
+        Return Modules.GetPixelColor(750, 150).ToArgb = Color.Red.ToArgb
+    End Function
+
+    Private Shared Function StartPixelMacro() As Thread
+        Assert.True(Main.ExecuteMacro(Main.GetActiveProfileGUID, pixelMacro.GUID))
+        Return Modules.ExecuteTaskThread(Modules.ExecuteTaskThread.Count - 1)
+    End Function
+
+    <Fact>
+    Public Sub WaitForPixelToDisappearWaitsWhileTheColourIsShown()
+        MacroHost.OnUI(New Func(Of Form)(AddressOf ShowRedSquare))
+        Assert.True(MacroHost.Eventually(AddressOf RedSquareShown))
+        Dim wait As Main.MacroAction = Act(Main.MacroType.WaitForPixel)
+        wait.WaitForPixel = New Main.WaitForPixelAction With {.Position = New Main.TextPoint With {.X = "750", .Y = "150"}, .ColorRed = 255, .Timeout = 5000, .Pollrate = 50, .Tolerance = 10, .WaitForDisappear = True}
+        Dim acts As New List(Of Main.MacroAction)({wait})
+        acts.AddRange(MacroHost.Parse("set px_g=gone|ontimeout|set px_g=timeout|endontimeout"))
+        pixelMacro = MacroHost.Add(acts.ToArray)
+        Dim th As Thread = MacroHost.OnUI(New Func(Of Thread)(AddressOf StartPixelMacro))
+        Thread.Sleep(500)
+        Assert.True(th.IsAlive)
+        MacroHost.OnUI(New Action(AddressOf redSquare.Close))
+        MacroHost.WaitFor(th)
+
+        Assert.Equal("gone", MacroHost.Var("px_g"))
+    End Sub
+
     ''' <summary>
     ''' Each macro appends to o_g; it is run the given number of times (toggle and rotate states
     ''' advance per run).
