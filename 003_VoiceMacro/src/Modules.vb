@@ -424,12 +424,17 @@ Module Modules
     End Function
 
     ''' <summary>
-    ''' Closes only the first visible, titled window whose title matches the wildcard pattern.
+    ''' Closes only the first visible, titled window whose title matches the wildcard pattern,
+    ''' or the foreground window for "[Active window]".
     ''' SC_CLOSE acts like the close button, so the application may prompt or refuse.
     ''' </summary>
     Public Sub CloseWindow(WindowTitle As String)
         Dim iswinf As Boolean = False
         Dim testtitle As String = ""
+        If WindowTitle = "[Active window]" Then
+            NativeMethods.SendMessage(NativeMethods.GetForegroundWindow, WM_SYSCOMMAND, SC_CLOSE, 0)
+            Exit Sub
+        End If
         Dim windowList As List(Of OpenWins) = getAllVisibleWindows(True, False)
         For Each win As OpenWins In windowList
             testtitle = win.Title

@@ -172,7 +172,7 @@ EXPORT HWND GetForegroundWindow(void)
     unsigned int m;
     if (!d) return NULL;
     XGetInputFocus(d, &f, &rev);
-    if (f == None || f == PointerRoot) { /* focus follows the pointer */
+    if (f == None || f == PointerRoot || f == DefaultRootWindow(d)) { /* focus follows the pointer */
         f = 0;
         XQueryPointer(d, DefaultRootWindow(d), &r, &f, &x, &y, &x, &y, &m);
     }

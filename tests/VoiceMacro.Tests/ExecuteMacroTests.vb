@@ -81,6 +81,13 @@ Public Class ExecuteMacroTests
             close.CloseWindow.WindowName = "VMT moved Default"
             Run({close})
             Assert.True(xmessage.WaitForExit(5000))
+
+            ' "[Active window]" closes the foreground window, whatever its title.
+            xmessage = Process.Start("xmessage", "-title ""VMT front"" -geometry 300x200+420+420 front")
+            front.FindWindowAndActivate = "VMT fr*"
+            close.CloseWindow.WindowName = "[Active window]"
+            Run({MacroHost.Parse("wait VMT front 3000")(0), front, close})
+            Assert.True(xmessage.WaitForExit(5000))
         Finally
             If Not xmessage.HasExited Then xmessage.Kill()
         End Try
