@@ -54,8 +54,6 @@ Partial Public Class Main
     ' Per macro ("profileGUID/macroGUID"): the current toggle state and the next rotate index.
     Private ReadOnly ToggleStates As New Dictionary(Of String, Boolean)
     Private ReadOnly RotateStates As New Dictionary(Of String, Integer)
-    ' Target windows set by the ChangeTargetWindow action, per profile GUID, until the next start.
-    Private ReadOnly TargetOverrides As New Dictionary(Of String, String)
     Private ReadOnly OSDs As New Dictionary(Of String, OSD)
     Private ReadOnly Sounds As New Dictionary(Of String, SoundInstance)
 
@@ -799,7 +797,6 @@ Partial Public Class Main
             target = _Profiles(pIndex).TargetWindow
             exe = _Profiles(pIndex).TargetExecutable
         End If
-        If TargetOverrides.ContainsKey(guidp) Then target = TargetOverrides(guidp)
         Dim key As String = guidp & "/" & cmd.GUID
         If activatedBy <> 3 Then
             If cmd.Inactive Then Return False
@@ -955,7 +952,9 @@ Partial Public Class Main
             Case MacroType.StopSound
                 StopSounds(Nothing, Nothing)
             Case MacroType.ChangeTargetWindow
-                TargetOverrides(GUIDP) = MacroAction.ChangeTargetWindow.TargetWindow
+                Dim i As Integer = ProfileIndexOf(GUIDP)
+                If i >= 0 Then _Profiles(i).TargetWindow = MacroAction.ChangeTargetWindow.TargetWindow
+                TimerSaveData.Enabled = True
                 WriteToLog("Target window: " & MacroAction.ChangeTargetWindow.TargetWindow, Color.Black, key, "i", "")
             Case MacroType.AbortProfile
                 StopSounds(GUIDP, Nothing)

@@ -287,6 +287,21 @@ Public Class ExecuteMacroTests
         Assert.Equal("gone", MacroHost.Var("px_g"))
     End Sub
 
+    Private Shared Function TargetSaved() As Boolean
+        Return File.ReadAllText(Path.Combine(MacroHost.DataDir, "Profiles.xml")).Contains("<TargetWindow>VMT target Default</TargetWindow>")
+    End Function
+
+    <Fact>
+    Public Sub ChangeTargetWindowSetsAndSavesTheProfilesTarget()
+        Dim change As Main.MacroAction = Act(Main.MacroType.ChangeTargetWindow)
+        change.ChangeTargetWindow.TargetWindow = "VMT target {ProfileName}"
+        Run({change})
+        Assert.Equal("VMT target Default", Main._Profiles(MacroHost.MainWin.CurrentProfileIndex).TargetWindow)
+        Assert.True(MacroHost.Eventually(AddressOf TargetSaved))
+        change.ChangeTargetWindow.TargetWindow = ""
+        Run({change})
+    End Sub
+
     ''' <summary>
     ''' Each macro appends to o_g; it is run the given number of times (toggle and rotate states
     ''' advance per run).
