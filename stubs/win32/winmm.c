@@ -153,6 +153,27 @@ static void *player(void *arg)
 
 EXPORT uint32_t waveOutGetNumDevs(void) { return 1; }
 
+/* WAVEOUTCAPS (or WAVEOUTCAPS2, with its GUIDs left zero) of the one device, named "Stand-in wave
+ * output": the W layout when the size given is that of one (84 or 132 bytes), else the A one. */
+EXPORT uint32_t waveOutGetDevCaps(uintptr_t id, unsigned char *caps, uint32_t size)
+{
+    static const char name[] = "Stand-in wave output";
+    const uint32_t formats = 0xFFFFF, support = 0xC; /* every WAVE_FORMAT_*; WAVECAPS_VOLUME | LRVOLUME */
+    const uint16_t channels = 2;
+    int wide = size == 84 || size == 132, at = wide ? 72 : 40; /* after wMid, wPid, vDriverVersion, szPname[32] */
+    if (id != 0 && (uint32_t)id != 0xFFFFFFFF) return BADDEVICEID;
+    if (!caps || size < 52) return INVALPARAM;
+    memset(caps, 0, size);
+    if (wide) utf8_to_utf16(name, (WCHAR *)(caps + 8), 32);
+    else strcpy((char *)caps + 8, name);
+    memcpy(caps + at, &formats, 4);
+    memcpy(caps + at + 4, &channels, 2);
+    memcpy(caps + at + 8, &support, 4);
+    return NOERROR;
+}
+ALIAS(waveOutGetDevCapsA, waveOutGetDevCaps);
+ALIAS(waveOutGetDevCapsW, waveOutGetDevCaps);
+
 EXPORT uint32_t waveOutOpen(HANDLE *phwo, uintptr_t id, const WAVEFORMATEX *f, uintptr_t cb, uintptr_t inst, uint32_t flags)
 {
     struct dev *v = NULL;
