@@ -11,20 +11,21 @@ Public Class AddShowUI
 
     ''' <summary>
     ''' Kept in each control's Tag. ResultVariable receives the control's value when the window
-    ''' closes; each Var* names a variable whose value replaces the designed one at run time.
+    ''' closes; each Var*, when not blank, is a text whose placeholders ({name_g}) are resolved at run
+    ''' time and whose result replaces the designed value.
     ''' </summary>
     Public Class ControlTag
         ''' <summary>"WidthOnlyOnTrue": an auto-sized control that can still be made wider.</summary>
         <Browsable(False)> Public Property AutoSizeMode As String = ""
         <Description("Variable that receives the value of the control when the window closes (buttons: True for the clicked one).")>
         Public Property ResultVariable As String = ""
-        <Description("Variable whose value replaces the text.")> Public Property VarText As String = ""
-        <Description("Variable whose value (True/False) replaces Checked.")> Public Property VarChecked As String = ""
-        <Description("Variable whose value False disables the control.")> Public Property VarEnabled As String = ""
-        <Description("Variable whose value replaces the ToolTip.")> Public Property VarToolTip As String = ""
-        <Description("Variable whose value replaces the value (NumericUpDown, DateTimePicker).")> Public Property VarValue As String = ""
-        <Description("Variable whose value replaces the list items, one per line.")> Public Property VarItems As String = ""
-        <Description("Variable whose first character replaces PasswordChar.")> Public Property VarPasswordChar As String = ""
+        <Description("Text, with placeholders such as {name_g}, that replaces the text.")> Public Property VarText As String = ""
+        <Description("Text, with placeholders such as {name_g}, whose result (True/False) replaces Checked.")> Public Property VarChecked As String = ""
+        <Description("Text, with placeholders such as {name_g}, whose result False disables the control.")> Public Property VarEnabled As String = ""
+        <Description("Text, with placeholders such as {name_g}, that replaces the ToolTip.")> Public Property VarToolTip As String = ""
+        <Description("Text, with placeholders such as {name_g}, that replaces the value (NumericUpDown, DateTimePicker).")> Public Property VarValue As String = ""
+        <Description("Text, with placeholders such as {name_g}, that replaces the list items, one per line.")> Public Property VarItems As String = ""
+        <Description("Text, with placeholders such as {name_g}, whose first character replaces PasswordChar.")> Public Property VarPasswordChar As String = ""
     End Class
 
     ''' <summary>
