@@ -644,12 +644,30 @@ static KeyCode unicode_keycode(Display *d, unsigned int ch)
     return spare[i];
 }
 
+/* While input is blocked, this connection holds the keyboard and the pointer (a grab on the root
+ * window), so what is typed or clicked on the display reaches no window; the grab is released
+ * around the program's own SendInput events. */
+static int blocked;
+
+static void block_grab(Display *d, int on)
+{
+    Window root = DefaultRootWindow(d);
+    if (!on) {
+        XUngrabKeyboard(d, CurrentTime);
+        XUngrabPointer(d, CurrentTime);
+        return;
+    }
+    XGrabKeyboard(d, root, False, GrabModeAsync, GrabModeAsync, CurrentTime);
+    XGrabPointer(d, root, False, ButtonPressMask | ButtonReleaseMask, GrabModeAsync, GrabModeAsync, None, None, CurrentTime);
+}
+
 EXPORT uint32_t SendInput(uint32_t n, unsigned char *inputs, int size)
 {
     Display *d = xbegin();
     uint32_t done = 0;
     int off = size >= 40 ? 8 : 4; /* the union follows the type field, pointer-aligned */
     if (!d) return 0;
+    if (blocked) block_grab(d, 0);
     for (uint32_t i = 0; i < n; i++) {
         unsigned char *in = inputs + (size_t)i * size;
         uint32_t type;
@@ -698,18 +716,20 @@ EXPORT uint32_t SendInput(uint32_t n, unsigned char *inputs, int size)
             done++;
         }
     }
-    XSync(d, False);
+    XSync(d, False); /* the server has handled the events before the grab returns */
+    if (blocked) block_grab(d, 1);
     xend();
     return done;
 }
 
-/* Physical input cannot be held back from XTest here: the blocked state is only kept. */
 EXPORT WINBOOL BlockInput(WINBOOL block)
 {
-    static int blocked;
+    Display *d = xbegin();
     WINBOOL r = !(block && blocked);
+    if (!d) return 0;
+    block_grab(d, block != 0);
     blocked = block != 0;
-    return r;
+    return xend() && r;
 }
 
 static int key_down(Display *d, int vk)
