@@ -81,6 +81,13 @@ Public Class ExecuteMacroTests
             close.CloseWindow.WindowName = "VMT moved Default"
             Run({close})
             Assert.True(xmessage.WaitForExit(5000))
+
+            ' "[Active window]" closes the foreground window, whatever its title.
+            xmessage = Process.Start("xmessage", "-title ""VMT front"" -geometry 300x200+420+420 front")
+            front.FindWindowAndActivate = "VMT fr*"
+            close.CloseWindow.WindowName = "[Active window]"
+            Run({MacroHost.Parse("wait VMT front 3000")(0), front, close})
+            Assert.True(xmessage.WaitForExit(5000))
         Finally
             If Not xmessage.HasExited Then xmessage.Kill()
         End Try
@@ -150,7 +157,19 @@ Public Class ExecuteMacroTests
         Assert.True(MacroHost.Eventually(Function() MacroHost.MainWin.LogView.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(0).Value) = "logged 5 p5")))
         Dim saved As String = Path.Combine(MacroHost.DataDir, "SavedVariables.xml")
         Assert.True(MacroHost.Eventually(Function() File.Exists(saved) AndAlso File.ReadAllText(saved).Contains(">k5<")))
+
+        ' A blank value deletes the variable, in every scope.
+        Run(MacroHost.Parse("set r_g=|set pr_p=|set keep_s="))
+        Assert.Equal("||", MacroHost.Var("r_g") & "|" & MacroHost.Var("pr_p") & "|" & MacroHost.Var("keep_s"))
+        savedFile = saved
+        Assert.True(MacroHost.Eventually(AddressOf SavedVariableGone))
     End Sub
+
+    Private Shared savedFile As String
+
+    Private Shared Function SavedVariableGone() As Boolean
+        Return Not File.ReadAllText(savedFile).Contains("keep_s")
+    End Function
 
     <Fact>
     Public Sub ProgramsAndOtherMacrosRun()
@@ -232,6 +251,57 @@ Public Class ExecuteMacroTests
         Assert.Equal("2", MacroHost.Var("d_g"))
     End Sub
 
+    Private Shared redSquare As Form
+    Private Shared pixelMacro As Main.Commands
+
+    Private Shared Function ShowRedSquare() As Form
+        redSquare = New Form With {.Text = "VMT red", .FormBorderStyle = FormBorderStyle.None, .BackColor = Color.Red, .StartPosition = FormStartPosition.Manual, .Location = New Point(700, 100), .Size = New Size(100, 100)}
+        redSquare.Show()
+        Return redSquare
+    End Function
+
+    Private Shared Function RedSquareShown() As Boolean
+        Return Modules.GetPixelColor(750, 150).ToArgb = Color.Red.ToArgb
+    End Function
+
+    Private Shared Function StartPixelMacro() As Thread
+        Assert.True(Main.ExecuteMacro(Main.GetActiveProfileGUID, pixelMacro.GUID))
+        Return Modules.ExecuteTaskThread(Modules.ExecuteTaskThread.Count - 1)
+    End Function
+
+    <Fact>
+    Public Sub WaitForPixelToDisappearWaitsWhileTheColourIsShown()
+        MacroHost.OnUI(New Func(Of Form)(AddressOf ShowRedSquare))
+        Assert.True(MacroHost.Eventually(AddressOf RedSquareShown))
+        Dim wait As Main.MacroAction = Act(Main.MacroType.WaitForPixel)
+        wait.WaitForPixel = New Main.WaitForPixelAction With {.Position = New Main.TextPoint With {.X = "750", .Y = "150"}, .ColorRed = 255, .Timeout = 5000, .Pollrate = 50, .Tolerance = 10, .WaitForDisappear = True}
+        Dim acts As New List(Of Main.MacroAction)({wait})
+        acts.AddRange(MacroHost.Parse("set px_g=gone|ontimeout|set px_g=timeout|endontimeout"))
+        pixelMacro = MacroHost.Add(acts.ToArray)
+        Dim th As Thread = MacroHost.OnUI(New Func(Of Thread)(AddressOf StartPixelMacro))
+        Thread.Sleep(500)
+        Assert.True(th.IsAlive)
+        MacroHost.OnUI(New Action(AddressOf redSquare.Close))
+        MacroHost.WaitFor(th)
+
+        Assert.Equal("gone", MacroHost.Var("px_g"))
+    End Sub
+
+    Private Shared Function TargetSaved() As Boolean
+        Return File.ReadAllText(Path.Combine(MacroHost.DataDir, "Profiles.xml")).Contains("<TargetWindow>VMT target Default</TargetWindow>")
+    End Function
+
+    <Fact>
+    Public Sub ChangeTargetWindowSetsAndSavesTheProfilesTarget()
+        Dim change As Main.MacroAction = Act(Main.MacroType.ChangeTargetWindow)
+        change.ChangeTargetWindow.TargetWindow = "VMT target {ProfileName}"
+        Run({change})
+        Assert.Equal("VMT target Default", Main._Profiles(MacroHost.MainWin.CurrentProfileIndex).TargetWindow)
+        Assert.True(MacroHost.Eventually(AddressOf TargetSaved))
+        change.ChangeTargetWindow.TargetWindow = ""
+        Run({change})
+    End Sub
+
     ''' <summary>
     ''' Each macro appends to o_g; it is run the given number of times (toggle and rotate states
     ''' advance per run).
@@ -250,7 +320,7 @@ Public Class ExecuteMacroTests
     <InlineData("wait VoiceMacro 2000|set o_g=found|ontimeout|set o_g=timeout|endontimeout|set o_g={o_g}!", 1, "found!")>
     <InlineData("set o_g=a|exit|set o_g=b", 1, "a")>
     Public Sub FlowActionsSteerTheRun(ByVal macro As String, ByVal runs As Integer, ByVal expected As String)
-        Main.SetVariables("o_g", "", "")
+        Main.SetVariables("o_g", """""", "")
         Dim cmd As Main.Commands = MacroHost.Add(MacroHost.Parse(macro))
         For i As Integer = 1 To runs
             MacroHost.Run(cmd)
@@ -279,6 +349,7 @@ Public Class ExecuteMacroTests
     <InlineData("2 * (3 + 4)", "14")>
     <InlineData("10 / 0", "0")>
     <InlineData("SQRT16", "4")>
+    <InlineData("x REPLACE[hello,l,L] y", "x heLLo y")>
     <InlineData("STRLEN[hello] + TOUPPER[abc]", "5 + ABC")>
     <InlineData("{w_g}{w_g} {ProfileName}", "abab Default")>
     <InlineData("{nosuch} {w_g}", "{nosuch} ab")>
