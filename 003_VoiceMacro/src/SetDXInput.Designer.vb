@@ -180,7 +180,7 @@ Partial Class SetDXInput
         '
         Me.btnOk.Anchor = System.Windows.Forms.AnchorStyles.Bottom
         Me.btnOk.AutoSize = true
-        Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOk.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOk.Location = New System.Drawing.Point(197, 3)
         Me.btnOk.Name = "btnOk"
         Me.btnOk.Size = New System.Drawing.Size(87, 28)

@@ -35,27 +35,19 @@ Public Class SetDXInput
     ''' handlers clear it again after an abort.
     ''' </summary>
     Private abortpoll As Boolean = False
-    ''' <summary>
-    ''' Set by OK when the assignment is refused, and consumed by the next FormClosing.
-    ''' </summary>
-    Private cancelclose As Boolean = False
 
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
-        ' btnOk has DialogResult OK, so the form closes after this handler anyway; cancelclose
-        ' makes FormClosing cancel that close. The dialog refuses a modifier without a button, and
-        ' a modifier identical to the button (same controller and same button code).
+        ' btnOk has no DialogResult, so only this handler closes the form. The dialog refuses a
+        ' modifier without a button, and a modifier identical to the button (same controller and
+        ' same button code).
         If (Controller.au = 0 And Controller.ControllerModifier > 0) Or (Controller.au > 0 And Controller.au = Controller.ControllerModifier And (Controller.Button > 0 And Controller.Button = Controller.ButtonModifier)) Then
-            cancelclose = True
+            ' Refused: the dialog stays open.
         Else
             Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
     Private Sub SetDXInput_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If cancelclose Then
-            cancelclose = False
-            e.Cancel = True
-        End If
         ' GetButton's loop runs inside an Assign click handler through DoEvents, so closing
         ' mid-poll must raise the flag for it to release the devices and return.
         If btnAssignButton.Text = "Abort" Or btnAssignModifier.Text = "Abort" Then abortpoll = True

@@ -564,4 +564,34 @@ Public Class EditorTests
     End Sub
 #End Region
 
+#Region "Under Mono: refused Ok"
+
+    Private stillOpen As Boolean
+    Private result As DialogResult
+
+    Private Sub ShowControllerWithModifierEqualToButton()
+        Dim d As SetDXInput = Global.VoiceMacro.My.MyProject.Forms.SetDXInput
+        d.Controller = New Main.Controller With {.au = 1, .Button = 6, .ControllerModifier = 1, .ButtonModifier = 6}
+        result = d.ShowDialog()
+    End Sub
+
+    ''' <summary>Ok, then Remove (the modifier) and Ok again.</summary>
+    Private Function OkRemoveOk(f As Form) As DialogResult
+        Dim d As SetDXInput = CType(f, SetDXInput)
+        d.btnOk.PerformClick()
+        stillOpen = d.DialogResult = DialogResult.None
+        d.btnRemove.PerformClick()
+        d.btnOk.PerformClick()
+        Return DialogResult.None
+    End Function
+
+    <Fact>
+    Public Sub ControllerOkRefusesAModifierEqualToTheButtonUntilItIsRemoved()
+        OnOwnThread(AddressOf ShowControllerWithModifierEqualToButton, AddressOf OkRemoveOk)
+
+        Assert.True(stillOpen)
+        Assert.Equal(DialogResult.OK, result)
+    End Sub
+#End Region
+
 End Class
