@@ -76,8 +76,6 @@ Partial Public Class ProfilesMacros
                 Main.CurrentProfileIndex = cbProfiles.SelectedIndex
             End If
         Else
-            ' Marks the form to stay open after this save.
-            DoNotClose = True
             If Main.cbAutoProfile.Checked = False Then
                 Main.CurrentProfileIndex = cbProfiles.SelectedIndex
             End If

@@ -203,14 +203,6 @@ Partial Public Class ProfilesMacros
         End If
     End Sub
 
-    Private Sub ProfilesMacros_Closing(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' DoNotClose cancels only one close attempt and then clears itself.
-        If DoNotClose Then
-            e.Cancel = True
-            DoNotClose = False
-        End If
-    End Sub
-
     Private Sub btnAddMacros_Click(sender As Object, e As EventArgs) Handles btnAddMacros.Click
         If CurrentProfiles.Count = 0 Then Return
 

@@ -83,9 +83,7 @@ Partial Public Class ProfilesMacros
                 Next
             End If
         End If
-        ' The Save button (DialogResult OK) saves in its Click handler; Mono raises this event
-        ' before that handler runs, so its close is not asked about.
-        If _saved = False AndAlso DialogResult <> DialogResult.OK Then
+        If _saved = False Then
             ' During a Windows shutdown the close is held as cancelled while the prompt is open.
             ' The answer then sets Cancel again below.
             If e.CloseReason = CloseReason.WindowsShutDown Then

@@ -196,7 +196,7 @@ Partial Class ProfilesMacros
         '
         Me.btnSave.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnSave.AutoSize = True
-        Me.btnSave.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnSave.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnSave.Location = New System.Drawing.Point(351, 3)
         Me.btnSave.Name = "btnSave"
         Me.btnSave.Size = New System.Drawing.Size(55, 23)

@@ -68,7 +68,6 @@ Partial Public Class ProfilesMacros
     Public DefaultProfile As String
     Public GlobalProfile As String
     Private HasControlPressed As Boolean = False
-    Private DoNotClose As Boolean = False
     Public SortGroupString As String
     Private ispopulatingsearch As Boolean
 
