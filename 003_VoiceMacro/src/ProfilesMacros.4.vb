@@ -89,6 +89,9 @@ Partial Public Class ProfilesMacros
             btnCancel_Click(Me, Nothing)
 
         ElseIf e.KeyCode = Keys.F3 AndAlso cbSearch.Text <> "" Then
+            ' Handled, or Mono passes the key from the search box on to its text part, which
+            ' runs this a second time.
+            e.Handled = True
             If Not e.Shift Then
                 btnNext_Click(Me, Nothing)
             Else

@@ -564,10 +564,11 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok"
+#Region "Under Mono: refused Ok, F3 in the search box"
 
     Private stillOpen As Boolean
     Private result As DialogResult
+    Private moved As Integer
 
     Private Sub ShowControllerWithModifierEqualToButton()
         Dim d As SetDXInput = Global.VoiceMacro.My.MyProject.Forms.SetDXInput
@@ -591,6 +592,23 @@ Public Class EditorTests
 
         Assert.True(stillOpen)
         Assert.Equal(DialogResult.OK, result)
+    End Sub
+
+    ''' <summary>F3 reaches the search box as a key message, as typed.</summary>
+    Private Sub PressF3InTheSearchBox()
+        Dim pm As ProfilesMacros = Editor(Profile("P", Macro("door one"), Macro("door two"), Macro("door three")))
+        pm.cbSearch.Text = "door"
+        SelectRows(pm, "door one")
+        Dim before As Integer = pm.dgMacros.SelectedRows(0).Index
+        CallPrivate(pm.cbSearch, "WndProc", Message.Create(pm.cbSearch.Handle, &H100, New IntPtr(Keys.F3), IntPtr.Zero))
+        moved = pm.dgMacros.SelectedRows(0).Index - before
+    End Sub
+
+    <Fact>
+    Public Sub F3InTheSearchBoxMovesOneMatch()
+        OnOwnThread(AddressOf PressF3InTheSearchBox)
+
+        Assert.Equal(1, moved)
     End Sub
 #End Region
 
