@@ -41,6 +41,9 @@ Public Class AddIfElseIf
             Me.Text = "Edit If condition"
         End If
         txtCondition.Focus()
+        ' Mono's text box shows its own Cut/Copy/Paste menu, not the placeholder menu, while it
+        ' has one.
+        txtCondition.ContextMenu = Nothing
     End Sub
 
     Private Sub ctmPlaceHolders_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ctmPlaceHolders.ItemClicked

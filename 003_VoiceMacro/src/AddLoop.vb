@@ -44,6 +44,9 @@ Public Class AddLoop
         End If
         txtLoops.Focus()
         txtLoops.SelectAll()
+        ' Mono's text box shows its own Cut/Copy/Paste menu, not the placeholder menu, while it
+        ' has one.
+        txtLoops.ContextMenu = Nothing
     End Sub
 
     Private Sub ctmPlaceHolders_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles ctmPlaceHolders.ItemClicked

@@ -52,6 +52,10 @@ Public Class AddMouse
             Me.Text = "Edit Mouse action"
         End If
         EnableControls()
+        ' Mono's text box shows its own Cut/Copy/Paste menu, not the placeholder menu, while it
+        ' has one.
+        txtX.ContextMenu = Nothing
+        txtY.ContextMenu = Nothing
     End Sub
 
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click

@@ -48,6 +48,9 @@ Public Class AddOpenFile
         If OpenFileAction.WindowStyle >= 0 And OpenFileAction.WindowStyle < cbWindowStyle.Items.Count Then cbWindowStyle.SelectedIndex = OpenFileAction.WindowStyle Else cbWindowStyle.SelectedIndex = 0
         cbWaitForExit.Checked = OpenFileAction.WaitForExit
         txtFileName.Focus()
+        ' Mono's text box shows its own Cut/Copy/Paste menu, not the placeholder menu, while it
+        ' has one.
+        txtArguments.ContextMenu = Nothing
     End Sub
 
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click

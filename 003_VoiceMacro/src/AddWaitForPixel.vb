@@ -29,6 +29,10 @@ Public Class AddWaitForPixel
             Me.Text = "Edit Wait for pixel action"
         End If
         ShowValues()
+        ' Mono's text box shows its own Cut/Copy/Paste menu, not the placeholder menu, while it
+        ' has one.
+        txtX.ContextMenu = Nothing
+        txtY.ContextMenu = Nothing
     End Sub
 
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click

@@ -47,6 +47,10 @@ Public Class AddWriteToLog
         txtLabel.Text = WriteToLogAction.Label
         btnColor.BackColor = Color.FromArgb(WriteToLogAction.ColorR, WriteToLogAction.ColorG, WriteToLogAction.ColorB)
         txtText.Focus()
+        ' Mono's text box shows its own Cut/Copy/Paste menu, not the placeholder menu, while it
+        ' has one.
+        txtText.ContextMenu = Nothing
+        txtLabel.ContextMenu = Nothing
     End Sub
 
     Private Sub btnColor_Click(sender As Object, e As EventArgs) Handles btnColor.Click
