@@ -114,8 +114,10 @@ Public Class AddDialog
     ' height.
     My.Forms.TestDialog.MinimumSize = New Size(My.Forms.TestDialog.TableLayoutPanel1.Width + 25, 0)
 
-    ' Shown modeless and owned by this dialog, so both stay usable while editing.
-    My.Forms.TestDialog.Show(Me)
+    ' Shown modeless and owned by this dialog, so both stay usable while editing. Posted, so it
+    ' opens inside this dialog's modal loop: shown before the loop starts, Mono disables it with
+    ' the other windows and it takes no mouse input.
+    BeginInvoke(New Action(Of IWin32Window)(AddressOf My.Forms.TestDialog.Show), Me)
 
     ' Add the standard placeholders
     ctmPlaceHolders.Items.Clear()

@@ -237,8 +237,10 @@ Public Class AddOSD
             TestOSD.Left = Me.Left + (Me.Width / 2) - (TestOSD.Width / 2)
             TestOSD.Top = Me.Top - TestOSD.Height
         End If
-        ' Shown with this dialog as owner, so the preview stays above it.
-        TestOSD.Show(Me)
+        ' Shown with this dialog as owner, so the preview stays above it. Posted, so it opens
+        ' inside this dialog's modal loop: shown before the loop starts, Mono disables it with the
+        ' other windows and it takes no mouse input.
+        BeginInvoke(New Action(Of IWin32Window)(AddressOf TestOSD.Show), Me)
 
         Me.cbScreen.Items.Clear()
 
