@@ -34,6 +34,23 @@ Public Class PixelFromScreen
         oldmousepos = MousePosition
     End Sub
 
+    ''' <summary>
+    ''' The image is shown unscaled at the box's origin, so the pointer's place over it is the image
+    ''' pixel: MouseDown stores it and its colour, the zoom shows the pixels around it.
+    ''' </summary>
+    Private Sub pbScreenShot_MouseMove(sender As Object, e As MouseEventArgs) Handles pbScreenShot.MouseMove
+        If pbScreenShot.Image Is Nothing Then Exit Sub
+        Try
+            Dim c As Color = CType(pbScreenShot.Image, Bitmap).GetPixel(e.X, e.Y)
+            ImageCoords = e.Location
+            lblColor.BackColor = c
+            lblColor.Text = String.Format("R={0:000}  G={1:000}  B={2:000} (#{0:X2}{1:X2}{2:X2})", c.R, c.G, c.B)
+            lblCoords.Text = "x: " & ImageCoords.X & " / y: " & ImageCoords.Y
+            TimerShowZoom.Enabled = True
+        Catch ex As Exception
+        End Try
+    End Sub
+
     Private Sub TakeShot()
         Dim screenshot As Bitmap = New Bitmap(Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height)
         Dim g As Graphics = Graphics.FromImage(screenshot)

@@ -564,11 +564,12 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker"
 
     Private stillOpen As Boolean
     Private result As DialogResult
     Private moved As Integer
+    Private picked As String
 
     Private Sub ShowControllerWithModifierEqualToButton()
         Dim d As SetDXInput = Global.VoiceMacro.My.MyProject.Forms.SetDXInput
@@ -609,6 +610,26 @@ Public Class EditorTests
         OnOwnThread(AddressOf PressF3InTheSearchBox)
 
         Assert.Equal(1, moved)
+    End Sub
+
+    ''' <summary>A pointer move to a red pixel of a captured image, then a left click there.</summary>
+    Private Sub PickARedPixel()
+        Dim p As PixelFromScreen = Global.VoiceMacro.My.MyProject.Forms.PixelFromScreen
+        Dim shot As New Bitmap(20, 20)
+        shot.SetPixel(7, 9, Color.Red)
+        p.pbScreenShot.Image = shot
+        p.GetType.GetField("ActiveScreen", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(p, Screen.PrimaryScreen)
+        CallPrivate(p.pbScreenShot, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 7, 9, 0))
+        CallPrivate(p.pbScreenShot, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 7, 9, 0))
+        Dim w As AddWaitForPixel = Global.VoiceMacro.My.MyProject.Forms.AddWaitForPixel
+        picked = w.nudRed.Value & " " & w.nudGreen.Value & " " & w.nudBlue.Value & " at " & w.txtX.Text & "," & w.txtY.Text
+    End Sub
+
+    <Fact>
+    Public Sub APickedPixelStoresItsColourAndPlace()
+        OnOwnThread(AddressOf PickARedPixel)
+
+        Assert.Equal("255 0 0 at " & (Screen.PrimaryScreen.Bounds.X + 7) & "," & (Screen.PrimaryScreen.Bounds.Y + 9), picked)
     End Sub
 #End Region
 
