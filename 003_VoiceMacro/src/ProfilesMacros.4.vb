@@ -89,6 +89,9 @@ Partial Public Class ProfilesMacros
             btnCancel_Click(Me, Nothing)
 
         ElseIf e.KeyCode = Keys.F3 AndAlso cbSearch.Text <> "" Then
+            ' Handled, or Mono passes the key from the search box on to its text part, which
+            ' runs this a second time.
+            e.Handled = True
             If Not e.Shift Then
                 btnNext_Click(Me, Nothing)
             Else
@@ -200,14 +203,6 @@ Partial Public Class ProfilesMacros
 
                 btnEditMacro_Click(Me, Nothing)
             End If
-        End If
-    End Sub
-
-    Private Sub ProfilesMacros_Closing(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' DoNotClose cancels only one close attempt and then clears itself.
-        If DoNotClose Then
-            e.Cancel = True
-            DoNotClose = False
         End If
     End Sub
 

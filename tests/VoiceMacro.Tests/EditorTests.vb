@@ -564,4 +564,73 @@ Public Class EditorTests
     End Sub
 #End Region
 
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker"
+
+    Private stillOpen As Boolean
+    Private result As DialogResult
+    Private moved As Integer
+    Private picked As String
+
+    Private Sub ShowControllerWithModifierEqualToButton()
+        Dim d As SetDXInput = Global.VoiceMacro.My.MyProject.Forms.SetDXInput
+        d.Controller = New Main.Controller With {.au = 1, .Button = 6, .ControllerModifier = 1, .ButtonModifier = 6}
+        result = d.ShowDialog()
+    End Sub
+
+    ''' <summary>Ok, then Remove (the modifier) and Ok again.</summary>
+    Private Function OkRemoveOk(f As Form) As DialogResult
+        Dim d As SetDXInput = CType(f, SetDXInput)
+        d.btnOk.PerformClick()
+        stillOpen = d.DialogResult = DialogResult.None
+        d.btnRemove.PerformClick()
+        d.btnOk.PerformClick()
+        Return DialogResult.None
+    End Function
+
+    <Fact>
+    Public Sub ControllerOkRefusesAModifierEqualToTheButtonUntilItIsRemoved()
+        OnOwnThread(AddressOf ShowControllerWithModifierEqualToButton, AddressOf OkRemoveOk)
+
+        Assert.True(stillOpen)
+        Assert.Equal(DialogResult.OK, result)
+    End Sub
+
+    ''' <summary>F3 reaches the search box as a key message, as typed.</summary>
+    Private Sub PressF3InTheSearchBox()
+        Dim pm As ProfilesMacros = Editor(Profile("P", Macro("door one"), Macro("door two"), Macro("door three")))
+        pm.cbSearch.Text = "door"
+        SelectRows(pm, "door one")
+        Dim before As Integer = pm.dgMacros.SelectedRows(0).Index
+        CallPrivate(pm.cbSearch, "WndProc", Message.Create(pm.cbSearch.Handle, &H100, New IntPtr(Keys.F3), IntPtr.Zero))
+        moved = pm.dgMacros.SelectedRows(0).Index - before
+    End Sub
+
+    <Fact>
+    Public Sub F3InTheSearchBoxMovesOneMatch()
+        OnOwnThread(AddressOf PressF3InTheSearchBox)
+
+        Assert.Equal(1, moved)
+    End Sub
+
+    ''' <summary>A pointer move to a red pixel of a captured image, then a left click there.</summary>
+    Private Sub PickARedPixel()
+        Dim p As PixelFromScreen = Global.VoiceMacro.My.MyProject.Forms.PixelFromScreen
+        Dim shot As New Bitmap(20, 20)
+        shot.SetPixel(7, 9, Color.Red)
+        p.pbScreenShot.Image = shot
+        p.GetType.GetField("ActiveScreen", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(p, Screen.PrimaryScreen)
+        CallPrivate(p.pbScreenShot, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 7, 9, 0))
+        CallPrivate(p.pbScreenShot, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 7, 9, 0))
+        Dim w As AddWaitForPixel = Global.VoiceMacro.My.MyProject.Forms.AddWaitForPixel
+        picked = w.nudRed.Value & " " & w.nudGreen.Value & " " & w.nudBlue.Value & " at " & w.txtX.Text & "," & w.txtY.Text
+    End Sub
+
+    <Fact>
+    Public Sub APickedPixelStoresItsColourAndPlace()
+        OnOwnThread(AddressOf PickARedPixel)
+
+        Assert.Equal("255 0 0 at " & (Screen.PrimaryScreen.Bounds.X + 7) & "," & (Screen.PrimaryScreen.Bounds.Y + 9), picked)
+    End Sub
+#End Region
+
 End Class
