@@ -136,7 +136,7 @@ Partial Public Class Main
         TimerAutoProfile.Enabled = False
         TimerRecord.Enabled = False
         StopRemoteListener()
-        AbortMacros(Function(th) True)
+        AbortMacros(Nothing, False)
         StopSounds(Nothing, Nothing)
         StopHotkeys()
         ' ChangeController(0) clears WasUsingController; the saved setting keeps the user's choice.
@@ -250,9 +250,11 @@ Partial Public Class Main
         _AppConfig.WasUsingAutoProfile = cbAutoProfile.Checked
         _AppConfig.LastProfile = GetActiveProfileGUID()
         WriteXml(MyStartupPath & ConfigFile, _AppConfig)
-        Dim x As XElement
+        Dim x As New XElement("Variables")
         SyncLock VarLock
-            x = New XElement("Variables", From kv In SavedVars Select New XElement("Variable", New XAttribute("Name", kv.Key), kv.Value))
+            For Each kv As KeyValuePair(Of String, String) In SavedVars
+                x.Add(New XElement("Variable", New XAttribute("Name", kv.Key), kv.Value))
+            Next
         End SyncLock
         Try
             x.Save(MyStartupPath & VariablesFile)
@@ -474,9 +476,17 @@ Partial Public Class Main
     Private Sub OpenProfilesMacros(ByVal pIndex As Integer, ByVal cIndex As Integer)
         AllowProfileSwitch = False
         With ProfilesMacros
-            .CurrentProfiles = If(_Profiles Is Nothing, New VoiceMacroProfile() {}, _Profiles.Select(Function(p) p.Deepclone).ToArray)
+            Dim profiles As New List(Of VoiceMacroProfile)
+            If _Profiles IsNot Nothing Then
+                For Each p As VoiceMacroProfile In _Profiles
+                    profiles.Add(p.Deepclone)
+                Next
+            End If
+            .CurrentProfiles = profiles.ToArray
             ' Profiles_Shown looks the macro up in the grid of the profile shown, so show its profile.
-            .CurrentProfileIndex = Math.Min(If(pIndex >= 0, pIndex, CurrentProfileIndex), .CurrentProfiles.Length - 1)
+            Dim shown As Integer = CurrentProfileIndex
+            If pIndex >= 0 Then shown = pIndex
+            .CurrentProfileIndex = Math.Min(shown, .CurrentProfiles.Length - 1)
             If .CurrentProfileIndex < 0 AndAlso .CurrentProfiles.Length > 0 Then .CurrentProfileIndex = 0
             .DefaultProfile = _AppConfig.DefaultProfile
             .GlobalProfile = _AppConfig.GlobalProfile
@@ -833,7 +843,7 @@ Partial Public Class Main
                                    startFrom, recCommand, prefix, suffix, waitingThread)
         Dim th As New Threading.Thread(AddressOf em.t) With {.IsBackground = True, .Name = key}
         th.SetApartmentState(Threading.ApartmentState.STA)
-        Modules.ExecuteTaskThread.RemoveAll(Function(x) Not x.IsAlive)
+        Modules.ExecuteTaskThread.RemoveAll(AddressOf ThreadEnded)
         Modules.ExecuteTaskThread.Add(th)
         th.Start()
         WriteToLog("Executing: " & name & " (" & ActivatedByText(Math.Max(0, Math.Min(10, activatedBy))) & ")", Color.Black, key, "i", name)
@@ -841,14 +851,27 @@ Partial Public Class Main
     End Function
 
     Private Function IsMacroRunning(ByVal key As String) As Boolean
-        Return Modules.ExecuteTaskThread.Exists(Function(th) th.IsAlive AndAlso th.Name = key)
+        For Each th As Threading.Thread In Modules.ExecuteTaskThread.ToArray
+            If th.IsAlive AndAlso th.Name = key Then Return True
+        Next
+        Return False
     End Function
 
-    ''' <summary>Aborts the living macro threads that match.</summary>
-    Private Sub AbortMacros(ByVal match As Predicate(Of Threading.Thread))
+    ''' <summary>For RemoveAll on the thread lists: True once the thread has ended.</summary>
+    Private Shared Function ThreadEnded(ByVal th As Threading.Thread) As Boolean
+        Return Not th.IsAlive
+    End Function
+
+    ''' <summary>
+    ''' Aborts the living macro threads named key (all of them when key is Nothing), or with
+    ''' asPrefix those whose name starts with key.
+    ''' </summary>
+    Private Sub AbortMacros(ByVal key As String, ByVal asPrefix As Boolean)
         If Modules.ExecuteTaskThread Is Nothing Then Return
         For Each th As Threading.Thread In Modules.ExecuteTaskThread.ToArray
-            If th.IsAlive AndAlso match(th) Then
+            Dim match As Boolean = key Is Nothing OrElse th.Name = key
+            If asPrefix Then match = th.Name IsNot Nothing AndAlso th.Name.StartsWith(key)
+            If th.IsAlive AndAlso match Then
                 Try
                     th.Abort()
                 Catch ex As Exception
@@ -862,17 +885,22 @@ Partial Public Class Main
     ''' form, where an interrupt would end its run, so the interrupt comes a little later.
     ''' </summary>
     Private Sub WakeWaitingThread(ByVal name As String)
-        Dim targets As Threading.Thread() = Modules.ExecuteTaskThread.FindAll(Function(th) th.IsAlive AndAlso th.Name = name).ToArray
-        If targets.Length = 0 Then Return
-        Threading.ThreadPool.QueueUserWorkItem(Sub()
-                                                   Threading.Thread.Sleep(100)
-                                                   For Each th As Threading.Thread In targets
-                                                       Try
-                                                           th.Interrupt()
-                                                       Catch ex As Exception
-                                                       End Try
-                                                   Next
-                                               End Sub)
+        Dim targets As New List(Of Threading.Thread)
+        For Each th As Threading.Thread In Modules.ExecuteTaskThread.ToArray
+            If th.IsAlive AndAlso th.Name = name Then targets.Add(th)
+        Next
+        If targets.Count = 0 Then Return
+        Threading.ThreadPool.QueueUserWorkItem(New Threading.WaitCallback(AddressOf InterruptLater), targets)
+    End Sub
+
+    Private Shared Sub InterruptLater(ByVal targets As Object)
+        Threading.Thread.Sleep(100)
+        For Each th As Threading.Thread In CType(targets, List(Of Threading.Thread))
+            Try
+                th.Interrupt()
+            Catch ex As Exception
+            End Try
+        Next
     End Sub
 
     Private Function MacroName(ByVal GUIDP As String, ByVal GUID As String) As String
@@ -916,7 +944,7 @@ Partial Public Class Main
                 Dim shown As Boolean = Me.Visible AndAlso Me.WindowState <> FormWindowState.Minimized
                 If MacroAction.MinRestToggleVM = 0 OrElse (MacroAction.MinRestToggleVM = 2 AndAlso shown) Then MinimizeToTray() Else RestoreWindow()
             Case MacroType.AbortAll
-                AbortMacros(Function(th) True)
+                AbortMacros(Nothing, False)
                 StopSounds(Nothing, Nothing)
                 WriteToLog("All macros aborted", Color.OrangeRed, key, "i", "All macros aborted")
             Case MacroType.StartStopScheduler
@@ -938,7 +966,7 @@ Partial Public Class Main
                 If i >= 0 Then cbProfiles.SelectedIndex = i Else WriteToLog("Profile to switch to not found", Color.Red, key, "!", "")
             Case MacroType.AbortThis
                 StopSounds(GUIDP, GUID)
-                AbortMacros(Function(th) th.Name = key)
+                AbortMacros(key, False)
             Case MacroType.RunOtherMacro
                 Dim r As RunOtherMacroAction = MacroAction.RunOtherMacro
                 Dim p, c As Integer
@@ -959,7 +987,7 @@ Partial Public Class Main
                 WriteToLog("Target window: " & MacroAction.ChangeTargetWindow.TargetWindow, Color.Black, key, "i", "")
             Case MacroType.AbortProfile
                 StopSounds(GUIDP, Nothing)
-                AbortMacros(Function(th) th.Name IsNot Nothing AndAlso th.Name.StartsWith(GUIDP & "/"))
+                AbortMacros(GUIDP & "/", True)
             Case MacroType.WriteToLog
                 With MacroAction.WriteToLog
                     WriteToLog(.Text, Color.FromArgb(255, .ColorR And 255, .ColorG And 255, .ColorB And 255), key, "i", .Label)
@@ -1003,12 +1031,19 @@ Partial Public Class Main
             If a.Synch Then
                 plugin.ReceiveParams(a.Param1, a.Param2, a.Param3, True)
             Else
-                Dim th As New Threading.Thread(Sub() plugin.ReceiveParams(a.Param1, a.Param2, a.Param3, False)) With {.IsBackground = True}
-                th.Start()
+                Dim th As New Threading.Thread(AddressOf ReceiveParamsAsync) With {.IsBackground = True}
+                th.Start(New Object() {plugin, a})
             End If
             Return
         Next
         WriteToLog("Plugin not found: " & a.PluginName, Color.Red, key, "!", "")
+    End Sub
+
+    ''' <summary>SendToPlugin's thread: state holds the plug-in and the action.</summary>
+    Private Shared Sub ReceiveParamsAsync(ByVal state As Object)
+        Dim args As Object() = CType(state, Object())
+        Dim a As SendToPluginAction = CType(args(1), SendToPluginAction)
+        CType(args(0), vmAPI.vmInterface).ReceiveParams(a.Param1, a.Param2, a.Param3, False)
     End Sub
 
     Public Sub ReceiveExceptionEvent(ByRef ex As Exception)
@@ -1103,11 +1138,13 @@ Partial Public Class Main
 
     Private Sub Sound_PlaybackStopped(sender As Object, e As StoppedEventArgs)
         If AppIsClosing OrElse Me.IsDisposed Then Return
-        BeginInvoke(New MethodInvoker(Sub()
-                                          For Each kv As KeyValuePair(Of String, SoundInstance) In Sounds.ToArray
-                                              If kv.Value.Player Is sender Then StopSound(kv.Key)
-                                          Next
-                                      End Sub))
+        BeginInvoke(New EventHandler(Of StoppedEventArgs)(AddressOf StopStoppedSound), sender, e)
+    End Sub
+
+    Private Sub StopStoppedSound(sender As Object, e As StoppedEventArgs)
+        For Each kv As KeyValuePair(Of String, SoundInstance) In Sounds.ToArray
+            If kv.Value.Player Is sender Then StopSound(kv.Key)
+        Next
     End Sub
 
     Private Sub StopSound(ByVal id As String)
@@ -1205,7 +1242,7 @@ Partial Public Class Main
         Dim f As Main = MainForm
         If f Is Nothing OrElse f.IsDisposed OrElse Not f.IsHandleCreated Then Return
         If f.InvokeRequired Then
-            If Not f.AppIsClosing Then f.BeginInvoke(New MethodInvoker(Sub() AddLogEntry(text, color, tag, sign, statusText)))
+            If Not f.AppIsClosing Then f.BeginInvoke(New APIClass.WriteToLogEvent(AddressOf AddLogEntry), text, color, tag, sign, statusText)
             Return
         End If
         If _AppConfig.DarkMode AndAlso color.ToArgb = Color.Black.ToArgb Then color = dmForeColor
@@ -1225,21 +1262,70 @@ Partial Public Class Main
     ''' <summary>Display name of an action code (inactive codes are +1000).</summary>
     Public Function GetActionFromID(ByVal ID As Integer) As String
         If ID > 1000 Then ID -= 1000
-        Dim name As String = Nothing
-        If ActionNames.TryGetValue(ID, name) Then Return name
-        Return "Unknown"
+        Select Case ID
+            Case 1 : Return "Keyboard"
+            Case 2 : Return "Mouse"
+            Case 3 : Return "Pause"
+            Case 4 : Return "WindowToFront"
+            Case 5 : Return "Listen"
+            Case 6 : Return "Execute"
+            Case 7 : Return "AutoProfile"
+            Case 8 : Return "ShortCuts"
+            Case 9 : Return "VMWindow"
+            Case 10 : Return "Abort (all macros)"
+            Case 11 : Return "CloseWindow"
+            Case 12 : Return "WaitWindow"
+            Case 13 : Return "Scheduler"
+            Case 14 : Return "IgnoreCommands"
+            Case 15 : Return "KillProcess"
+            Case 18 : Return "Controllers"
+            Case 19 : Return "ChangeEngine"
+            Case 20 : Return "SwitchProfile"
+            Case 21 : Return "Abort (this macro)"
+            Case 22 : Return "RunOtherMacro"
+            Case 23 : Return "StopSound"
+            Case 25 : Return "ChgTargetWin"
+            Case 26 : Return "SetWinTitle"
+            Case 27 : Return "Window (resize/move)"
+            Case 28 : Return "Window (style)"
+            Case 30 : Return "BlockInput"
+            Case 31 : Return "Abort (all profile's macros)"
+            Case 40 : Return "SpeechToText"
+            Case 45 : Return "WriteToLog"
+            Case 50 : Return "FileOpen"
+            Case 53 : Return "PlaySound"
+            Case 54 : Return "SpeakText"
+            Case 55 : Return "InsertText"
+            Case 56 : Return "Clipboard"
+            Case 57 : Return "ShowDialog"
+            Case 58 : Return "ShowOSD"
+            Case 59 : Return "HideOSD"
+            Case 60 : Return "Loop"
+            Case 61 : Return "Comment"
+            Case 62 : Return "Toggle"
+            Case 63 : Return "Rotate"
+            Case 64 : Return "Reset"
+            Case 65 : Return "RotateEnd"
+            Case 66 : Return "OnTimeOut"
+            Case 67 : Return "EndOnTimeOut"
+            Case 68 : Return "SetState"
+            Case 70 : Return "WaitForPixel"
+            Case 80 : Return "GetKeyState"
+            Case 81 : Return "SendVirtualKeys"
+            Case 90 : Return "ShowUI"
+            Case 100 : Return "Label"
+            Case 101 : Return "Goto"
+            Case 102 : Return "ExitMacro"
+            Case 103 : Return "ExitLoop"
+            Case 104 : Return "Continue"
+            Case 120 : Return "Condition (If / ElseIf)"
+            Case 121 : Return "Condition (Else)"
+            Case 122 : Return "Condition (EndIf)"
+            Case 150 : Return "SendToPlugin"
+            Case 200 : Return "SetVariable"
+            Case Else : Return "Unknown"
+        End Select
     End Function
-
-    Private Shared ReadOnly ActionNames As Dictionary(Of Integer, String) =
-        ("1=Keyboard|2=Mouse|3=Pause|4=WindowToFront|5=Listen|6=Execute|7=AutoProfile|8=ShortCuts|9=VMWindow|" &
-         "10=Abort (all macros)|11=CloseWindow|12=WaitWindow|13=Scheduler|14=IgnoreCommands|15=KillProcess|18=Controllers|" &
-         "19=ChangeEngine|20=SwitchProfile|21=Abort (this macro)|22=RunOtherMacro|23=StopSound|25=ChgTargetWin|26=SetWinTitle|" &
-         "27=Window (resize/move)|28=Window (style)|30=BlockInput|31=Abort (all profile's macros)|40=SpeechToText|45=WriteToLog|" &
-         "50=FileOpen|53=PlaySound|54=SpeakText|55=InsertText|56=Clipboard|57=ShowDialog|58=ShowOSD|59=HideOSD|60=Loop|" &
-         "61=Comment|62=Toggle|63=Rotate|64=Reset|65=RotateEnd|66=OnTimeOut|67=EndOnTimeOut|68=SetState|70=WaitForPixel|" &
-         "80=GetKeyState|81=SendVirtualKeys|90=ShowUI|100=Label|101=Goto|102=ExitMacro|103=ExitLoop|104=Continue|" &
-         "120=Condition (If / ElseIf)|121=Condition (Else)|122=Condition (EndIf)|150=SendToPlugin|200=SetVariable").
-        Split("|"c).ToDictionary(Function(s) CInt(s.Split("="c)(0)), Function(s) s.Split("="c)(1))
 
     ''' <summary>Display names of the key codes 0 to 255; "" where a code has no key.</summary>
     Private Shared Function BuildKeyNames() As String()
