@@ -163,7 +163,12 @@ Partial Public Class Main
 
     ''' <summary>The non-empty entries of a ";" list, each with single spaces.</summary>
     Private Shared Function SplitList(ByVal list As String) As List(Of String)
-        Return (From s In (list & "").Split(";"c) Select w = Words(s) Where w <> "").ToList
+        Dim l As New List(Of String)
+        For Each s As String In (list & "").Split(";"c)
+            Dim w As String = Words(s)
+            If w <> "" Then l.Add(w)
+        Next
+        Return l
     End Function
 
     Private Shared Function Words(ByVal text As String) As String
@@ -241,7 +246,13 @@ Partial Public Class Main
 
     Private Shared Function InList(ByVal list As String, ParamArray values As String()) As Boolean
         Dim items As List(Of String) = SplitList(list)
-        Return values.Any(Function(v) items.Contains(Words(v), StringComparer.OrdinalIgnoreCase))
+        For Each v As String In values
+            Dim w As String = Words(v)
+            For Each item As String In items
+                If String.Equals(item, w, StringComparison.OrdinalIgnoreCase) Then Return True
+            Next
+        Next
+        Return False
     End Function
 #End Region
 
@@ -269,15 +280,36 @@ Partial Public Class Main
         If l.Count = 0 Then Return
         ' HookHandler stops at the first match unless HasMoreOfThis is set: entries of one key or
         ' button are put together and all but the last flagged, so each of them is tried.
-        Dim trigger As Func(Of HotkeyCollection, String) = Function(h) String.Join(",", h.ShortCut.Key, h.ShortCut.lButton, h.ShortCut.rButton, h.ShortCut.mButton, h.ShortCut.xButton1, h.ShortCut.xButton2, h.ShortCut.ScrollUp, h.ShortCut.ScrollDown, h.ShortCut.ScrollLeft, h.ShortCut.ScrollRight)
-        Dim hotkeys As HotkeyCollection() = l.GroupBy(trigger).SelectMany(Function(g) g).ToArray
+        Dim hotkeys As HotkeyCollection() = GroupedByTrigger(l, AddressOf ShortCutTrigger)
         For i As Integer = 0 To hotkeys.Length - 2
-            hotkeys(i).HasMoreOfThis = trigger(hotkeys(i)) = trigger(hotkeys(i + 1))
+            hotkeys(i).HasMoreOfThis = ShortCutTrigger(hotkeys(i)) = ShortCutTrigger(hotkeys(i + 1))
         Next
         Dim handler As New HookHandler(hotkeys, Me)
         HookThread = New Thread(AddressOf handler.StartHandlers) With {.IsBackground = True, .Name = "Shortcuts"}
         HookThread.Start()
     End Sub
+
+    Private Shared Function ShortCutTrigger(ByVal h As HotkeyCollection) As String
+        With h.ShortCut
+            Return String.Join(",", .Key, .lButton, .rButton, .mButton, .xButton1, .xButton2, .ScrollUp, .ScrollDown, .ScrollLeft, .ScrollRight)
+        End With
+    End Function
+
+    ''' <summary>The entries, those of one trigger put together, in the order each trigger first comes.</summary>
+    Private Shared Function GroupedByTrigger(Of T)(ByVal l As List(Of T), ByVal trigger As Func(Of T, String)) As T()
+        Dim grouped As New List(Of T)
+        For Each entry As T In l
+            Dim at As Integer = grouped.Count
+            For i As Integer = grouped.Count - 1 To 0 Step -1
+                If trigger(grouped(i)) = trigger(entry) Then
+                    at = i + 1
+                    Exit For
+                End If
+            Next
+            grouped.Insert(at, entry)
+        Next
+        Return grouped.ToArray
+    End Function
 
     ''' <summary>The interrupt ends HookHandler's loop, which then removes its hook handlers.</summary>
     Private Sub StopHotkeys()
@@ -318,15 +350,18 @@ Partial Public Class Main
             Next
         Next
         If l.Count = 0 Then Return
-        Dim trigger As Func(Of ControllerCollection, String) = Function(x) x.Controller.ControllerIndex & "," & x.Controller.Button
-        Dim controllers As ControllerCollection() = l.GroupBy(trigger).SelectMany(Function(g) g).ToArray
+        Dim controllers As ControllerCollection() = GroupedByTrigger(l, AddressOf ControllerTrigger)
         For i As Integer = 0 To controllers.Length - 2
-            controllers(i).HasMoreOfThis = trigger(controllers(i)) = trigger(controllers(i + 1))
+            controllers(i).HasMoreOfThis = ControllerTrigger(controllers(i)) = ControllerTrigger(controllers(i + 1))
         Next
         Dim handler As New DirectInputHandler(controllers, Me)
         ControllerThread = New Thread(AddressOf handler.StartHandlers) With {.IsBackground = True, .Name = "Controllers"}
         ControllerThread.Start()
     End Sub
+
+    Private Shared Function ControllerTrigger(ByVal x As ControllerCollection) As String
+        Return x.Controller.ControllerIndex & "," & x.Controller.Button
+    End Function
 
     ''' <summary>A shortcut (type 0) or controller (type 1) event from HookHandler or DirectInputHandler.</summary>
     Public Sub ProcessHotKeyEvent(ByVal pIndex As Integer, ByVal cIndex As Integer, ByVal Direction As Integer, ByVal type As Integer)
@@ -424,7 +459,7 @@ Partial Public Class Main
         Dim host As String = If(String.IsNullOrEmpty(_AppConfig.RemoteHost), "127.0.0.1", _AppConfig.RemoteHost)
         Remote = New RemoteListener(Me, host, If(_AppConfig.RemotePort > 0, _AppConfig.RemotePort, DefaultRemotePort))
         Dim th As New Thread(AddressOf Remote.StartWebServer) With {.IsBackground = True, .Name = "RemoteListener"}
-        Modules.ListenerTaskThread.RemoveAll(Function(t) Not t.IsAlive)
+        Modules.ListenerTaskThread.RemoveAll(AddressOf ThreadEnded)
         Modules.ListenerTaskThread.Add(th)
         th.Start()
     End Sub
@@ -439,7 +474,7 @@ Partial Public Class Main
     Public Sub NewArgs(ByVal e As ApplicationServices.StartupNextInstanceEventArgs)
         Dim args As String() = e.CommandLine.ToArray
         If InvokeRequired Then
-            Invoke(New Action(Sub() ProcessArguments(args, 5, "")))
+            Invoke(New Action(Of String(), Integer, String)(AddressOf ProcessArguments), args, 5, "")
         Else
             ProcessArguments(args, 5, "")
         End If
