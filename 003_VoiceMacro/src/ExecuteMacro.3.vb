@@ -74,10 +74,7 @@ Partial Public Class ExecuteMacro
                 ' LoopIndex counts the runs left after the current one, down to 0.
                 If IsNumeric(value) AndAlso Loops IsNot Nothing Then Loops(Loops.Count - 1).count = CLng(value) + 1
             Case "Clipboard"
-                Dim clip As String = If(value = """""", "", value)
-                f.Invoke(New Action(Sub()
-                                        If clip = "" Then Clipboard.Clear() Else Clipboard.SetText(clip)
-                                    End Sub))
+                f.Invoke(New Action(Of String)(AddressOf SetClipboard), value)
             Case "IgnoreExceptions", "DisabledGroups"
                 f.Invoke(New SetVariableG(AddressOf f.SetVariables), name, value, GUIDP)
             Case Else
@@ -86,7 +83,14 @@ Partial Public Class ExecuteMacro
                     Exit Sub
                 End If
                 Dim i As Integer = -1
-                If Variables_l IsNot Nothing Then i = Array.FindIndex(Variables_l, Function(v) v.Name = name)
+                If Variables_l IsNot Nothing Then
+                    For k As Integer = 0 To Variables_l.Length - 1
+                        If Variables_l(k).Name = name Then
+                            i = k
+                            Exit For
+                        End If
+                    Next
+                End If
                 If value = "" Then
                     If i > -1 Then Variables_l = RemoveAt(Variables_l, i)
                 ElseIf i > -1 Then
@@ -97,6 +101,11 @@ Partial Public Class ExecuteMacro
                     Variables_l(Variables_l.Length - 1).Value = value
                 End If
         End Select
+    End Sub
+
+    ''' <summary>On the main window's thread: "" or an empty value ("""""") clears the clipboard.</summary>
+    Private Shared Sub SetClipboard(ByVal text As String)
+        If text = "" Or text = """""" Then Clipboard.Clear() Else Clipboard.SetText(text)
     End Sub
 
     ''' <summary>
@@ -128,11 +137,13 @@ Partial Public Class ExecuteMacro
     ''' </summary>
     Private Function VariablePlaceHolder(ByVal text As String) As String
         If text Is Nothing OrElse text = "" Then Return text
-        Return System.Text.RegularExpressions.Regex.Replace(text, "(?<![&\w])[A-Za-z_]\w*",
-                                                     Function(m As System.Text.RegularExpressions.Match)
-                                                         Dim v As String = ResolvePlaceHolder(m.Value)
-                                                         Return If(v Is Nothing, m.Value, v)
-                                                     End Function)
+        Return System.Text.RegularExpressions.Regex.Replace(text, "(?<![&\w])[A-Za-z_]\w*", New System.Text.RegularExpressions.MatchEvaluator(AddressOf VariableValue))
+    End Function
+
+    Private Function VariableValue(ByVal m As System.Text.RegularExpressions.Match) As String
+        Dim v As String = ResolvePlaceHolder(m.Value)
+        If v Is Nothing Then Return m.Value
+        Return v
     End Function
 
     ''' <summary>Nothing when name is neither a built-in nor a set variable.</summary>
@@ -174,7 +185,7 @@ Partial Public Class ExecuteMacro
             Case "LoopIndex"
                 If Loops Is Nothing Then Return "0"
                 Return CStr(Math.Max(Loops(Loops.Count - 1).count - 1, -1))
-            Case "Clipboard" : Return "" & f.Invoke(New Func(Of String)(Function() Clipboard.GetText()))
+            Case "Clipboard" : Return "" & f.Invoke(New Func(Of String)(AddressOf Clipboard.GetText))
             Case "MicLevel", "VMWindowState", "LastRecognized", "IgnoreExceptions", "DisabledGroups"
                 Return "" & f.Invoke(New GetVariableG(AddressOf f.GetVariable), name, GUIDP)
             Case "UserIdleTime" : Return CStr(GetLastInputTime())
@@ -208,18 +219,7 @@ Partial Public Class ExecuteMacro
             Case "MouseY" : Return CStr(Cursor.Position.Y)
             Case "DialogGetFile", "DialogSaveFile", "DialogGetFolder"
                 ' Shown on the main window's thread; Cancel gives "".
-                Return "" & f.Invoke(New Func(Of String)(Function()
-                                                               If name = "DialogGetFolder" Then
-                                                                   Using d As New FolderBrowserDialog
-                                                                       If d.ShowDialog(f) = System.Windows.Forms.DialogResult.OK Then Return d.SelectedPath
-                                                                   End Using
-                                                                   Return ""
-                                                               End If
-                                                               Using d As FileDialog = If(name = "DialogGetFile", CType(New OpenFileDialog, FileDialog), New SaveFileDialog)
-                                                                   If d.ShowDialog(f) = System.Windows.Forms.DialogResult.OK Then Return d.FileName
-                                                               End Using
-                                                               Return ""
-                                                           End Function))
+                Return "" & f.Invoke(New Func(Of String, String)(AddressOf AskPath), name)
             Case "&TAB" : Return vbTab
             Case "&CR" : Return vbCr
             Case "&LF" : Return vbLf
@@ -272,6 +272,22 @@ Partial Public Class ExecuteMacro
             Return ""
         End Try
         Return Nothing
+    End Function
+
+    ''' <summary>{DialogGetFile}, {DialogSaveFile} or {DialogGetFolder}: the path chosen, "" on Cancel.</summary>
+    Private Function AskPath(ByVal name As String) As String
+        If name = "DialogGetFolder" Then
+            Using d As New FolderBrowserDialog
+                If d.ShowDialog(f) = System.Windows.Forms.DialogResult.OK Then Return d.SelectedPath
+            End Using
+            Return ""
+        End If
+        Dim fd As FileDialog
+        If name = "DialogGetFile" Then fd = New OpenFileDialog Else fd = New SaveFileDialog
+        Using fd
+            If fd.ShowDialog(f) = System.Windows.Forms.DialogResult.OK Then Return fd.FileName
+        End Using
+        Return ""
     End Function
 #End Region
 

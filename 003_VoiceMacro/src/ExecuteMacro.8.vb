@@ -346,47 +346,56 @@ Partial Public Class ExecuteMacro
     ''' ends.
     ''' </summary>
     Private Sub ShowDialog(ByVal a As Main.ShowDialogAction)
-        Dim title As String = TextPlaceHolder(a.Title)
-        Dim message As String = TextPlaceHolder(a.Text)
-        Dim buttons() As String = {TextPlaceHolder(a.Button1), TextPlaceHolder(a.Button2), TextPlaceHolder(a.Button3)}
-        Dim macroThread As Thread = Thread.CurrentThread
-        Dim th As New Thread(Sub()
-                                 Using d As New Dialog
-                                     d.Text = title
-                                     d.lblText.Text = message
-                                     Dim btns() As Button = {d.btnButton1, d.btnButton2, d.btnButton3}
-                                     For i As Integer = 0 To 2
-                                         btns(i).Text = buttons(i)
-                                         btns(i).Visible = buttons(i) <> ""
-                                     Next
-                                     ' Mono's auto-size leaves out the right-anchored button row, so the
-                                     ' bottom panel is held at the row's height.
-                                     d.Panel1.MinimumSize = New Size(0, d.TableLayoutPanel1.Bottom + d.TableLayoutPanel1.Margin.Bottom)
-                                     Select Case a.StartPosition
-                                         Case 0 : d.StartPosition = FormStartPosition.CenterScreen
-                                         Case 1 : d.StartPosition = FormStartPosition.WindowsDefaultLocation
-                                         Case Else
-                                             d.StartPosition = FormStartPosition.Manual
-                                             d.Location = a.ManualPosition
-                                     End Select
-                                     If a.UseTimeOut Then d.timeout = a.Timeout
-                                     Using watch As New System.Windows.Forms.Timer With {.Interval = 200}
-                                         AddHandler watch.Tick, Sub() If Not macroThread.IsAlive Then d.Close()
-                                         watch.Start()
-                                         Select Case d.ShowDialog()
-                                             Case System.Windows.Forms.DialogResult.OK : DialogResult = "1"
-                                             Case System.Windows.Forms.DialogResult.Cancel : DialogResult = "2"
-                                             Case System.Windows.Forms.DialogResult.Abort : DialogResult = "3"
-                                             Case System.Windows.Forms.DialogResult.No : DialogResult = "7"
-                                             Case Else : DialogResult = "0"
-                                         End Select
-                                     End Using
-                                 End Using
-                             End Sub)
+        Dim texts() As String = {TextPlaceHolder(a.Title), TextPlaceHolder(a.Text), TextPlaceHolder(a.Button1), TextPlaceHolder(a.Button2), TextPlaceHolder(a.Button3)}
+        Dim th As New Thread(AddressOf DialogThread)
         th.SetApartmentState(ApartmentState.STA)
         th.IsBackground = True
-        th.Start()
+        th.Start(New Object() {a, texts, Thread.CurrentThread})
         If a.WaitForClose Then th.Join()
+    End Sub
+
+    ''' <summary>ShowDialog's thread: state holds the action, its title, text and button texts, and the macro's thread.</summary>
+    Private Sub DialogThread(ByVal state As Object)
+        Dim args() As Object = CType(state, Object())
+        Dim a As Main.ShowDialogAction = CType(args(0), Main.ShowDialogAction)
+        Dim texts() As String = CType(args(1), String())
+        Using d As New Dialog
+            d.Text = texts(0)
+            d.lblText.Text = texts(1)
+            Dim btns() As Button = {d.btnButton1, d.btnButton2, d.btnButton3}
+            For i As Integer = 0 To 2
+                btns(i).Text = texts(i + 2)
+                btns(i).Visible = texts(i + 2) <> ""
+            Next
+            ' Mono's auto-size leaves out the right-anchored button row, so the
+            ' bottom panel is held at the row's height.
+            d.Panel1.MinimumSize = New Size(0, d.TableLayoutPanel1.Bottom + d.TableLayoutPanel1.Margin.Bottom)
+            Select Case a.StartPosition
+                Case 0 : d.StartPosition = FormStartPosition.CenterScreen
+                Case 1 : d.StartPosition = FormStartPosition.WindowsDefaultLocation
+                Case Else
+                    d.StartPosition = FormStartPosition.Manual
+                    d.Location = a.ManualPosition
+            End Select
+            If a.UseTimeOut Then d.timeout = a.Timeout
+            Using watch As New System.Windows.Forms.Timer With {.Interval = 200, .Tag = New Object() {d, args(2)}}
+                AddHandler watch.Tick, AddressOf DialogWatch_Tick
+                watch.Start()
+                Select Case d.ShowDialog()
+                    Case System.Windows.Forms.DialogResult.OK : DialogResult = "1"
+                    Case System.Windows.Forms.DialogResult.Cancel : DialogResult = "2"
+                    Case System.Windows.Forms.DialogResult.Abort : DialogResult = "3"
+                    Case System.Windows.Forms.DialogResult.No : DialogResult = "7"
+                    Case Else : DialogResult = "0"
+                End Select
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>Closes the dialog (the timer's Tag(0)) once the macro's thread (Tag(1)) has ended.</summary>
+    Private Shared Sub DialogWatch_Tick(sender As Object, e As EventArgs)
+        Dim watched() As Object = CType(CType(sender, System.Windows.Forms.Timer).Tag, Object())
+        If Not CType(watched(1), Thread).IsAlive Then CType(watched(0), Dialog).Close()
     End Sub
 #End Region
 
@@ -400,22 +409,17 @@ Partial Public Class ExecuteMacro
     Private Function SpeechToText(ByVal a As Main.SpeechToTextAction) As Integer
         ' spoken text -> (written text, AutoAction 0 none / 1 Confirm / 2 Confirm & Exit)
         Dim phrases As New Dictionary(Of String, Tuple(Of String, Integer))(StringComparer.OrdinalIgnoreCase)
-        Dim addPhrase = Sub(p As String, auto As Integer)
-                            If p Is Nothing Then Exit Sub
-                            Dim spoken As String = String.Join(" ", System.Text.RegularExpressions.Regex.Replace(p, """[^""]*""", " ").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries))
-                            If spoken <> "" AndAlso Not phrases.ContainsKey(spoken) Then phrases.Add(spoken, Tuple.Create(p.Replace("""", "").Trim, auto))
-                        End Sub
         Dim engine As SR.SpeechRecognitionEngine = Nothing
         Dim context As SynchronizationContext = SynchronizationContext.Current
         Try
             If a.ttsPhrases IsNot Nothing Then
                 For Each p In a.ttsPhrases
-                    addPhrase(p.Phrase, p.AutoAction)
+                    AddPhrase(phrases, p.Phrase, p.AutoAction)
                 Next
             End If
             If a.SpeechToTextFile <> "" Then
                 For Each line As String In IO.File.ReadAllLines(ResolveFilePath(TextPlaceHolder(a.SpeechToTextFile)))
-                    addPhrase(line, 0)
+                    AddPhrase(phrases, line, 0)
                 Next
             End If
             Dim words As New List(Of String)(phrases.Keys)
@@ -430,9 +434,9 @@ Partial Public Class ExecuteMacro
             engine.SetInputToDefaultAudioDevice()
             engine.LoadGrammar(New SR.Grammar(New SR.GrammarBuilder(New SR.Choices(words.ToArray))))
             If a.WriteAll Then engine.LoadGrammar(New SR.DictationGrammar)
-            Dim heard As New Concurrent.ConcurrentQueue(Of String)
-            AddHandler engine.SpeechRecognized, Sub(s, e) heard.Enqueue(e.Result.Text)
-            AddHandler engine.SpeechRecognitionRejected, Sub(s, e) heard.Enqueue(Nothing)
+            heard = New Concurrent.ConcurrentQueue(Of String)
+            AddHandler engine.SpeechRecognized, AddressOf SpeechToText_Recognized
+            AddHandler engine.SpeechRecognitionRejected, AddressOf SpeechToText_Rejected
             ' Without a context the events come on the engine's thread instead of being posted to
             ' this one, which does not pump messages while it waits.
             SynchronizationContext.SetSynchronizationContext(Nothing)
@@ -490,6 +494,26 @@ Partial Public Class ExecuteMacro
         End Try
         Return -1
     End Function
+
+    ''' <summary>
+    ''' Adds a phrase of SpeechToText: spoken without its quoted parts, written without the quotes.
+    ''' </summary>
+    Private Shared Sub AddPhrase(ByVal phrases As Dictionary(Of String, Tuple(Of String, Integer)), ByVal p As String, ByVal auto As Integer)
+        If p Is Nothing Then Exit Sub
+        Dim spoken As String = String.Join(" ", System.Text.RegularExpressions.Regex.Replace(p, """[^""]*""", " ").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries))
+        If spoken <> "" AndAlso Not phrases.ContainsKey(spoken) Then phrases.Add(spoken, Tuple.Create(p.Replace("""", "").Trim, auto))
+    End Sub
+
+    ' What SpeechToText's recognizer heard, in order; Nothing for a rejected utterance.
+    Private heard As Concurrent.ConcurrentQueue(Of String)
+
+    Private Sub SpeechToText_Recognized(sender As Object, e As SR.SpeechRecognizedEventArgs)
+        heard.Enqueue(e.Result.Text)
+    End Sub
+
+    Private Sub SpeechToText_Rejected(sender As Object, e As SR.SpeechRecognitionRejectedEventArgs)
+        heard.Enqueue(Nothing)
+    End Sub
 
     ''' <summary>The system's speech feedback sound, through Main's player; missing files are skipped.</summary>
     Private Sub SpeechToTextSound(ByVal file As String, ByVal volume As Integer)
