@@ -185,7 +185,7 @@ Partial Public Class AddMacro
     Private Sub tsmAddInsertComment_Click(sender As Object, e As EventArgs) Handles tsmAddInsertComment.Click
         AddActionWithoutDialog(New Main.MacroAction With {.MacroType = Main.MacroType.Comment, .Comment = ""})
         ' Deferred until the menu has closed, so the cell editor gets the keyboard focus.
-        BeginInvoke(New MethodInvoker(Sub() btnEdit_Click(Me, Nothing)))
+        BeginInvoke(New EventHandler(AddressOf btnEdit_Click), Me, Nothing)
     End Sub
 
     ''' <summary>
@@ -193,12 +193,18 @@ Partial Public Class AddMacro
     ''' place, as btnEdit does.
     ''' </summary>
     Private Sub tsmInsertLabel_Click(sender As Object, e As EventArgs) Handles tsmInsertLabel.Click
+        Dim labels As New List(Of String)
+        If CurrentCommand.MacroActions IsNot Nothing Then
+            For Each a As Main.MacroAction In CurrentCommand.MacroActions
+                If a.MacroType = Main.MacroType.Label Then labels.Add(a.Label)
+            Next
+        End If
         Dim n As Integer = 1
-        While CurrentCommand.MacroActions IsNot Nothing AndAlso Array.Exists(CurrentCommand.MacroActions, Function(a) a.MacroType = Main.MacroType.Label And a.Label = "Label" & n)
+        While labels.Contains("Label" & n)
             n += 1
         End While
         AddActionWithoutDialog(New Main.MacroAction With {.MacroType = Main.MacroType.Label, .Label = "Label" & n})
-        BeginInvoke(New MethodInvoker(Sub() btnEdit_Click(Me, Nothing)))
+        BeginInvoke(New EventHandler(AddressOf btnEdit_Click), Me, Nothing)
     End Sub
 
     Private Sub tsmAddChangeDisplayStyle_Click(sender As Object, e As EventArgs) Handles tsmAddChangeDisplayStyle.Click

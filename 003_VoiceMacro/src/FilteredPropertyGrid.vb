@@ -56,7 +56,10 @@ Namespace ControlHelpers
             End Function
 
             Public Overrides Function GetProperties(attributes() As Attribute) As PropertyDescriptorCollection
-                Dim shown = MyBase.GetProperties(attributes).Cast(Of PropertyDescriptor).Where(Function(p) ShownProperties.Contains(p.Name))
+                Dim shown As New List(Of PropertyDescriptor)
+                For Each p As PropertyDescriptor In MyBase.GetProperties(attributes)
+                    If Array.IndexOf(ShownProperties, p.Name) >= 0 Then shown.Add(p)
+                Next
                 Return New PropertyDescriptorCollection(shown.ToArray, True)
             End Function
         End Class

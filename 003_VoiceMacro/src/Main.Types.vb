@@ -294,7 +294,13 @@ Partial Public Class Main
                     With c.MacroActions(i)
                         If .SpeechToText.ttsPhrases IsNot Nothing Then .SpeechToText.ttsPhrases = CType(.SpeechToText.ttsPhrases.Clone, ttsPhrase())
                         .ShowOSD = .ShowOSD.Deepclone
-                        If .ShowUI.UIElements IsNot Nothing Then .ShowUI.UIElements = .ShowUI.UIElements.ConvertAll(Function(u) u.Clone)
+                        If .ShowUI.UIElements IsNot Nothing Then
+                            Dim elements As New List(Of UIElement)
+                            For Each u As UIElement In .ShowUI.UIElements
+                                elements.Add(u.Clone)
+                            Next
+                            .ShowUI.UIElements = elements
+                        End If
                     End With
                 Next
             End If

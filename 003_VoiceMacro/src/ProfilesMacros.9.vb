@@ -71,7 +71,9 @@ Partial Public Class ProfilesMacros
                 If dgMacros.Rows(i).Tag = p.Commands.Length - 1 Then sel.Add(i)
             Next
         End If
-        sel.RemoveAll(Function(x) x >= dgMacros.Rows.Count)
+        For i As Integer = sel.Count - 1 To 0 Step -1
+            If sel(i) >= dgMacros.Rows.Count Then sel.RemoveAt(i)
+        Next
         If sel.Count = 0 And dgMacros.Rows.Count > 0 Then sel.Add(If(GotoLast, dgMacros.Rows.Count - 1, 0))
         If sel.Count > 0 Then
             sel.Sort()
@@ -102,7 +104,9 @@ Partial Public Class ProfilesMacros
         If item.UseShortCut Then triggers.Add(GetShortCutDesc(item.ShortCut, True))
         If item.UseController Then triggers.Add(GetControllerDesc(item.Controller, True))
         If item.UseScheduler Then triggers.Add("Scheduler")
-        triggers.RemoveAll(Function(t) t = "" Or t = "None")
+        For i As Integer = triggers.Count - 1 To 0 Step -1
+            If triggers(i) = "" Or triggers(i) = "None" Then triggers.RemoveAt(i)
+        Next
         If triggers.Count = 0 Then triggers.Add("(Disabled)")
         Dim Selector As String = String.Join(" / ", triggers)
         If p.AutoDeactivateMacro = item.GUID Then Selector = "(AutoEx) " & Selector
@@ -195,7 +199,7 @@ Partial Public Class ProfilesMacros
         With CurrentProfiles(CurrentProfileIndex)
             For Each g As Main.Group In CopiedGroup
                 If .Groups Is Nothing Then .Groups = {New Main.Group}
-                If Array.FindIndex(.Groups, Function(x) x.Name = g.Name) >= 0 Then Continue For
+                If HasGroup(.Groups, g.Name) Then Continue For
                 ReDim Preserve .Groups(.Groups.Length)
                 .Groups(.Groups.Length - 1) = g
             Next
@@ -208,6 +212,13 @@ Partial Public Class ProfilesMacros
         UpdateMacros(True)
         If SplitContainer1.Panel1Collapsed = False Then populateSearch()
     End Sub
+
+    Private Shared Function HasGroup(ByVal groups() As Main.Group, ByVal name As String) As Boolean
+        For Each g As Main.Group In groups
+            If g.Name = name Then Return True
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' Enables the entries of ctmGroups that fit the selection (group header or macros) and shows
@@ -280,12 +291,12 @@ Partial Public Class ProfilesMacros
     ''' read-only again and is rebuilt by TimerUpdateMacros once it has finished ending the edit.
     ''' </summary>
     Private Sub dgMacros_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles dgMacros.CellEndEdit
-        dgMacros.BeginInvoke(New StartUpdateMethod(Sub() dgMacros.ReadOnly = True))
+        dgMacros.BeginInvoke(New StartUpdateMethod(AddressOf EndGroupEdit))
         Dim oldName As String = CStr(dgMacros.Item(1, e.RowIndex).Tag)
         Dim newName As String = Convert.ToString(dgMacros.Item(0, e.RowIndex).Value).Trim
         With CurrentProfiles(CurrentProfileIndex)
             If .Groups IsNot Nothing And newName <> "" And newName <> oldName And newName <> "[no group]" Then
-                If Array.FindIndex(.Groups, Function(g) g.Name = newName) >= 0 Then
+                If HasGroup(.Groups, newName) Then
                     MsgBox("There already exists a group with this name!", MsgBoxStyle.OkOnly, "VoiceMacro - Error!")
                 Else
                     For i As Integer = 0 To .Groups.Length - 1
@@ -298,6 +309,10 @@ Partial Public Class ProfilesMacros
             End If
         End With
         TimerUpdateMacros.Enabled = True
+    End Sub
+
+    Private Sub EndGroupEdit()
+        dgMacros.ReadOnly = True
     End Sub
 
     Private Sub tsmDeleteGroup_Click(sender As Object, e As EventArgs) Handles tsmDeleteGroup.Click
@@ -382,7 +397,13 @@ Partial Public Class ProfilesMacros
                     command = c.Description
                     ' With tags, only the texts inside <...> of the description are used.
                     Dim tags As MatchCollection = Regex.Matches(c.Description, "<([^<>]*)>")
-                    If HTMLExport.cbUseTags.Checked And tags.Count > 0 Then command = String.Join("; ", tags.Cast(Of Match).Select(Function(m) m.Groups(1).Value))
+                    If HTMLExport.cbUseTags.Checked And tags.Count > 0 Then
+                        Dim texts As New List(Of String)
+                        For Each m As Match In tags
+                            texts.Add(m.Groups(1).Value)
+                        Next
+                        command = String.Join("; ", texts)
+                    End If
                 End If
                 Dim actions As New List(Of String)
                 If c.MacroActions IsNot Nothing Then
