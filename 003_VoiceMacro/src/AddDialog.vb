@@ -60,9 +60,7 @@ Public Class AddDialog
     ' Disposing the default instance makes My.Forms create a fresh TestDialog on next access, so
     ' the preview starts from its designer defaults.
     My.Forms.TestDialog.Dispose()
-    ' Mono's auto-size leaves out the right-anchored button row, so the preview's bottom panel is
-    ' held at the row's height.
-    My.Forms.TestDialog.Panel1.MinimumSize = New Size(0, My.Forms.TestDialog.TableLayoutPanel1.Bottom + My.Forms.TestDialog.TableLayoutPanel1.Margin.Bottom)
+    Dialog.HoldLayout(My.Forms.TestDialog)
     If AddNew = True Then
       Me.Text = "Add show dialog"
       If rbStartPos2.Checked = True Then

@@ -38,15 +38,28 @@ Public Class Dialog
         End If
     End Sub
 
-    ' Mono's auto-size leaves out MinimumSize and the right-anchored button row, so the text is held
-    ' at the width MinimumSize gives the window; and it lays the children out before the window has
-    ' its new size, so they are laid out again once it has.
-    Private Sub Dialog_MinimumSizeChanged(sender As Object, e As EventArgs) Handles Me.MinimumSizeChanged
-        lblText.MinimumSize = New Size(MinimumSize.Width - (Width - ClientSize.Width), 0)
+    ''' <summary>
+    ''' Called before showing a Dialog or TestDialog (the editor's preview, laid out the same). Mono's
+    ''' auto-size leaves out MinimumSize and the right-anchored button row, so the bottom panel is
+    ''' held at the row's height and the text at the width MinimumSize gives the window; and it
+    ''' lays the children out before the window has its new size, so they are laid out again once
+    ''' it has.
+    ''' </summary>
+    Friend Shared Sub HoldLayout(ByVal dlg As Form)
+        Dim row As Control = dlg.Controls("Panel1").Controls("TableLayoutPanel1")
+        dlg.Controls("Panel1").MinimumSize = New Size(0, row.Bottom + row.Margin.Bottom)
+        AddHandler dlg.MinimumSizeChanged, AddressOf Layout_MinimumSizeChanged
+        AddHandler dlg.SizeChanged, AddressOf Layout_SizeChanged
     End Sub
 
-    Private Sub Dialog_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
-        LayoutEngine.Layout(Me, New LayoutEventArgs(Me, "Bounds"))
+    Private Shared Sub Layout_MinimumSizeChanged(sender As Object, e As EventArgs)
+        Dim dlg As Form = CType(sender, Form)
+        dlg.Controls("lblText").MinimumSize = New Size(dlg.MinimumSize.Width - (dlg.Width - dlg.ClientSize.Width), 0)
+    End Sub
+
+    Private Shared Sub Layout_SizeChanged(sender As Object, e As EventArgs)
+        Dim dlg As Form = CType(sender, Form)
+        dlg.LayoutEngine.Layout(dlg, New LayoutEventArgs(dlg, "Bounds"))
     End Sub
 
     Private Sub Dialog_Shown(sender As Object, e As EventArgs) Handles Me.Shown

@@ -12,25 +12,6 @@ Partial Public Class ExecuteMacro
     Private Const MOUSEEVENTF_WHEEL As Integer = &H800
     Private Const MOUSEEVENTF_VIRTUALDESK As Integer = &H4000
 
-    ''' <summary>
-    ''' Waits time milliseconds, as Modules.Sleeper: 0 returns at once, and an interrupt ends the
-    ''' wait early. An abort still reaches the runner.
-    ''' </summary>
-    Private Sub Sleeper(ByVal time As Long)
-        If time <= 0 Then Exit Sub
-        Try
-            If time < 50 Then
-                Thread.Sleep(CInt(time))
-            Else
-                Dim endtime As Long = Now.Ticks + time * 10000
-                Do While Now.Ticks < endtime
-                    Thread.Sleep(10)
-                Loop
-            End If
-        Catch ex As ThreadInterruptedException
-        End Try
-    End Sub
-
     ''' <summary>{SetWinExeName}, the process name that actions with a target window must match.</summary>
     Private Function WinExeName() As String
         Dim exe As String = GetVariable("SetWinExeName")
@@ -324,12 +305,8 @@ Partial Public Class ExecuteMacro
     End Sub
 
     Private Sub SendVirtualKey(ByVal vk As Integer, ByVal target As IntPtr, ByVal updownclick As Short, ByVal clicktime As Integer)
-        ' The keys Modules.KeyboardAction sends with the extended flag.
-        Dim extended As Boolean = False
-        Select Case CType(vk, Keys)
-            Case Keys.LMenu, Keys.RMenu, Keys.Insert, Keys.Delete, Keys.Home, Keys.End, Keys.Prior, Keys.Next, Keys.NumLock, Keys.Pause, Keys.Snapshot, Keys.Scroll, Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Apps, Keys.RControlKey, Keys.LWin, Keys.RWin, Keys.Sleep, Keys.BrowserBack To Keys.LaunchApplication2, Keys.Play, Keys.Zoom
-                extended = True
-        End Select
+        ' The keys Modules.KeyboardAction sends with the extended flag, the Win keys included.
+        Dim extended As Boolean = IsExtendedKey(CType(vk, Keys)) Or vk = Keys.LWin Or vk = Keys.RWin
         If target = IntPtr.Zero Then
             GenerateKey(vk, extended, updownclick, clicktime)
         Else
@@ -367,9 +344,7 @@ Partial Public Class ExecuteMacro
                 btns(i).Text = texts(i + 2)
                 btns(i).Visible = texts(i + 2) <> ""
             Next
-            ' Mono's auto-size leaves out the right-anchored button row, so the
-            ' bottom panel is held at the row's height.
-            d.Panel1.MinimumSize = New Size(0, d.TableLayoutPanel1.Bottom + d.TableLayoutPanel1.Margin.Bottom)
+            Dialog.HoldLayout(d)
             Select Case a.StartPosition
                 Case 0 : d.StartPosition = FormStartPosition.CenterScreen
                 Case 1 : d.StartPosition = FormStartPosition.WindowsDefaultLocation

@@ -218,20 +218,25 @@ Module Modules
         End If
     End Sub
 
+    ''' <summary>True for the keys KeyboardAction sends as extended keys.</summary>
+    Friend Function IsExtendedKey(ByVal Key As Keys) As Boolean
+        Select Case Key
+            ' These keys are sent with the extended flag. In GenerateKey that also switches from
+            ' scan-code input to virtual-key input.
+            Case Keys.LMenu, Keys.RMenu, Keys.Insert, Keys.Delete, Keys.Home, Keys.End, Keys.Prior, Keys.Next, Keys.NumLock, Keys.Pause, Keys.Snapshot, Keys.Scroll, Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Apps, Keys.RControlKey, Keys.Sleep, Keys.BrowserBack To Keys.LaunchApplication2, Keys.Play, Keys.Zoom
+                Return True
+        End Select
+        Return False
+    End Function
+
     ''' <summary>
     ''' Plays one keyboard action with its modifier flags through GenerateKey. ClickDownUp 1 presses
     ''' only, 2 releases only, and any other value does a full click.
     ''' </summary>
     Public Sub KeyboardAction(KeyboardAction As Main.KeyboardAction)
         'KeyboardAction: extended flag and handle special combination vars
-        Dim bExtended As Boolean = False
+        Dim bExtended As Boolean = IsExtendedKey(KeyboardAction.Key)
         Dim hasSpecialVKs As Boolean = False
-        Select Case KeyboardAction.Key
-            ' These keys are sent with the extended flag. In GenerateKey that also switches from
-            ' scan-code input to virtual-key input.
-            Case Keys.LMenu, Keys.RMenu, Keys.Insert, Keys.Delete, Keys.Home, Keys.End, Keys.Prior, Keys.Next, Keys.NumLock, Keys.Pause, Keys.Snapshot, Keys.Scroll, Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Apps, Keys.RControlKey, Keys.Sleep, Keys.BrowserBack To Keys.LaunchApplication2, Keys.Play, Keys.Zoom
-                bExtended = True
-        End Select
         If KeyboardAction.Alt Then hasSpecialVKs = True
         If KeyboardAction.ALTGR Then hasSpecialVKs = True
         If KeyboardAction.lShift Then hasSpecialVKs = True
@@ -297,7 +302,7 @@ Module Modules
     ''' <summary>
     ''' Waits time milliseconds; 0 returns at once.
     ''' </summary>
-    Private Sub Sleeper(time As Long)
+    Friend Sub Sleeper(time As Long)
         If time = 0 Then Exit Sub
         ' An interrupt ends the wait early so the caller goes on to release keys.
         ' ThreadAbortException is raised again at the end of its Catch, so aborts still proceed.

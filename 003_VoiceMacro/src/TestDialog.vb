@@ -37,17 +37,6 @@ Public Class TestDialog
         AddDialog.txtText.Focus()
     End Sub
 
-    ' Mono's auto-size leaves out MinimumSize and the right-anchored button row, so the text is held
-    ' at the width MinimumSize gives the window; and it lays the children out before the window has
-    ' its new size, so they are laid out again once it has.
-    Private Sub Dialog_MinimumSizeChanged(sender As Object, e As EventArgs) Handles Me.MinimumSizeChanged
-        lblText.MinimumSize = New Size(MinimumSize.Width - (Width - ClientSize.Width), 0)
-    End Sub
-
-    Private Sub Dialog_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
-        LayoutEngine.Layout(Me, New LayoutEventArgs(Me, "Bounds"))
-    End Sub
-
     Private Sub Dialog_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Closing, including by the title-bar close button, is refused until IsClosing is set.
         If Not IsClosing Then
