@@ -4,7 +4,6 @@ Imports System.Threading
 Imports SR = System.Speech.Recognition
 
 Partial Public Class ExecuteMacro
-    Implements IDisposable
 
     Private Const INPUT_MOUSE As Integer = 0
     Private Const MOUSEEVENTF_XDOWN As Integer = &H80
