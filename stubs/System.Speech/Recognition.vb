@@ -1,7 +1,7 @@
 ' Stand-in for System.Speech.Recognition and, compiled into Microsoft.Speech.dll with SERVER set, for
 ' Microsoft.Speech.Recognition (which lists no installed recognizer and has no dictation). The engine
 ' hears the file or FIFO named by STUB_SPEECH_INPUT instead of a microphone: while it recognizes, each
-' line appended there is one utterance. A line equal (case-insensitively) to a phrase of an enabled
+' line appended there is one utterance. A line equal (case-insensitively) to a phrase of a loaded
 ' grammar is recognized as the grammar writes it; otherwise a loaded DictationGrammar takes the text;
 ' otherwise it is rejected. "0.4|open door" is heard with a confidence of 0.4 (default 1, rejected 0).
 Imports System.Collections.ObjectModel
@@ -17,15 +17,11 @@ Namespace Recognition
     End Enum
 
     Public Class RecognizerInfo
-        Public ReadOnly Property Id As String
-        Public ReadOnly Property Name As String
         Public ReadOnly Property Description As String
         Public ReadOnly Property Culture As CultureInfo
 
         Friend Sub New(culture As CultureInfo)
             Me.Culture = culture
-            Id = "StandIn-" & culture.Name
-            Name = "Stand-in Recognizer " & culture.Name
             Description = "Stand-in Speech Recognizer (" & culture.EnglishName & ")"
         End Sub
     End Class
@@ -77,7 +73,6 @@ Namespace Recognition
 
     Public Class Grammar
         Public Property Name As String = ""
-        Public Property Enabled As Boolean = True
         Public Property Weight As Single = 1
         ' Nothing for dictation, which takes any text.
         Friend ReadOnly Phrases As List(Of String)
@@ -221,10 +216,6 @@ Namespace Recognition
             End SyncLock
         End Sub
 
-        Public Sub RecognizeAsyncStop()
-            RecognizeAsyncCancel()
-        End Sub
-
         Public Sub Dispose() Implements IDisposable.Dispose
             RecognizeAsyncCancel()
             UnloadAllGrammars()
@@ -285,12 +276,12 @@ Namespace Recognition
             If spoken = "" Then Return
             Dim result As RecognitionResult = Nothing
             SyncLock grammars
-                Dim enabled = grammars.Where(Function(g) g.Enabled).OrderByDescending(Function(g) g.Weight).ToList()
-                For Each g In enabled.Where(Function(x) x.Phrases IsNot Nothing)
+                Dim loaded = grammars.OrderByDescending(Function(g) g.Weight).ToList()
+                For Each g In loaded.Where(Function(x) x.Phrases IsNot Nothing)
                     Dim phrase = g.Phrases.FirstOrDefault(Function(p) String.Equals(p, spoken, StringComparison.OrdinalIgnoreCase))
                     If phrase IsNot Nothing Then result = New RecognitionResult(phrase, If(confidence < 0, 1, confidence), g) : Exit For
                 Next
-                Dim dictation = enabled.FirstOrDefault(Function(x) x.Phrases Is Nothing)
+                Dim dictation = loaded.FirstOrDefault(Function(x) x.Phrases Is Nothing)
                 If result Is Nothing AndAlso dictation IsNot Nothing Then result = New RecognitionResult(spoken, If(confidence < 0, 1, confidence), dictation)
             End SyncLock
             If mode = RecognizeMode.Single Then RecognizeAsyncCancel()

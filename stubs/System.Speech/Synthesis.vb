@@ -71,11 +71,9 @@ Namespace Synthesis
         Private Shared ReadOnly Voices As VoiceInfo() = {New VoiceInfo("Stand-in Voice (English US)", "en-us"), New VoiceInfo("Stand-in Voice (English GB)", "en-gb")}
         Private Shared ReadOnly LogLock As New Object
         Private voice As VoiceInfo = Voices(0)
-        ' Nothing: the default device. A wave stream gets a RIFF header at waveStart, else raw PCM.
+        ' Nothing: the default device; a stream gets raw PCM.
         Private output As Stream
         Private outputRate As Integer
-        Private waveStart As Long = -1
-        Private waveBytes As Integer
         ' Prompts spoken or queued; SpeakAsyncCancelAll moves on the generation, ending them.
         Private pending As Integer
         Private generation As Integer
@@ -105,15 +103,6 @@ Namespace Synthesis
         Public Sub SetOutputToAudioStream(audioDestination As Stream, formatInfo As SpeechAudioFormatInfo)
             output = audioDestination
             outputRate = formatInfo.SamplesPerSecond
-            waveStart = -1
-        End Sub
-
-        Public Sub SetOutputToWaveStream(audioDestination As Stream)
-            output = audioDestination
-            outputRate = 22050
-            waveStart = audioDestination.Position
-            waveBytes = 0
-            WriteWaveHeader()
         End Sub
 
         Public Sub Speak(textToSpeak As String)
@@ -184,13 +173,6 @@ Namespace Synthesis
             If output IsNot Nothing Then
                 Dim pcm = ToPcm(samples, sampleRate, outputRate)
                 output.Write(pcm, 0, pcm.Length)
-                If waveStart >= 0 AndAlso output.CanSeek Then
-                    waveBytes += pcm.Length
-                    Dim after = output.Position
-                    output.Position = waveStart
-                    WriteWaveHeader()
-                    output.Position = after
-                End If
                 Return
             End If
             Dim ends = DateTime.UtcNow.AddSeconds(samples.Length / sampleRate)
@@ -247,24 +229,6 @@ Namespace Synthesis
             Buffer.BlockCopy(scaled, 0, pcm, 0, pcm.Length)
             Return pcm
         End Function
-
-        Private Sub WriteWaveHeader()
-            Dim header As New MemoryStream
-            Dim w As New BinaryWriter(header)
-            w.Write("RIFF".ToCharArray())
-            w.Write(36 + waveBytes)
-            w.Write("WAVEfmt ".ToCharArray())
-            w.Write(16)
-            w.Write(CShort(1))
-            w.Write(CShort(1))
-            w.Write(outputRate)
-            w.Write(outputRate * 2)
-            w.Write(CShort(2))
-            w.Write(CShort(16))
-            w.Write("data".ToCharArray())
-            w.Write(waveBytes)
-            output.Write(header.ToArray(), 0, 44)
-        End Sub
     End Class
 
 End Namespace
