@@ -70,18 +70,6 @@ static uint32_t handle_pid(HANDLE h, int close)
 
 EXPORT WINBOOL CloseHandle(HANDLE h) { return handle_pid(h, 1) != 0; }
 
-EXPORT WINBOOL QueryFullProcessImageName(HANDLE h, uint32_t flags, char *buf, uint32_t *size)
-{
-    char exe[4096];
-    uint32_t pid = handle_pid(h, 0);
-    (void)flags;
-    if (!pid || !image(pid, exe, sizeof exe) || strlen(exe) >= *size) { *size = 0; return 0; }
-    strcpy(buf, exe);
-    *size = (uint32_t)strlen(exe);
-    return 1;
-}
-ALIAS(QueryFullProcessImageNameA, QueryFullProcessImageName);
-
 EXPORT WINBOOL QueryFullProcessImageNameW(HANDLE h, uint32_t flags, WCHAR *buf, uint32_t *size)
 {
     char exe[4096];

@@ -331,15 +331,12 @@ EXPORT int32_t GetWindowLong(HWND h, int index)
     xend();
     return (int32_t)v;
 }
-ALIAS(GetWindowLongA, GetWindowLong);
 ALIAS(GetWindowLongW, GetWindowLong);
 
 EXPORT int32_t SetWindowLong(HWND h, int index, int32_t v) { return (int32_t)set_long(h, index, v); }
-ALIAS(SetWindowLongA, SetWindowLong);
 ALIAS(SetWindowLongW, SetWindowLong);
 
 EXPORT intptr_t SetWindowLongPtr(HWND h, int index, intptr_t v) { return set_long(h, index, v); }
-ALIAS(SetWindowLongPtrA, SetWindowLongPtr);
 ALIAS(SetWindowLongPtrW, SetWindowLongPtr);
 
 EXPORT WINBOOL SetLayeredWindowAttributes(HWND h, uint32_t key, unsigned char alpha, uint32_t flags)
@@ -371,26 +368,6 @@ static int get_text(HWND h, char **s)
     return w != 0;
 }
 
-EXPORT int GetWindowText(HWND h, char *buf, int max)
-{
-    char *s;
-    int n = 0;
-    get_text(h, &s);
-    if (max <= 0) { free(s); return 0; }
-    if (s) {
-        n = (int)strlen(s);
-        if (n > max - 1) {
-            n = max - 1;
-            while (n > 0 && ((unsigned char)s[n] & 0xC0) == 0x80) n--; /* whole characters only */
-        }
-        memcpy(buf, s, n);
-    }
-    buf[n] = 0;
-    free(s);
-    return n;
-}
-ALIAS(GetWindowTextA, GetWindowText);
-
 EXPORT int GetWindowTextW(HWND h, WCHAR *buf, int max)
 {
     char *s;
@@ -417,7 +394,6 @@ EXPORT WINBOOL SetWindowText(HWND h, const char *text)
     }
     return xend();
 }
-ALIAS(SetWindowTextA, SetWindowText);
 
 EXPORT WINBOOL SetWindowTextW(HWND h, const WCHAR *text)
 {
@@ -455,7 +431,6 @@ EXPORT HWND FindWindow(const char *cls, const char *name)
     xend();
     return (HWND)(uintptr_t)found;
 }
-ALIAS(FindWindowA, FindWindow);
 
 EXPORT HWND FindWindowW(const WCHAR *cls, const WCHAR *name)
 {
@@ -553,7 +528,6 @@ EXPORT intptr_t SendMessage(HWND h, uint32_t msg, uintptr_t wp, intptr_t lp)
     xend();
     return 0;
 }
-ALIAS(SendMessageA, SendMessage);
 ALIAS(SendMessageW, SendMessage);
 
 /* Key messages become X key events sent to the window; any other message is posted the way Mono's
@@ -585,7 +559,6 @@ EXPORT WINBOOL PostMessage(HWND h, uint32_t msg, uintptr_t wp, intptr_t lp)
     } else xpost(d, w, msg, wp, (uintptr_t)lp);
     return xend();
 }
-ALIAS(PostMessageA, PostMessage);
 ALIAS(PostMessageW, PostMessage);
 
 /* ---- keyboard ---- */
@@ -608,7 +581,6 @@ EXPORT uint32_t MapVirtualKey(uint32_t code, uint32_t type)
     }
     return 0;
 }
-ALIAS(MapVirtualKeyA, MapVirtualKey);
 ALIAS(MapVirtualKeyW, MapVirtualKey);
 
 /* A keycode producing keysym s unshifted; characters without one get a spare keycode bound to them. */
@@ -762,14 +734,13 @@ EXPORT int16_t GetAsyncKeyState(int vk)
     return (int16_t)v;
 }
 
-/* Only the US layout exists: a loaded layout is its handle, and VkKeyScanEx reads the US table. */
+/* Only the US layout exists: a loaded layout is its handle, and VkKeyScanExW reads the US table. */
 EXPORT HANDLE LoadKeyboardLayout(const char *klid, uint32_t flags)
 {
     (void)flags;
     uintptr_t lang = klid ? strtoul(klid, NULL, 16) & 0xFFFF : 0;
     return (HANDLE)(lang << 16 | lang);
 }
-ALIAS(LoadKeyboardLayoutA, LoadKeyboardLayout);
 
 EXPORT HANDLE LoadKeyboardLayoutW(const WCHAR *klid, uint32_t flags)
 {
@@ -797,9 +768,6 @@ EXPORT int16_t VkKeyScanExW(WCHAR ch, HANDLE hkl)
     if (ch && ch < 0x80 && (p = strchr(shifted, ch))) return 0x100 | (unsigned char)vks[p - shifted];
     return -1;
 }
-
-EXPORT int16_t VkKeyScanEx(char ch, HANDLE hkl) { return VkKeyScanExW((unsigned char)ch, hkl); }
-ALIAS(VkKeyScanExA, VkKeyScanEx);
 
 /* ---- hot keys: X key grabs on the root window; the key press is posted as WM_HOTKEY ---- */
 static struct hotkey { Window hwnd; int id; unsigned int mods; int vk; KeyCode kc; } *hotkeys;
