@@ -38,13 +38,9 @@ Public Class Dialog
         End If
     End Sub
 
-    ''' <summary>
-    ''' Called before showing a Dialog or TestDialog (the editor's preview, laid out the same). Mono's
-    ''' auto-size leaves out MinimumSize and the right-anchored button row, so the bottom panel is
-    ''' held at the row's height and the text at the width MinimumSize gives the window; and it
-    ''' lays the children out before the window has its new size, so they are laid out again once
-    ''' it has.
-    ''' </summary>
+    ' For Dialog and TestDialog: Mono's auto-size leaves out MinimumSize and the right-anchored button
+    ' row, so the bottom panel and the text are held at their sizes; and it lays the children out
+    ' before the window has its new size, so they are laid out again once it has.
     Friend Shared Sub HoldLayout(ByVal dlg As Form)
         Dim row As Control = dlg.Controls("Panel1").Controls("TableLayoutPanel1")
         dlg.Controls("Panel1").MinimumSize = New Size(0, row.Bottom + row.Margin.Bottom)

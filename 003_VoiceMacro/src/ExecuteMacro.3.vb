@@ -85,10 +85,7 @@ Partial Public Class ExecuteMacro
                 Dim i As Integer = -1
                 If Variables_l IsNot Nothing Then
                     For k As Integer = 0 To Variables_l.Length - 1
-                        If Variables_l(k).Name = name Then
-                            i = k
-                            Exit For
-                        End If
+                        If Variables_l(k).Name = name Then i = k : Exit For
                     Next
                 End If
                 If value = "" Then
@@ -103,7 +100,7 @@ Partial Public Class ExecuteMacro
         End Select
     End Sub
 
-    ''' <summary>On the main window's thread: "" or an empty value ("""""") clears the clipboard.</summary>
+    ''' <summary>"" or """""" (empty) clears the clipboard.</summary>
     Private Shared Sub SetClipboard(ByVal text As String)
         If text = "" Or text = """""" Then Clipboard.Clear() Else Clipboard.SetText(text)
     End Sub
@@ -274,7 +271,7 @@ Partial Public Class ExecuteMacro
         Return Nothing
     End Function
 
-    ''' <summary>{DialogGetFile}, {DialogSaveFile} or {DialogGetFolder}: the path chosen, "" on Cancel.</summary>
+    ''' <summary>The path chosen in that dialog, "" on Cancel.</summary>
     Private Function AskPath(ByVal name As String) As String
         If name = "DialogGetFolder" Then
             Using d As New FolderBrowserDialog

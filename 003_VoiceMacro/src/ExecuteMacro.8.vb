@@ -330,7 +330,7 @@ Partial Public Class ExecuteMacro
         If a.WaitForClose Then th.Join()
     End Sub
 
-    ''' <summary>ShowDialog's thread: state holds the action, its title, text and button texts, and the macro's thread.</summary>
+    ''' <summary>ShowDialog's thread; state: the action, its five texts and the macro's thread.</summary>
     Private Sub DialogThread(ByVal state As Object)
         Dim args() As Object = CType(state, Object())
         Dim a As Main.ShowDialogAction = CType(args(0), Main.ShowDialogAction)
@@ -469,9 +469,7 @@ Partial Public Class ExecuteMacro
         Return -1
     End Function
 
-    ''' <summary>
-    ''' Adds a phrase of SpeechToText: spoken without its quoted parts, written without the quotes.
-    ''' </summary>
+    ''' <summary>Spoken without its quoted parts, written without the quotes.</summary>
     Private Shared Sub AddPhrase(ByVal phrases As Dictionary(Of String, Tuple(Of String, Integer)), ByVal p As String, ByVal auto As Integer)
         If p Is Nothing Then Exit Sub
         Dim spoken As String = String.Join(" ", System.Text.RegularExpressions.Regex.Replace(p, """[^""]*""", " ").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries))

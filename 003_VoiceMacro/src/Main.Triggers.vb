@@ -295,16 +295,13 @@ Partial Public Class Main
         End With
     End Function
 
-    ''' <summary>The entries, those of one trigger put together, in the order each trigger first comes.</summary>
+    ''' <summary>l, those of one trigger put together, in the order the triggers first come.</summary>
     Private Shared Function GroupedByTrigger(Of T)(ByVal l As List(Of T), ByVal trigger As Func(Of T, String)) As T()
         Dim grouped As New List(Of T)
         For Each entry As T In l
             Dim at As Integer = grouped.Count
             For i As Integer = grouped.Count - 1 To 0 Step -1
-                If trigger(grouped(i)) = trigger(entry) Then
-                    at = i + 1
-                    Exit For
-                End If
+                If trigger(grouped(i)) = trigger(entry) Then at = i + 1 : Exit For
             Next
             grouped.Insert(at, entry)
         Next

@@ -857,15 +857,11 @@ Partial Public Class Main
         Return False
     End Function
 
-    ''' <summary>For RemoveAll on the thread lists: True once the thread has ended.</summary>
     Private Shared Function ThreadEnded(ByVal th As Threading.Thread) As Boolean
         Return Not th.IsAlive
     End Function
 
-    ''' <summary>
-    ''' Aborts the living macro threads named key (all of them when key is Nothing), or with
-    ''' asPrefix those whose name starts with key.
-    ''' </summary>
+    ''' <summary>Aborts the living macro threads named key (all if Nothing), or starting with it.</summary>
     Private Sub AbortMacros(ByVal key As String, ByVal asPrefix As Boolean)
         If Modules.ExecuteTaskThread Is Nothing Then Return
         For Each th As Threading.Thread In Modules.ExecuteTaskThread.ToArray

@@ -1,5 +1,5 @@
 Class ToolStripEx : Inherits ToolStrip
-    ' Declared because ToolStrip's New() and New(ParamArray items) both take no arguments (BC32036).
+    ' Required: two of ToolStrip's constructors take no arguments.
     Public Sub New()
         MyBase.New()
     End Sub
