@@ -1,4 +1,5 @@
 Class ToolStripEx : Inherits ToolStrip
+    ' Required: two of ToolStrip's constructors take no arguments.
     Public Sub New()
         MyBase.New()
     End Sub
