@@ -79,7 +79,7 @@ Public Class CrashHandler
         ' Whatever text the caller put in the box stays below this header.
         txtCrashText.Text = "OS Version: " & Caption & " " & OSArchitecture & " " & CSDVersion & vbCrLf & "VoiceMacro Version: " & Application.ProductVersion.ToString & vbCrLf & vbCrLf & txtCrashText.Text
         ' Plugin crashes start with auto-send off. The user can still tick it.
-        If txtCrashText.Text.Contains("VoiceMacro.Main.LoadPlugins()") Or txtCrashText.Text.Contains("vmAPI.vmInterface") Then
+        If txtCrashText.Text.Contains("VoiceMacro.Main.LoadPlugins") Or txtCrashText.Text.Contains("vmAPI.vmInterface") Then
             Me.Text = "VoiceMacro Crash Handler - Plugin exception"
             cbAutoSend.Checked = False
         Else
