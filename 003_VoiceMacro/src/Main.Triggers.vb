@@ -488,19 +488,23 @@ Partial Public Class Main
 
 #Region "Plug-ins"
 
+    ''' <summary>The folder the plug-ins are loaded from, beside the program.</summary>
+    Public Shared PluginsPath As String = IO.Path.Combine(Application.StartupPath, "Plugins")
+
     ''' <summary>
     ''' Registers the plug-in API and loads the plug-ins of the Plugins folder. An exception from a
     ''' plug-in goes on to the crash handler, which tells plug-in crashes by this method's name.
     ''' </summary>
     Public Sub LoadPlugins()
         vmAPI.vmCommand.zRegistervmclass(New APIClass With {.f = Me})
-        Dim found As ICollection(Of vmAPI.vmInterface) = PluginLoader.LoadPlugins(IO.Path.Combine(Application.StartupPath, "Plugins"))
+        Dim found As ICollection(Of vmAPI.vmInterface) = PluginLoader.LoadPlugins(PluginsPath)
         If found Is Nothing Then Return
         For Each plugin As vmAPI.vmInterface In found
             Dim key As New Plugin With {.DisplayName = plugin.DisplayName, .Description = plugin.Description, .ID = plugin.ID}
             plugin.Init()
             _Plugins(key) = plugin
             WriteToLog("Plugin loaded: " & key.DisplayName, Color.Black, "FromPlugin:" & key.ID, "P", "")
+            If CurrentProfileIndex >= 0 Then plugin.ProfileSwitched(_Profiles(CurrentProfileIndex).GUID, _Profiles(CurrentProfileIndex).ProfileName)
         Next
     End Sub
 #End Region

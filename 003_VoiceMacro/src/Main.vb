@@ -119,9 +119,15 @@ Partial Public Class Main
         If Not SelectEngine(_AppConfig.RecognizerEngine) Then SelectEngine("")
         UpdateSwitches()
 
-        LoadPlugins()
         ' Selecting the profile starts the recognizer, the hotkeys and the controllers for it.
         FillProfiles(StartProfileIndex())
+        ' Plug-ins load after the profile is chosen: Init sees it, then LoadPlugins tells each the switch.
+        ' A plug-in's exception goes to the crash handler (Application.ThreadException); the start goes on.
+        Try
+            LoadPlugins()
+        Catch ex As Exception
+            Application.OnThreadException(ex)
+        End Try
         StartScheduler()
         StartRemoteListener()
         cbAutoProfile.Checked = _AppConfig.WasUsingAutoProfile

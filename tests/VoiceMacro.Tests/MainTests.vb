@@ -167,6 +167,77 @@ Public Class MainTests
         Assert.Contains("<LastProfile>" & BetaGUID & "</LastProfile>", Read("Config.xml"))
     End Sub
 
+    ''' <summary>Starts with the plug-ins of folder, as if it were the Plugins folder beside the program.</summary>
+    Private Function StartWithPlugins(ByVal folder As String) As Main
+        Dim beside As String = Main.PluginsPath
+        Main.PluginsPath = folder
+        Try
+            Return Start()
+        Finally
+            Main.PluginsPath = beside
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub PluginsLoadAfterTheStartProfileAndAreToldOfItOnce()
+        WriteSavedData("<LastProfile>" & BetaGUID & "</LastProfile>")
+        Dim f As Main = StartWithPlugins(Path.Combine(Path.GetDirectoryName(GetType(MainTests).Assembly.Location), "Plugins"))
+        Dim log As String() = Logged(f)
+        Assert.Contains("Example plugin loaded, active profile " & BetaGUID, log)
+        Assert.Single(log, "Profile switched to Beta " & BetaGUID)
+        Quit(f)
+        Main._Plugins.Clear()
+    End Sub
+
+    Private CrashTitle As String
+    Private CrashAutoSend As Boolean
+    Private ReadOnly Started As New ManualResetEvent(False)
+
+    ''' <summary>
+    ''' Continues each crash dialog as the user does, until the start is over. The tests' UI threads
+    ''' each have a My.Application of their own, and each of them shows the dialog.
+    ''' </summary>
+    Private Sub ContinueAfterCrash()
+        Do Until Started.WaitOne(50)
+            For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                Dim c As CrashHandler = TryCast(Application.OpenForms(i), CrashHandler)
+                If c IsNot Nothing Then c.Invoke(New Action(Of CrashHandler)(AddressOf ContinueIn), c)
+            Next
+        Loop
+    End Sub
+
+    Private Sub ContinueIn(ByVal c As CrashHandler)
+        ' Its Shown handler puts this header above the exception.
+        If Not c.Visible OrElse Not c.txtCrashText.Text.StartsWith("OS Version:") Then Return
+        If CrashTitle Is Nothing Then
+            CrashTitle = c.Text
+            CrashAutoSend = c.cbAutoSend.Checked
+        End If
+        c.btnContinue.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' A file in Plugins that is no .NET assembly makes the loader throw: the program's crash handler
+    ''' (My.Application's) shows a plug-in exception and the start goes on after "continue".
+    ''' </summary>
+    <Fact>
+    Public Sub PluginThatThrowsGoesToTheCrashHandlerAndTheStartGoesOn()
+        WriteSavedData("")
+        File.WriteAllText(Directory.CreateDirectory(Folder & "Plugins").FullName & Path.DirectorySeparatorChar & "x.dll", "no assembly")
+        ' The program's crash handler is its My.Application's.
+        Assert.NotNull(Global.VoiceMacro.My.MyProject.Application)
+        Dim user As New Thread(AddressOf ContinueAfterCrash) With {.IsBackground = True}
+        user.Start()
+        Dim f As Main = StartWithPlugins(Folder & "Plugins")
+        Started.Set()
+        user.Join()
+        Assert.Equal("VoiceMacro Crash Handler - Plugin exception", CrashTitle)
+        Assert.False(CrashAutoSend)
+        Assert.Equal({"Alpha", "Beta"}, Listed(f))
+        Assert.Contains("VoiceMacro started, data folder: " & Folder, Logged(f))
+        Quit(f)
+    End Sub
+
     ''' <summary>AddMacro sets oldProfileIndex to the new index first when it switches for a test.</summary>
     <Fact>
     Public Sub SwitchForAMacroTestRunsNoAutoMacrosAndTellsNoPlugin()
