@@ -1,5 +1,5 @@
 ' Stand-in for System.Speech.Recognition and, compiled into Microsoft.Speech.dll with SERVER set, for
-' Microsoft.Speech.Recognition (which lists no installed recognizer and has no dictation). The engine
+' Microsoft.Speech.Recognition (which lists one engine of its own and has no dictation). The engine
 ' hears the file or FIFO named by STUB_SPEECH_INPUT instead of a microphone: while it recognizes, each
 ' line appended there is one utterance. A line equal (case-insensitively) to a phrase of an enabled
 ' grammar is recognized as the grammar writes it; otherwise a loaded DictationGrammar takes the text;
@@ -26,7 +26,11 @@ Namespace Recognition
             Me.Culture = culture
             Id = "StandIn-" & culture.Name
             Name = "Stand-in Recognizer " & culture.Name
+#If SERVER Then
+            Description = "Stand-in Server Speech Recognizer (" & culture.EnglishName & ")"
+#Else
             Description = "Stand-in Speech Recognizer (" & culture.EnglishName & ")"
+#End If
         End Sub
     End Class
 
@@ -164,11 +168,7 @@ Namespace Recognition
         Private Shared reader As Thread
 
         Public Shared Function InstalledRecognizers() As ReadOnlyCollection(Of RecognizerInfo)
-#If SERVER Then
-            Return Array.AsReadOnly(New RecognizerInfo() {})
-#Else
             Return Array.AsReadOnly({New RecognizerInfo(New CultureInfo("en-US"))})
-#End If
         End Function
 
         Public Sub New()
