@@ -102,8 +102,19 @@ Public Class TriggerTests
         Return True
     End Function
 
+    ''' <summary>
+    ''' Mono refuses an open that meets another open of the same file (a stand-in's reader starting
+    ''' to follow it) as a sharing violation, so the append is tried again.
+    ''' </summary>
     Private Shared Sub Append(file As String, line As String)
-        IO.File.AppendAllText(file, line & vbLf)
+        For tries As Integer = 1 To 50
+            Try
+                IO.File.AppendAllText(file, line & vbLf)
+                Exit Sub
+            Catch ex As IOException When tries < 50
+                Thread.Sleep(20)
+            End Try
+        Next
     End Sub
 #End Region
 
