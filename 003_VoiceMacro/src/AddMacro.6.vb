@@ -149,7 +149,8 @@ Partial Public Class AddMacro
                 ' The search list is refreshed only while its panel is visible.
                 If ProfilesMacros.SplitContainer1.Panel1Collapsed = False Then ProfilesMacros.populateSearch()
             End If
-            Me.Close()
+            ' Mono ignores Close while another modal window is the active one; a result ends the dialog.
+            Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
