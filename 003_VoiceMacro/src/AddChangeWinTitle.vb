@@ -40,6 +40,7 @@ Public Class AddChangeWinTitle
             Me.Text = "Edit Change window title action"
         End If
 
+        txtTitle.ContextMenu = Nothing
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
 

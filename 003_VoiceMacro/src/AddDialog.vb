@@ -117,6 +117,7 @@ Public Class AddDialog
     ' the other windows and it takes no mouse input.
     BeginInvoke(New Action(Of IWin32Window)(AddressOf My.Forms.TestDialog.Show), Me)
 
+    txtText.ContextMenu = Nothing
     ' Add the standard placeholders
     ctmPlaceHolders.Items.Clear()
     FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)

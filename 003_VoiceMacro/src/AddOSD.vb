@@ -288,6 +288,9 @@ Public Class AddOSD
         Me.Focus()
         txtText.Focus()
 
+        txtText.ContextMenu = Nothing
+        txtX.ContextMenu = Nothing
+        txtY.ContextMenu = Nothing
         ' The menu is also rebuilt on each Opening.
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(Me.ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)

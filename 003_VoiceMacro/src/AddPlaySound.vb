@@ -71,6 +71,11 @@ Public Class AddPlaySound
             txtEnd.Text = PlaySoundAction.PlayEnd
             txtSoundDevice.Text = PlaySoundAction.SoundDevice
         End If
+        txtAudioFile.ContextMenu = Nothing
+        txtStart.ContextMenu = Nothing
+        txtEnd.ContextMenu = Nothing
+        txtVolume.ContextMenu = Nothing
+        txtSoundDevice.ContextMenu = Nothing
         ' Place Holder Sub Menu stuff
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
@@ -362,6 +367,7 @@ Public Class AddPlaySound
     End Sub
 
     Private Sub ctmPlaceHolders_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ctmPlaceHolders.Opening
+        ctmPlaceHolders.SourceControl.Focus()
         ctmPlaceHolders.Items.Clear()
         ' The menu is cleared and refilled on every opening so items are never duplicated.
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)

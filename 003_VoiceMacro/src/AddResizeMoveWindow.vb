@@ -42,6 +42,10 @@ Public Class AddResizeMoveWindow
 
     Private Sub AddResizeMoveWindow_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         SetWindowTitle()
+        txtWidth.ContextMenu = Nothing
+        txtHeight.ContextMenu = Nothing
+        txtX.ContextMenu = Nothing
+        txtY.ContextMenu = Nothing
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
         ' Fills the target list and selects the stored title. AddNew must be set before the form
@@ -173,6 +177,7 @@ Public Class AddResizeMoveWindow
     End Sub
 
     Private Sub ctmPlaceHolders_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ctmPlaceHolders.Opening
+        ctmPlaceHolders.SourceControl.Focus()
         ' The menu is rebuilt on every opening.
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)

@@ -158,6 +158,7 @@ Public Class AddRunOtherMacro
         dgMacros.Focus()
 
 
+        txtText.ContextMenu = Nothing
         Me.ctmPlaceHolders.Items.Clear()
         Modules.FillToolStrip(Me.ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
 

@@ -61,6 +61,9 @@ Public Class AddSendToPlugin
             End If
 
         End If
+        txtParam1.ContextMenu = Nothing
+        txtParam2.ContextMenu = Nothing
+        txtParam3.ContextMenu = Nothing
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
     End Sub
@@ -145,6 +148,7 @@ Public Class AddSendToPlugin
     End Sub
 
     Private Sub ctmPlaceHolders_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ctmPlaceHolders.Opening
+        ctmPlaceHolders.SourceControl.Focus()
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
     End Sub

@@ -52,6 +52,7 @@ Public Class AddSendVirtualKeys
             cbTarget.Text = SendVirtualKeys.TargetWindow
         End If
 
+        txtText.ContextMenu = Nothing
         ctmPlaceHolders.Items.Clear()
 
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)

@@ -63,6 +63,7 @@ Public Class AddSetVariable
             Me.Text = "Edit Set variable action"
         End If
 
+        txtValue.ContextMenu = Nothing
         ctmPlaceHolders.Items.Clear()
         Call FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
         ' Must run after the menu is filled, because the check reads the menu items. With an empty

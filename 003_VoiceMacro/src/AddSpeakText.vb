@@ -96,6 +96,8 @@ Public Class AddSpeakText
 			txtSoundDevice.Text = SpeakTextAction.SoundDevice
 
 		End If
+		txtText.ContextMenu = Nothing
+		txtSoundDevice.ContextMenu = Nothing
 		ctmPlaceHolders.Items.Clear()
 		FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
 	End Sub
@@ -305,6 +307,7 @@ Public Class AddSpeakText
 	End Sub
 
 	Private Sub ctmPlaceHolders_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ctmPlaceHolders.Opening
+		ctmPlaceHolders.SourceControl.Focus()
 		' The menu is rebuilt on every opening so the placeholders are always current.
 		ctmPlaceHolders.Items.Clear()
 		FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)

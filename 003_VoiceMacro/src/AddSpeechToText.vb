@@ -172,6 +172,7 @@ Public Class AddSpeechToText
 		If TypeOf e.Control Is TextBox Then
 			With DirectCast(e.Control, TextBox)
 				.ContextMenuStrip = ctmPlaceHolders
+				.ContextMenu = Nothing
 			End With
 		End If
 	End Sub

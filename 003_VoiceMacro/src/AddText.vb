@@ -51,6 +51,7 @@ Public Class AddText
             nudClickDelay.Value = InsertTextAction.ClickDelay
         End If
 
+        txtText.ContextMenu = Nothing
         ctmPlaceHolders.Items.Clear()
         FillToolStrip(ctmPlaceHolders, AddressOf PlaceHoldersSubMenu_clicked, False)
     End Sub

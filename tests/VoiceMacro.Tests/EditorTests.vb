@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -630,6 +630,38 @@ Public Class EditorTests
         OnOwnThread(AddressOf PickARedPixel)
 
         Assert.Equal("255 0 0 at " & (Screen.PrimaryScreen.Bounds.X + 7) & "," & (Screen.PrimaryScreen.Bounds.Y + 9), picked)
+    End Sub
+
+    Private landed As String
+
+    ''' <summary>Opens an action dialog of a new macro in the editor, as "Add New" and the action menu do.</summary>
+    Private Shared Sub ShowActionDialog(d As Form)
+        Editor(Profile("P"))
+        Global.VoiceMacro.My.MyProject.Forms.AddMacro.CurrentCommand = New Main.Commands With {.GUID = Guid.NewGuid.ToString, .RecocnitionText = "hello"}
+        d.GetType.GetField("AddNew").SetValue(d, True)
+        d.ShowDialog()
+    End Sub
+
+    Private Sub ShowSpeakText()
+        ShowActionDialog(Global.VoiceMacro.My.MyProject.Forms.AddSpeakText)
+    End Sub
+
+    ''' <summary>A right-click in the sound device box, then {ProfileName} chosen from the menu it opens.</summary>
+    Private Function RightClickSoundDevice(f As Form) As DialogResult
+        Dim d As AddSpeakText = CType(f, AddSpeakText)
+        CallPrivate(d.txtSoundDevice, "WndProc", Message.Create(d.txtSoundDevice.Handle, &H204, New IntPtr(2), New IntPtr(&H50005)))
+        CallPrivate(d.txtSoundDevice, "WndProc", Message.Create(d.txtSoundDevice.Handle, &H205, IntPtr.Zero, New IntPtr(&H50005)))
+        If d.ctmPlaceHolders.Visible Then CType(d.ctmPlaceHolders.Items("Misc"), ToolStripMenuItem).DropDownItems(0).PerformClick()
+        d.ctmPlaceHolders.Close()
+        landed = d.txtText.Text & "|" & d.txtSoundDevice.Text
+        Return DialogResult.Cancel
+    End Function
+
+    <Fact>
+    Public Sub ARightClickedBoxTakesThePlaceholderChosenFromItsMenu()
+        OnOwnThread(AddressOf ShowSpeakText, AddressOf RightClickSoundDevice)
+
+        Assert.Equal("|{ProfileName}", landed)
     End Sub
 #End Region
 
