@@ -116,6 +116,7 @@ Public Class AddDialog
     ' opens inside this dialog's modal loop: shown before the loop starts, Mono disables it with
     ' the other windows and it takes no mouse input.
     BeginInvoke(New Action(Of IWin32Window)(AddressOf My.Forms.TestDialog.Show), Me)
+    BeginInvoke(New Func(Of Boolean)(AddressOf txtText.Focus))
 
     txtText.ContextMenu = Nothing
     ' Add the standard placeholders

@@ -241,6 +241,7 @@ Public Class AddOSD
         ' inside this dialog's modal loop: shown before the loop starts, Mono disables it with the
         ' other windows and it takes no mouse input.
         BeginInvoke(New Action(Of IWin32Window)(AddressOf TestOSD.Show), Me)
+        BeginInvoke(New Func(Of Boolean)(AddressOf txtText.Focus))
 
         Me.cbScreen.Items.Clear()
 

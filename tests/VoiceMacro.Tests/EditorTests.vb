@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -633,6 +633,7 @@ Public Class EditorTests
     End Sub
 
     Private landed As String
+    Private focused As Boolean
 
     ''' <summary>Opens an action dialog of a new macro in the editor, as "Add New" and the action menu do.</summary>
     Private Shared Sub ShowActionDialog(d As Form)
@@ -662,6 +663,23 @@ Public Class EditorTests
         OnOwnThread(AddressOf ShowSpeakText, AddressOf RightClickSoundDevice)
 
         Assert.Equal("|{ProfileName}", landed)
+    End Sub
+
+    Private Sub ShowDialogDesigner()
+        ShowActionDialog(Global.VoiceMacro.My.MyProject.Forms.AddDialog)
+    End Sub
+
+    Private Function TextBoxFocused(f As Form) As DialogResult
+        Dim d As AddDialog = CType(f, AddDialog)
+        focused = Global.VoiceMacro.My.MyProject.Forms.TestDialog.Visible And d.txtText.Focused
+        Return DialogResult.Cancel
+    End Function
+
+    <Fact>
+    Public Sub TheDialogDesignerOpensWithItsTextBoxFocusedBesideItsPreview()
+        OnOwnThread(AddressOf ShowDialogDesigner, AddressOf TextBoxFocused)
+
+        Assert.True(focused)
     End Sub
 #End Region
 
