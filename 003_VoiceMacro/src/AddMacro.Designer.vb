@@ -1288,7 +1288,7 @@ Partial Class AddMacro
         '
         Me.btnCancel.Anchor = System.Windows.Forms.AnchorStyles.Right
         Me.btnCancel.AutoSize = True
-        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnCancel.Location = New System.Drawing.Point(175, 3)
         Me.btnCancel.Margin = New System.Windows.Forms.Padding(3, 3, 0, 3)
         Me.btnCancel.Name = "btnCancel"

@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, editor Cancel"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -630,6 +630,42 @@ Public Class EditorTests
         OnOwnThread(AddressOf PickARedPixel)
 
         Assert.Equal("255 0 0 at " & (Screen.PrimaryScreen.Bounds.X + 7) & "," & (Screen.PrimaryScreen.Bounds.Y + 9), picked)
+    End Sub
+
+    Private prompts As Integer
+    Private promptsAfterFirstClick As Integer
+
+    Private Sub ShowNewMacroEditor()
+        Editor(Profile("P"))
+        Global.VoiceMacro.My.MyProject.Forms.AddMacro.AddNew = True
+        Global.VoiceMacro.My.MyProject.Forms.AddMacro.ShowDialog()
+    End Sub
+
+    ''' <summary>A typed phrase, then Cancel clicked twice; the save prompt is answered Cancel, then No.</summary>
+    Private Sub TypeAndCancelTwice()
+        Dim am As AddMacro = Global.VoiceMacro.My.MyProject.Forms.AddMacro
+        am.txtRecocnitionText.Text = "hello"
+        am.btnCancel.PerformClick()
+        promptsAfterFirstClick = prompts
+        am.btnCancel.PerformClick()
+    End Sub
+
+    Private Function AnswerCancelThenNo(f As Form) As DialogResult
+        If TypeOf f Is AddMacro Then
+            f.BeginInvoke(New MethodInvoker(AddressOf TypeAndCancelTwice))
+            Return DialogResult.None
+        End If
+        prompts += 1
+        If prompts = 1 Then Return DialogResult.Cancel
+        Return DialogResult.No
+    End Function
+
+    <Fact>
+    Public Sub CancelInTheMacroEditorAsksOncePerClick()
+        OnOwnThread(AddressOf ShowNewMacroEditor, AddressOf AnswerCancelThenNo)
+
+        Assert.Equal(1, promptsAfterFirstClick)
+        Assert.Equal(2, prompts)
     End Sub
 #End Region
 
