@@ -824,6 +824,8 @@ Partial Public Class ProfilesMacros
             End Try
         End If
 
+        ' The keyboard comes back to this window, as after the import dialog.
+        Me.Focus()
     End Sub
 
 #End Region

@@ -12,8 +12,10 @@ Partial Public Class ProfilesMacros
         Dim Res As System.Windows.Forms.DialogResult
         Res = OpenFileDialog.ShowDialog(Me)
 
-        If Res <> Windows.Forms.DialogResult.OK Then Exit Sub
-        Import(OpenFileDialog.FileName, False)
+        If Res = Windows.Forms.DialogResult.OK Then Import(OpenFileDialog.FileName, False)
+        ' Mono hands the keyboard back to no control when a dialog closes, so keys (Ctrl for Save)
+        ' would miss this window; focusing it returns the keyboard to its active control.
+        Me.Focus()
     End Sub
 
     ''' <summary>

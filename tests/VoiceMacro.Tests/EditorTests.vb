@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, editor Cancel"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, editor Cancel, keys after a file dialog"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -634,6 +634,7 @@ Public Class EditorTests
 
     Private prompts As Integer
     Private promptsAfterFirstClick As Integer
+    Private keyboardBack As Boolean
 
     Private Sub ShowNewMacroEditor()
         Editor(Profile("P"))
@@ -666,6 +667,21 @@ Public Class EditorTests
 
         Assert.Equal(1, promptsAfterFirstClick)
         Assert.Equal(2, prompts)
+    End Sub
+
+    ''' <summary>The window shown, Import clicked and its file dialog cancelled.</summary>
+    Private Sub CancelAnImport()
+        Dim pm As ProfilesMacros = Editor(Profile("P", Macro("open")))
+        pm.Show()
+        CallPrivate(pm, "btnImport_Click", pm, EventArgs.Empty)
+        keyboardBack = pm.ContainsFocus
+    End Sub
+
+    <Fact>
+    Public Sub TheKeyboardComesBackToTheWindowAfterItsFileDialog()
+        OnOwnThread(AddressOf CancelAnImport)
+
+        Assert.True(keyboardBack)
     End Sub
 #End Region
 
