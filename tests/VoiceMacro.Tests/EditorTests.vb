@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus, editor Cancel, keys after a file dialog"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -680,6 +680,58 @@ Public Class EditorTests
         OnOwnThread(AddressOf ShowDialogDesigner, AddressOf TextBoxFocused)
 
         Assert.True(focused)
+    End Sub
+
+    Private prompts As Integer
+    Private promptsAfterFirstClick As Integer
+    Private keyboardBack As Boolean
+
+    Private Sub ShowNewMacroEditor()
+        Editor(Profile("P"))
+        Global.VoiceMacro.My.MyProject.Forms.AddMacro.AddNew = True
+        Global.VoiceMacro.My.MyProject.Forms.AddMacro.ShowDialog()
+    End Sub
+
+    ''' <summary>A typed phrase, then Cancel clicked twice; the save prompt is answered Cancel, then No.</summary>
+    Private Sub TypeAndCancelTwice()
+        Dim am As AddMacro = Global.VoiceMacro.My.MyProject.Forms.AddMacro
+        am.txtRecocnitionText.Text = "hello"
+        am.btnCancel.PerformClick()
+        promptsAfterFirstClick = prompts
+        am.btnCancel.PerformClick()
+    End Sub
+
+    Private Function AnswerCancelThenNo(f As Form) As DialogResult
+        If TypeOf f Is AddMacro Then
+            f.BeginInvoke(New MethodInvoker(AddressOf TypeAndCancelTwice))
+            Return DialogResult.None
+        End If
+        prompts += 1
+        If prompts = 1 Then Return DialogResult.Cancel
+        Return DialogResult.No
+    End Function
+
+    <Fact>
+    Public Sub CancelInTheMacroEditorAsksOncePerClick()
+        OnOwnThread(AddressOf ShowNewMacroEditor, AddressOf AnswerCancelThenNo)
+
+        Assert.Equal(1, promptsAfterFirstClick)
+        Assert.Equal(2, prompts)
+    End Sub
+
+    ''' <summary>The window shown, Import clicked and its file dialog cancelled.</summary>
+    Private Sub CancelAnImport()
+        Dim pm As ProfilesMacros = Editor(Profile("P", Macro("open")))
+        pm.Show()
+        CallPrivate(pm, "btnImport_Click", pm, EventArgs.Empty)
+        keyboardBack = pm.ContainsFocus
+    End Sub
+
+    <Fact>
+    Public Sub TheKeyboardComesBackToTheWindowAfterItsFileDialog()
+        OnOwnThread(AddressOf CancelAnImport)
+
+        Assert.True(keyboardBack)
     End Sub
 #End Region
 
