@@ -406,7 +406,12 @@ Partial Public Class Main
                 If Not cmds(c).UseScheduler OrElse cmds(c).Inactive OrElse cmds(c).Schedulers Is Nothing Then Continue For
                 For s As Integer = 0 To cmds(c).Schedulers.Length - 1
                     Dim key As String = _Profiles(p).GUID & "/" & cmds(c).GUID & "/" & s
-                    Dim text As String = SetScheduler.SetNextStart(cmds(c).Schedulers(s))
+                    Dim text As String
+                    ' SetNextStart counts a finite repeat down each time it gives the next step, so
+                    ' the step asked for after the last run is kept until it is due.
+                    With cmds(c).Schedulers(s)
+                        If .RepeatChecked AndAlso .RepeatCount > 0 AndAlso .LastEvent <> DateTime.MinValue Then text = .NextEvent.ToString Else text = SetScheduler.SetNextStart(cmds(c).Schedulers(s))
+                    End With
                     Dim due As DateTime = cmds(c).Schedulers(s).NextEvent
                     If due <> DateTime.MinValue AndAlso due <= Now AndAlso Not ScheduleStarted.ContainsKey(key) Then
                         ScheduleStarted(key) = due

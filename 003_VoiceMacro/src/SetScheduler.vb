@@ -412,8 +412,9 @@ Public Class SetScheduler
                     End If
                 End If
             Else
+                ' The count has run out. LastEvent stays, so no new cycle is seeded in this
+                ' occurrence; the run at the next occurrence sets the count again.
                 schedule.RepeatCount = -1
-                schedule.LastEvent = Date.MinValue
                 schedule.HasStarted = False
             End If
         Else

@@ -478,15 +478,19 @@ Public Class TriggerTests
     End Sub
 
     <Fact>
-    Public Sub RepeatingScheduleRunsAtItsStartAndAtEachStepUntilItsEnd()
-        Dim steps As Main.Scheduler = Soon(2)
+    Public Sub RepeatingScheduleRunsAtItsStartAndAtEachStepUntilItsEndOrItsCount()
+        Dim steps As Main.Scheduler = Soon(3)
         steps.RepeatChecked = True
-        WithMain({Profile("Game", ScheduledMacro("step", steps))}, AddressOf RunsAtEachStep)
+        Dim counted As Main.Scheduler = steps
+        counted.RepeatTimes = 1
+        WithMain({Profile("Game", ScheduledMacro("step", steps), ScheduledMacro("twice", counted))}, AddressOf RunsAtEachStep)
     End Sub
 
     Private Shared Sub RunsAtEachStep(f As Main)
         RunScheduler(f)
-        Assert.Equal(2, Ran(f, "step", "Scheduler"))
+        Assert.Equal(3, Ran(f, "step", "Scheduler"))
+        ' Repeated once: its start and one step, though its event lasts two steps more.
+        Assert.Equal(2, Ran(f, "twice", "Scheduler"))
     End Sub
 
     <Fact>
