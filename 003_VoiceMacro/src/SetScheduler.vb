@@ -337,13 +337,13 @@ Public Class SetScheduler
             'then use them to add to the start date to get
             'the schedule end (after start time, there must end at same day, or at next day)
             Dim addday As Integer = 0
-            ' From and To at the same time of day give a zero-length window. When To is not after
-            ' From, the window crosses midnight and ends the next day. Example: From 22:00 to
-            ' 02:00, starting 5 March 22:00, ends 6 March 02:00.
+            ' From and To at the same time of day give a zero-length window. Otherwise it ends at
+            ' To, on the start's day, or the next day when To is not after From. Example: From
+            ' 22:00 to 02:00, starting 5 March 22:00, ends 6 March 02:00.
             If New Date(_NowTime.Year, _NowTime.Month, _NowTime.Day, schedule.FromToTimeStart.Hour, schedule.FromToTimeStart.Minute, schedule.FromToTimeStart.Second) = New Date(_NowTime.Year, _NowTime.Month, _NowTime.Day, schedule.FromToTimeEnd.Hour, schedule.FromToTimeEnd.Minute, schedule.FromToTimeEnd.Second) Then
                 nextend = nextstart
-            ElseIf Not New Date(_NowTime.Year, _NowTime.Month, _NowTime.Day, schedule.FromToTimeEnd.Hour, schedule.FromToTimeEnd.Minute, schedule.FromToTimeEnd.Second) > New Date(_NowTime.Year, _NowTime.Month, _NowTime.Day, schedule.FromToTimeStart.Hour, schedule.FromToTimeStart.Minute, schedule.FromToTimeStart.Second) Then
-                addday = 1
+            Else
+                If Not New Date(_NowTime.Year, _NowTime.Month, _NowTime.Day, schedule.FromToTimeEnd.Hour, schedule.FromToTimeEnd.Minute, schedule.FromToTimeEnd.Second) > New Date(_NowTime.Year, _NowTime.Month, _NowTime.Day, schedule.FromToTimeStart.Hour, schedule.FromToTimeStart.Minute, schedule.FromToTimeStart.Second) Then addday = 1
                 nextend = nextstart.Date.AddDays(addday).Add(New TimeSpan(schedule.FromToTimeEnd.Hour, schedule.FromToTimeEnd.Minute, schedule.FromToTimeEnd.Second))
             End If
         Else

@@ -528,6 +528,9 @@ Public Class TriggerTests
             yesterday.StartDate = Date.Today.AddDays(-1)
             Assert.Equal("None", s.SetNextStart(yesterday))
             Assert.Equal(Date.MinValue, yesterday.NextEvent)
+            Dim window As New Main.Scheduler With {.Active = True, .StartDayChecked = True, .StartDate = Date.Today.AddDays(1), .FromToChecked = True,
+                                                   .FromToTimeStart = Date.Today.AddHours(10.5), .FromToTimeEnd = Date.Today.AddHours(11)}
+            Assert.Equal(CStr(Date.Today.AddDays(1).AddHours(10.5)) & " until " & CStr(Date.Today.AddDays(1).AddHours(11)), s.SetNextStart(window))
             tomorrow.Active = False
             Assert.Equal("Not active", s.SetNextStart(tomorrow))
             Assert.Equal(Date.MinValue, tomorrow.NextEvent)
