@@ -478,15 +478,19 @@ Public Class TriggerTests
     End Sub
 
     <Fact>
-    Public Sub RepeatingScheduleRunsAtItsStartAndAtEachStepUntilItsEnd()
-        Dim steps As Main.Scheduler = Soon(2)
+    Public Sub RepeatingScheduleRunsAtItsStartAndAtEachStepUntilItsEndOrItsCount()
+        Dim steps As Main.Scheduler = Soon(3)
         steps.RepeatChecked = True
-        WithMain({Profile("Game", ScheduledMacro("step", steps))}, AddressOf RunsAtEachStep)
+        Dim counted As Main.Scheduler = steps
+        counted.RepeatTimes = 1
+        WithMain({Profile("Game", ScheduledMacro("step", steps), ScheduledMacro("twice", counted))}, AddressOf RunsAtEachStep)
     End Sub
 
     Private Shared Sub RunsAtEachStep(f As Main)
         RunScheduler(f)
-        Assert.Equal(2, Ran(f, "step", "Scheduler"))
+        Assert.Equal(3, Ran(f, "step", "Scheduler"))
+        ' Repeated once: its start and one step, though its event lasts two steps more.
+        Assert.Equal(2, Ran(f, "twice", "Scheduler"))
     End Sub
 
     <Fact>
@@ -524,6 +528,9 @@ Public Class TriggerTests
             yesterday.StartDate = Date.Today.AddDays(-1)
             Assert.Equal("None", s.SetNextStart(yesterday))
             Assert.Equal(Date.MinValue, yesterday.NextEvent)
+            Dim window As New Main.Scheduler With {.Active = True, .StartDayChecked = True, .StartDate = Date.Today.AddDays(1), .FromToChecked = True,
+                                                   .FromToTimeStart = Date.Today.AddHours(10.5), .FromToTimeEnd = Date.Today.AddHours(11)}
+            Assert.Equal(CStr(Date.Today.AddDays(1).AddHours(10.5)) & " until " & CStr(Date.Today.AddDays(1).AddHours(11)), s.SetNextStart(window))
             tomorrow.Active = False
             Assert.Equal("Not active", s.SetNextStart(tomorrow))
             Assert.Equal(Date.MinValue, tomorrow.NextEvent)
