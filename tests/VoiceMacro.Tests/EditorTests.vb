@@ -652,8 +652,10 @@ Public Class EditorTests
         Dim d As AddSpeakText = CType(f, AddSpeakText)
         CallPrivate(d.txtSoundDevice, "WndProc", Message.Create(d.txtSoundDevice.Handle, &H204, New IntPtr(2), New IntPtr(&H50005)))
         CallPrivate(d.txtSoundDevice, "WndProc", Message.Create(d.txtSoundDevice.Handle, &H205, IntPtr.Zero, New IntPtr(&H50005)))
-        If d.ctmPlaceHolders.Visible Then CType(d.ctmPlaceHolders.Items("Misc"), ToolStripMenuItem).DropDownItems(0).PerformClick()
-        d.ctmPlaceHolders.Close()
+        ' Chosen as a user does, through the opened submenu: only then Mono's menu lets the keyboard go.
+        Dim misc As ToolStripMenuItem = CType(d.ctmPlaceHolders.Items("Misc"), ToolStripMenuItem)
+        If d.ctmPlaceHolders.Visible Then misc.ShowDropDown()
+        If misc.DropDown.Visible Then misc.DropDownItems(0).PerformClick()
         landed = d.txtText.Text & "|" & d.txtSoundDevice.Text
         Return DialogResult.Cancel
     End Function
