@@ -186,7 +186,7 @@ Partial Class AddResizeMoveWindow
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 10.0!))
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.Controls.Add(Me.Label6, 0, 8)
+        Me.TableLayoutPanel1.Controls.Add(Me.Label6, 0, 7)
         Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel2, 0, 8)
         Me.TableLayoutPanel1.Controls.Add(Me.Label1, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.cbTarget, 0, 1)

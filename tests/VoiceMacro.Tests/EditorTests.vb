@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus, editor Cancel, keys after a file dialog"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus, editor Cancel, keys after a file dialog, Resize/move button row"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -734,6 +734,26 @@ Public Class EditorTests
         OnOwnThread(AddressOf CancelAnImport)
 
         Assert.True(keyboardBack)
+    End Sub
+
+    Private layout As String
+
+    Private Sub ShowResizeMoveWindow()
+        ShowActionDialog(Global.VoiceMacro.My.MyProject.Forms.AddResizeMoveWindow)
+    End Sub
+
+    ''' <summary>What the button row covers or stands above, if anything.</summary>
+    Private Function ButtonRowPlace(f As Form) As DialogResult
+        Dim d As AddResizeMoveWindow = CType(f, AddResizeMoveWindow)
+        layout = If(d.TableLayoutPanel2.Bounds.IntersectsWith(d.txtHeight.Bounds), "covers Height", "") & If(d.TableLayoutPanel2.Top < d.Label6.Bottom, " above the note", "")
+        Return DialogResult.Cancel
+    End Function
+
+    <Fact>
+    Public Sub TheResizeMoveButtonRowStandsBelowTheNote()
+        OnOwnThread(AddressOf ShowResizeMoveWindow, AddressOf ButtonRowPlace)
+
+        Assert.Equal("", layout)
     End Sub
 #End Region
 
