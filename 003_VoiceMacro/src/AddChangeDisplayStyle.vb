@@ -146,7 +146,7 @@ Public Class AddChangeDisplayStyle
             btnTest.Text = "Stop!"
             Do While Counter > 0 And btnTest.Text = "Stop!"
                 Counter -= 1
-                Me.Text = "Resize/Moving in " & Format(Math.Round(Counter / 30, 1), "0.0") & " seconds..."
+                Me.Text = "Resize/Moving in " & Format(Math.Round(Counter / 20, 1), "0.0") & " seconds..."
                 Application.DoEvents()
                 Threading.Thread.Sleep(50)
             Loop
@@ -194,13 +194,13 @@ Public Class AddChangeDisplayStyle
         End If
 
         ' Presence of the caption bits (&HC00000) decides the branch. Hiding or showing then
-        ' subtracts or adds the caption and sizing-frame bits (&HC40000) together.
+        ' clears or adds the caption and sizing-frame bits (&HC40000) together.
         If cbSetBorder.Checked Then
             Dim style As Long = NativeMethods.GetWindowLong(handle, WindowLongFlags.GWL_STYLE)
 
             If Me.rbBHide.Checked Then
                 If (style And &HC00000L) Then
-                    style -= &HC40000L
+                    style = style And Not &HC40000L
                     NativeMethods.SetWindowLongPtr(handle, WindowLongFlags.GWL_STYLE, style)
                 End If
 
@@ -211,7 +211,7 @@ Public Class AddChangeDisplayStyle
                 End If
             ElseIf Me.rbBToggle.Checked Then
                 If (style And &HC00000L) Then
-                    style -= &HC40000L
+                    style = style And Not &HC40000L
                     NativeMethods.SetWindowLongPtr(handle, WindowLongFlags.GWL_STYLE, style)
                 Else
                     style += &HC40000L
