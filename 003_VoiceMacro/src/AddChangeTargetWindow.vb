@@ -49,6 +49,7 @@ Public Class AddChangeTargetWindow
     End Sub
 
     Private Sub cbTarget_DropDown(sender As Object, e As EventArgs) Handles cbTarget.DropDown
+        Dim PreviousText As String = cbTarget.Text
         cbTarget.Items.Clear()
         cbTarget.Text = ""
         Dim CurrentlySelectedItem As String = ""
@@ -66,7 +67,9 @@ Public Class AddChangeTargetWindow
             End If
         Next
 
-        If AddNew = False Then
+        If e IsNot Nothing Then
+            cbTarget.Text = PreviousText
+        ElseIf AddNew = False Then
             cbTarget.SelectedText = AddMacro.CurrentCommand.MacroActions(AddMacro.dgSubComds.SelectedRows(0).Index).ChangeTargetWindow.TargetWindow
         Else
             cbTarget.SelectedIndex = 0
