@@ -44,6 +44,7 @@ Public Class AddFindWindowAndActivate
         Modules.FindWindowAndActivate(cbTarget.Text)
     End Sub
     Private Sub cbTarget_DropDown(sender As Object, e As EventArgs) Handles cbTarget.DropDown
+        Dim typed = cbTarget.Text
         cbTarget.Items.Clear()
         cbTarget.Text = ""
 
@@ -59,7 +60,9 @@ Public Class AddFindWindowAndActivate
             If i.Title = win Then Continue For
             cbTarget.Items.Add(i.Title)
         Next
-        If AddNew = False And win <> "" Then
+        If sender Is cbTarget AndAlso typed <> "" Then
+            cbTarget.Text = typed
+        ElseIf AddNew = False And win <> "" Then
             cbTarget.SelectedText = AddMacro.CurrentCommand.MacroActions(AddMacro.dgSubComds.SelectedRows(0).Index).FindWindowAndActivate
         Else
             cbTarget.SelectedIndex = 0
