@@ -95,10 +95,6 @@ Public Class AddGetKeyState
     Sub RefreshVariables()
         cbName.Items.Clear()
         cbName.Text = ""
-        Dim thisCommand As Integer = -1
-        If AddMacro.dgSubComds.SelectedRows.Count > 0 Then
-            thisCommand = AddMacro.dgSubComds.SelectedRows(0).Index
-        End If
         ' Collects names from SetVariable actions, skipping empty names and names already listed.
         If ProfilesMacros.CurrentProfiles Is Nothing = False Then
             For i = 0 To ProfilesMacros.CurrentProfiles.Length - 1
@@ -107,7 +103,7 @@ Public Class AddGetKeyState
                         If ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions Is Nothing = False Then
                             For k = 0 To ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions.Length - 1
                                 If ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions(k).MacroType = Main.MacroTypes.SetVariable Then
-                                    If ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions(k).SetVariable.Name.EndsWith("_g") Or ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions(k).SetVariable.Name.EndsWith("_s") Or j = thisCommand Then
+                                    If ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions(k).SetVariable.Name.EndsWith("_g") Or ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions(k).SetVariable.Name.EndsWith("_s") Then
                                         If cbName.FindStringExact(ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions(k).SetVariable.Name) = -1 Then
                                             If ProfilesMacros.CurrentProfiles(i).Commands(j).MacroActions(k).SetVariable.Name <> "" Then
                                                 '--- Add common profile placeholders / global variables
