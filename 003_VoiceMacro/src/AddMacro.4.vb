@@ -88,6 +88,7 @@ Partial Public Class AddMacro
     End Sub
 
     Private Sub CancelMethod(rowindex As Integer)
+        dgSubComds.CurrentCell = dgSubComds.Item(1, rowindex)
         dgSubComds.Item(1, rowindex).Selected = True
         dgSubComds.BeginEdit(False)
     End Sub
