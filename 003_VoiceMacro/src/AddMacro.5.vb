@@ -167,7 +167,7 @@ Partial Public Class AddMacro
                 End With
             Case Main.MacroType.StartStopIgnoreCommands '-------------------------------
                 With AddStartStop
-                    .Text = "Edit Start/stop listen action"
+                    .Text = "Edit Start/stop ignore commands action"
                     .lblPrompt.Text = "Select start, stop or toggle ignore commands"
                     .SetRadioButtons(CurrentCommand.MacroActions(dgSubComds.SelectedRows(0).Index).StartStopIgnoreCommands)
                     Dim x As DialogResult = .ShowDialog(Me)
