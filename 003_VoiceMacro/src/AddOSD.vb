@@ -420,7 +420,7 @@ Public Class AddOSD
             Dim Result As DialogResult = Me.FontDialog1.ShowDialog(Me)
             If Result = Windows.Forms.DialogResult.Cancel Then Exit Sub
             Me.CurrentLabel.Font = Me.FontDialog1.Font
-            Me.CurrentLabel.Height = Me.CurrentLabel.Font.GetHeight - 2
+            Me.CurrentLabel.Height = Me.CurrentLabel.Font.GetHeight + 3
         Catch ex As Exception
             MsgBox("Error: this font is not supported. Only TrueType fonts are supported.", MsgBoxStyle.Information, "VoiceMacro - Error")
         End Try
@@ -555,9 +555,9 @@ Public Class AddOSD
     ''' </summary>
     Private Sub cbSelectedText_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbSelectedText.SelectedIndexChanged
         If Me.CurrentLabel Is Nothing Then Exit Sub
-        If Me.cbSelectedText.Text.StartsWith(Me.CurrentLabel.Tag) Then Exit Sub
+        If Me.cbSelectedText.Text.StartsWith(Me.CurrentLabel.Tag & " (") Then Exit Sub
         For I = 0 To TestOSD.Controls.Count - 1
-            If Me.cbSelectedText.Text.StartsWith(TestOSD.Controls(I).Tag) Then
+            If Me.cbSelectedText.Text.StartsWith(TestOSD.Controls(I).Tag & " (") Then
                 Me.CurrentLabel = TestOSD.Controls(I)
                 TestOSD.OSD_MouseDown(Me.CurrentLabel, Nothing)
                 Exit For
