@@ -149,7 +149,7 @@ Partial Class AddPlaySound
         'OpenFileDialog1
         '
         Me.OpenFileDialog1.Filter = "Audio-Files (*.mp3, *.wav, *.wma, *.mp4, *.aac, *.aiff, *.aif, *.aifc, *.ulaw, *.g" &
-    "726)|*.mp3;*.wav;*.wma, *.mp4, *.aac, *.aiff, *.aif, *.aifc, *.ulaw, *.g726|All F" &
+    "726)|*.mp3;*.wav;*.wma;*.mp4;*.aac;*.aiff;*.aif;*.aifc;*.ulaw;*.g726|All F" &
     "iles|*.*"
         Me.OpenFileDialog1.Multiselect = True
         Me.OpenFileDialog1.Title = "Select Audio File(s)"
