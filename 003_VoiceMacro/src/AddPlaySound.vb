@@ -107,15 +107,15 @@ Public Class AddPlaySound
                 Dim playend As Int64
                 If txtAudioFile.Text.Contains(";") Then
                     ' Entries are not trimmed; an empty entry, such as one left by a trailing ";",
-                    ' fails path resolution below if it is chosen.
+                    ' fails below if it is chosen.
                     Dim audiofiles As String() = txtAudioFile.Text.Split(";"c)
                     audiofile = audiofiles(GetRandom(0, audiofiles.Length - 1))
                 Else
                     audiofile = txtAudioFile.Text
                 End If
                 Try
-                    ' Relative paths resolve against the process's current directory.
-                    audiofile = IO.Path.GetFullPath(audiofile)
+                    ' Relative paths resolve against the executable's folder.
+                    audiofile = IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), audiofile))
                 Catch ex As Exception
                     MsgBox("Error trying to resolve audio file path: " & vbNewLine & ex.Message.ToString, MsgBoxStyle.Information, "Error!")
                     Exit Sub
@@ -229,6 +229,9 @@ Public Class AddPlaySound
                     wavePlayer.Play()
                 Catch ex As Exception
                     MsgBox("Error while trying to play sound:" & vbNewLine & ex.Message.ToString, MsgBoxStyle.Critical, "VoiceMacro - Error")
+                    RemoveHandler wavePlayer.PlaybackStopped, AddressOf PlayBackStopped
+                    wavePlayer.Dispose()
+                    audioFileReader.Dispose()
                     wavePlayer = Nothing
                     audioFileReader = Nothing
                 End Try
@@ -250,7 +253,9 @@ Public Class AddPlaySound
             wavePlayer.Dispose()
         End If
         waveSource = Nothing
-        audioFileReader.Dispose()
+        If Not audioFileReader Is Nothing Then
+            audioFileReader.Dispose()
+        End If
         btnTest.Text = "Test"
     End Sub
 
@@ -295,6 +300,7 @@ Public Class AddPlaySound
         End If
 
         If path2dirfile <> "" Then
+            path2dirfile = ResolveFilePath(path2dirfile)
             If IO.File.Exists(path2dirfile) Then
                 OpenFileDialog1.FileName = IO.Path.GetFileName(path2dirfile)
                 ' GetFullPath is needed because stored paths may be relative.
