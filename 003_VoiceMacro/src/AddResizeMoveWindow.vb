@@ -74,13 +74,13 @@ Public Class AddResizeMoveWindow
             ' "*" is handled the same as "[Active window]".
             If cbTarget.Text = "*" Or cbTarget.Text = "[Active window]" Then
                 ' Countdown gives time to switch to the target window: 60 passes with a 50 ms
-                ' sleep each, so at least 3 seconds. The title shows i/30 to one decimal, e.g. i =
-                ' 45 shows "1.5".
+                ' sleep each, so at least 3 seconds. The title shows i/20 to one decimal, e.g. i =
+                ' 30 shows "1.5".
                 Dim i As Integer = 60
                 btnTest.Text = "Stop!"
                 While (i > 0 And btnTest.Text = "Stop!")
                     i -= 1
-                    Me.Text = "Resize/Moving in " & Format(Math.Round(i / 30, 1), "0.0") & " seconds..."
+                    Me.Text = "Resize/Moving in " & Format(Math.Round(i / 20, 1), "0.0") & " seconds..."
                     ' Lets a second click on the button run this handler again during the loop.
                     ' The button text is the stop flag.
                     Application.DoEvents()
@@ -98,11 +98,11 @@ Public Class AddResizeMoveWindow
             Dim y As String = txtHeight.Text
             Dim X2 As String = txtX.Text
             Dim Y2 As String = txtY.Text
-            ' Blank fields become "0" so CInt gets a number.
-            If x = "" Then x = "0"
-            If y = "" Then y = "0"
-            If X2 = "" Then X2 = "0"
-            If Y2 = "" Then Y2 = "0"
+            ' Blank or unused fields become "0" so CInt gets a number.
+            If x = "" Or Not cbResize.Checked Then x = "0"
+            If y = "" Or Not cbResize.Checked Then y = "0"
+            If X2 = "" Or Not cbMove.Checked Then X2 = "0"
+            If Y2 = "" Or Not cbMove.Checked Then Y2 = "0"
             ' The process name is passed empty, matching the form's note that SetWinExeName does
             ' not apply to Test.
             Modules.ResizeMoveWindow(cbTarget.Text, cbResize.Checked, CInt(x), CInt(y), cbMove.Checked, CInt(X2), CInt(Y2), "")
