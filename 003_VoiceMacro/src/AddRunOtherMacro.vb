@@ -77,7 +77,7 @@ Public Class AddRunOtherMacro
             Me.Close()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -386,6 +386,8 @@ Public Class AddRunOtherMacro
 
         ' With no selection, the backward search checks only row 0.
         Dim from As Integer = 0
+
+        If dgMacros.Rows.Count = 0 Then Exit Sub
 
         If dgMacros.SelectedRows.Count > 0 Then
 
