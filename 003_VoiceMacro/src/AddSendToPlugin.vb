@@ -77,11 +77,13 @@ Public Class AddSendToPlugin
         Me.SendToPluginAction.Synch = cbSynch.Checked
         ' PluginID is only overwritten on a match. If several plugins share a display name, the
         ' last one wins. With no match, the ID the action already had is kept.
-        For Each kvp As KeyValuePair(Of Main.Plugin, vmAPI.vmInterface) In Main._Plugins
-            If kvp.Key.DisplayName = cbPlugins.Text Then
-                Me.SendToPluginAction.PluginID = kvp.Key.ID
-            End If
-        Next
+        If Not Main._Plugins Is Nothing Then
+            For Each kvp As KeyValuePair(Of Main.Plugin, vmAPI.vmInterface) In Main._Plugins
+                If kvp.Key.DisplayName = cbPlugins.Text Then
+                    Me.SendToPluginAction.PluginID = kvp.Key.ID
+                End If
+            Next
+        End If
         ' Nothing is saved while no plugin ID is known; the dialog stays open.
         If Me.SendToPluginAction.PluginID = "" Then Exit Sub
         Me.SendToPluginAction.PluginName = cbPlugins.Text
@@ -113,11 +115,13 @@ Public Class AddSendToPlugin
     End Sub
 
     Private Sub cbPlugins_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbPlugins.SelectedIndexChanged
-        For Each kvp As KeyValuePair(Of Main.Plugin, vmAPI.vmInterface) In Main._Plugins
-            If kvp.Key.DisplayName = cbPlugins.Text Then
-                txtPluginDescription.Text = kvp.Key.Description
-            End If
-        Next
+        If Not Main._Plugins Is Nothing Then
+            For Each kvp As KeyValuePair(Of Main.Plugin, vmAPI.vmInterface) In Main._Plugins
+                If kvp.Key.DisplayName = cbPlugins.Text Then
+                    txtPluginDescription.Text = kvp.Key.Description
+                End If
+            Next
+        End If
     End Sub
 
     ''' <summary>
