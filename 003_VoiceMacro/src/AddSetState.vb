@@ -144,6 +144,7 @@ Public Class AddSetState
 			' f counts every command, including skipped ones, so it stays equal to the Commands
 			' array index.
 			f = f + 1
+			If xCommands.MacroActions Is Nothing Then Continue For
 			For i = 0 To xCommands.MacroActions.Count - 1
 				If xCommands.MacroActions(i).MacroType = Main.MacroAction.enuMacroType.macToggle Or xCommands.MacroActions(i).MacroType = Main.MacroAction.enuMacroType.macRotate Then
 					If (xCommands.MacroActions(i).MacroType = Main.MacroAction.enuMacroType.macToggle And cbSetToggle.Checked) Or (xCommands.MacroActions(i).MacroType = Main.MacroAction.enuMacroType.macRotate And cbSetRotate.Checked) Then xDo = True
