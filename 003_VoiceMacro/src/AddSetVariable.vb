@@ -267,7 +267,7 @@ Public Class AddSetVariable
     Private Sub RichTextBox1_KeyUp(sender As Object, e As KeyEventArgs) Handles rtbDescription.KeyUp
         ' rtbDescription has ShortcutsEnabled off, so copying is done here by hand.
         If e.Control And e.KeyCode = Keys.C Then
-            Clipboard.SetText(rtbDescription.SelectedText)
+            If rtbDescription.SelectedText <> "" Then Clipboard.SetText(rtbDescription.SelectedText)
         End If
     End Sub
 
