@@ -43,6 +43,13 @@ Public Class AddSpeakText
 	End Sub
 
 	Private Sub AddSpeakText_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+		If wavePlayer Is Nothing = False Then
+			RemoveHandler wavePlayer.PlaybackStopped, AddressOf PlayBackStopped
+			wavePlayer.Stop()
+			wavePlayer.Dispose()
+			wavePlayer = Nothing
+		End If
+		waveSource = Nothing
 		If speaker Is Nothing = False Then
 			Try
 				' The handler is detached before cancelling so the SpeakCompleted raised by the
@@ -125,6 +132,10 @@ Public Class AddSpeakText
 			End If
 			btnSpeakTest.Text = "Test"
 		Else
+			If speaker Is Nothing = False Then
+				RemoveHandler speaker.SpeakCompleted, AddressOf SpeakCompleted
+				speaker.Dispose()
+			End If
 			speaker = New SpeechSynthesizer
 			' Only a numeric value other than "0" routes audio through NAudio; an empty field or
 			' "0" speaks asynchronously on the default output.
@@ -203,6 +214,14 @@ Public Class AddSpeakText
 					AddHandler wavePlayer.PlaybackStopped, AddressOf PlayBackStopped
 					wavePlayer.Play()
 				Catch ex As Exception
+					MsgBox("Error trying to play on sound device:" & Chr(13) & Chr(10) & ex.Message.ToString)
+					btnSpeakTest.Text = "Test"
+					If wavePlayer Is Nothing = False Then
+						RemoveHandler wavePlayer.PlaybackStopped, AddressOf PlayBackStopped
+						wavePlayer.Dispose()
+						wavePlayer = Nothing
+					End If
+					waveSource = Nothing
 
 				End Try
 			Else
