@@ -180,6 +180,7 @@ Public Class AddSpeechToText
 		If e.Button = Windows.Forms.MouseButtons.Right Then
 			If Not dgPhrases.IsCurrentCellInEditMode Then Exit Sub
 			If dgPhrases.SelectedCells.Count = 0 Then Exit Sub
+			If Not TypeOf dgPhrases.EditingControl Is TextBox Then Exit Sub
 			ctmPlaceHolders.Show(MousePosition)
 		End If
 	End Sub
