@@ -96,9 +96,9 @@ Public Class CrashHandler
             ' This setting applies to the whole process, not just this request.
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             Dim reportstring As String = "OS Version: " & Caption & " " & OSArchitecture & " " & CSDVersion & vbCrLf & "VoiceMacro Version: " & Application.ProductVersion.ToString & vbCrLf & vbCrLf & "Exception:" & vbCrLf & "   " & exc.Message.ToString.Replace(".vb:", ": ") & vbCrLf & vbCrLf & "Stacktrace:" & vbCrLf & exc.StackTrace.Replace("E:\Data\Visual Studio 2015\Projects\VoiceMacro\VoiceMacro\", "").Replace(".vb:", ": ")
-            ' The body is not URL-encoded, so & < > and " become placeholders to keep the form
-            ' field intact. For example, "a&b" is sent as "a(ND)b".
-            reportstring = "report=" & reportstring.Replace("&", "(ND)").Replace(">", "(gt)").Replace("<", "(lt)").Replace("""", "(quote)")
+            ' & < > and " become placeholders, and the field is then URL-encoded. For example,
+            ' "a&b" arrives as "a(ND)b".
+            reportstring = "report=" & WebUtility.UrlEncode(reportstring.Replace("&", "(ND)").Replace(">", "(gt)").Replace("<", "(lt)").Replace("""", "(quote)"))
             Dim request As WebRequest = WebRequest.Create("https://crashreports.example/crashreports/index.php")
             Dim byteArray As Byte() = Encoding.UTF8.GetBytes(reportstring)
 
@@ -108,24 +108,30 @@ Public Class CrashHandler
 
             ' Get the request stream.
             Dim dataStream As IO.Stream = request.GetRequestStream()
-            ' Write the data to the request stream.
-            dataStream.Write(byteArray, 0, byteArray.Length)
-            ' Close the Stream object.
-            dataStream.Close()
+            Try
+                ' Write the data to the request stream.
+                dataStream.Write(byteArray, 0, byteArray.Length)
+            Finally
+                ' Close the Stream object.
+                dataStream.Close()
+            End Try
 
             ' Get the response.
-            Dim response As WebResponse = request.GetResponse()
+            Dim responseFromServer As String = Nothing
+            Using response As WebResponse = request.GetResponse()
 
-            ' Get the stream containing content returned by the server.
-            dataStream = response.GetResponseStream()
-            ' Open the stream using a StreamReader for easy access.
-            Dim reader As New IO.StreamReader(dataStream)
-            ' Read the content.
-            Dim responseFromServer As String = reader.ReadToEnd()
-            ' Clean up the streams.
-            reader.Close()
-            dataStream.Close()
-            response.Close()
+                ' Get the stream containing content returned by the server.
+                dataStream = response.GetResponseStream()
+                ' Open the stream using a StreamReader for easy access.
+                Using reader As New IO.StreamReader(dataStream)
+                    ' Read the content.
+                    responseFromServer = reader.ReadToEnd()
+                    ' Clean up the streams.
+                    reader.Close()
+                    dataStream.Close()
+                End Using
+                response.Close()
+            End Using
 
             ' Only an exact "Ok" reply counts as sent. Any other reply or any exception returns
             ' False and causes a retry.
@@ -144,9 +150,11 @@ Public Class CrashHandler
 
         Try
 
-            Dim osinfo As New Management.ManagementObjectSearcher("select * from Win32_OperatingSystem")
+            Using osinfo As New Management.ManagementObjectSearcher("select * from Win32_OperatingSystem")
+            Using results As Management.ManagementObjectCollection = osinfo.Get
 
-            For Each os As Management.ManagementObject In osinfo.Get
+            For Each os As Management.ManagementObject In results
+                Using os
 
                 If Not os("Caption") Is Nothing Then
 
@@ -166,7 +174,10 @@ Public Class CrashHandler
 
                 End If
 
+                End Using
             Next
+            End Using
+            End Using
 
         Catch ex As Exception
 
