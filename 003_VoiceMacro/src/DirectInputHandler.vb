@@ -237,6 +237,7 @@ Public Class DirectInputHandler
                 ' without retrying.
                 If Joysticks.Count = 0 Then
                     f.Invoke(New WriteToLogEvent(AddressOf Main.WriteToLog), "Warning, no controllers found", Color.OrangeRed, "-1", "i", Nothing)
+                    dInput.Dispose()
                     Exit Do
                 End If
 
@@ -307,7 +308,7 @@ Public Class DirectInputHandler
 
                                 For Each j2 As MyJoystick In Joysticks
                                     If Not j2.DoPoll Then
-
+                                        j2.Joystick.Dispose()
                                     Else
 
 
@@ -323,6 +324,7 @@ Public Class DirectInputHandler
 
 
                             ' Joysticks exist
+                            ButtonStateCache(counter).Controller = CStr(j.DeviceNumber)
                             Dim state As JoystickUpdate() = j.Joystick.GetBufferedData()
                             Dim sidx As Short
 
@@ -418,7 +420,7 @@ Public Class DirectInputHandler
                 Try
                     For Each j2 As MyJoystick In Joysticks
                         If Not j2.DoPoll Then
-
+                            j2.Joystick.Dispose()
                         Else
 
 
@@ -439,7 +441,7 @@ Public Class DirectInputHandler
                 Try
                     For Each j2 As MyJoystick In Joysticks
                         If Not j2.DoPoll Then
-
+                            j2.Joystick.Dispose()
                         Else
 
 
@@ -584,10 +586,10 @@ Public Class DirectInputHandler
                     With CurrentController(i)
 
                         ' Ticks are 100 ns and the double-click time is in milliseconds, so
-                        ' the window is dclcktime * 10000 ticks; 500 ms gives 5,000,000. A
-                        ' first click, or one after the window, restarts the timer and the
-                        ' count.
-                        If .Clicked = 0 Or (.Clicked > 0 And (Now.Ticks - .DoubleClickTimer) > (dclcktime * 10000)) Then
+                        ' the window is dclcktime * 10000 ticks; 500 ms gives 5,000,000, and a
+                        ' triple click uses 1.5 times that. A first click, or one after the
+                        ' window, restarts the timer and the count.
+                        If .Clicked = 0 Or (.Clicked > 0 And (Now.Ticks - .DoubleClickTimer) > (dclcktime * If(.Controller.Clicks = 3, 15000, 10000))) Then
 
                             .DoubleClickTimer = Now.Ticks
                             .Clicked = 0
@@ -704,6 +706,7 @@ Public Class DirectInputHandler
         ' Walks cache slots 0-127, then 130-137, 140-147, 150-157 and 160-167; the gaps
         ' between those blocks never hold a value.
         Dim i As Integer = 0, b As Integer = 0
+        Dim row As Integer = FindCacheRow(CurrentController(index).Controller.au)
 
         Do Until i >= 168
 
@@ -721,7 +724,7 @@ Public Class DirectInputHandler
             ElseIf CurrentController(index).Controller.ControllerModifier > 0 AndAlso CurrentController(index).Controller.ButtonModifier = b Then
                 i += 1
                 Continue Do
-            ElseIf ButtonStateCache(CurrentController(index).Controller.au - 1).Button(i) = 1 Then
+            ElseIf ButtonStateCache(row).Button(i) = 1 Then
                 Return False
             End If
 
@@ -748,6 +751,13 @@ Public Class DirectInputHandler
         Else
             Return CurrentController(index).Controller.ModifierPressed
         End If
+    End Function
+
+    Private Function FindCacheRow(ByVal deviceNumber As Integer) As Integer
+        For r As Integer = 0 To ButtonStateCache.Count - 1
+            If ButtonStateCache(r).Controller = CStr(deviceNumber) Then Return r
+        Next
+        Return -1
     End Function
 
 End Class
