@@ -314,7 +314,7 @@ ForError:
                                 End If
                                 MyProcess.StartInfo.Arguments = TextPlaceHolder(MacroActions(j).OpenFileAction.Arguments)
                                 If MacroActions(j).OpenFileAction.WorkingDirectory = "" And relativestart Then
-                                    MyProcess.StartInfo.WorkingDirectory = Path.GetFullPath(ResolveFilePath(MacroActions(j).OpenFileAction.FileName))
+                                    MyProcess.StartInfo.WorkingDirectory = Path.GetDirectoryName(Path.GetFullPath(ResolveFilePath(MacroActions(j).OpenFileAction.FileName)))
                                 Else
                                     MyProcess.StartInfo.WorkingDirectory = Path.GetFullPath(ResolveDirectoryPath(MacroActions(j).OpenFileAction.WorkingDirectory))
                                 End If
@@ -408,6 +408,7 @@ ForError:
                             ' new SpeechSynthesizer. It is kept in speaker so the outer handlers
                             ' can cancel it. Any other device goes to TTSToAudioDevice.
                             If speakt.SoundDevice = "" Or speakt.SoundDevice = "0" Then
+                                If speaker IsNot Nothing AndAlso speaker.State <> SynthesizerState.Speaking Then speaker.Dispose()
                                 speaker = New SpeechSynthesizer
                                 speaker.Rate = MacroActions(j).SpeakText.Speed
                                 speaker.Volume = MacroActions(j).SpeakText.Volume
@@ -497,6 +498,7 @@ ForError:
 
                                                 Catch ex As Exception
 
+                                                    f.Invoke(New SendExecuteEvent(AddressOf f.ReceiveExecuterEvent), Nothing, CommandIndex, "Error: Text to speech API responded with error: " & ex.Message.ToString, GUIDP, GUID)
                                                 End Try
                                             End If
                                         Catch ex As ThreadAbortException
@@ -707,6 +709,9 @@ ForError:
                                     g.DrawImage(cursorImage, RCT)
                                     g.Flush()
                                     captMouse = CType(nBMP.Clone, Bitmap)
+                                    g.Dispose()
+                                    nBMP.Dispose()
+                                    cursorImage.Dispose()
                                 End If
                             End If
 
@@ -865,6 +870,7 @@ ForError:
                                 Sleeper(MacroActions(j).WaitForPixel.Pollrate / 2)
                                 Sleeper(MacroActions(j).WaitForPixel.Pollrate / 2)
                             End While
+                            If captMouse IsNot Nothing Then captMouse.Dispose()
                             pixelCol = Nothing
                             timestart = Nothing
                             ' condition means success in both modes: the pixel was found, or it
