@@ -394,9 +394,9 @@ Partial Public Class ExecuteMacro
                 ' CheckCondition then treats it as false.
                 If IsNumeric(b1) And IsNumeric(b2) Then
                     If CBool(b1) Or CBool(b2) Then
-                        cond = cond.Replace(newstr, "1 ")
+                        cond = "1 " & cond.Substring(newstr.Length)
                     Else
-                        cond = cond.Replace(newstr, "0 ")
+                        cond = "0 " & cond.Substring(newstr.Length)
                     End If
                 Else
                     Return cond
@@ -419,9 +419,9 @@ Partial Public Class ExecuteMacro
                 Dim a2 As String = CheckConditionDeep(arr(1))
                 If IsNumeric(a1) And IsNumeric(a2) Then
                     If CBool(a1) And CBool(a2) Then
-                        cond = cond.Replace(newstr, "1 ")
+                        cond = "1 " & cond.Substring(newstr.Length)
                     Else
-                        cond = cond.Replace(newstr, "0 ")
+                        cond = "0 " & cond.Substring(newstr.Length)
                     End If
                 Else
                     Return cond
@@ -522,7 +522,7 @@ Partial Public Class ExecuteMacro
         Dim prelen As Integer = cond.LastIndexOf(" "c, fop.firstOpIndex - 2) + 1
         Dim pret As String = Left(cond, prelen)
         Dim tm As String = cond.Substring(0, sop.firstOpIndex).Trim
-        Dim tm1 As String = cond.Replace(tm, "")
+        Dim tm1 As String = cond.Remove(cond.IndexOf(tm), tm.Length)
         If pret <> "" And pret <> " " Then tm = tm.Replace(pret, "")
         tm = Calculate(tm, fop.firstOp)
         ' Nothing means an operand was not numeric, so only function names are tried on the whole
@@ -646,11 +646,11 @@ Partial Public Class ExecuteMacro
             ' seed the random number generator
             Randomize()
             ' Generate random value between minimum and maximum
-            Dim rand As Integer = CInt(minimum + (maximum - minimum + 1) * VBMath.Rnd)
-            ' CInt rounds, so a value outside the range is drawn again
+            Dim rand As Integer = CInt(Int(minimum + (maximum - minimum + 1) * VBMath.Rnd))
+            ' a value outside the range is drawn again
             Do While rand < minimum Or rand > maximum
                 Randomize()
-                rand = CInt(minimum + (maximum - minimum + 1) * VBMath.Rnd)
+                rand = CInt(Int(minimum + (maximum - minimum + 1) * VBMath.Rnd))
             Loop
             Return rand
         Catch t As ThreadAbortException
