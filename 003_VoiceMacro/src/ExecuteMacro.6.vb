@@ -17,8 +17,10 @@ Partial Public Class ExecuteMacro
         ' DPI.
         ShowUIForm.AutoScaleDimensions = New SizeF(96, 96)
         ShowUIForm.AutoScaleMode = AutoScaleMode.Dpi
-        ShowUIForm.Width = ShowUIAction.Size.Width
-        ShowUIForm.Height = ShowUIAction.Size.Height
+        If ShowUIAction.Size.Width <> "" Then
+            ShowUIForm.Width = ShowUIAction.Size.Width
+            ShowUIForm.Height = ShowUIAction.Size.Height
+        End If
         ShowUIForm.StartPosition = CType(ShowUIAction.UIStartPosition, FormStartPosition)
 
         If ShowUIAction.VarUIText = "" Then
@@ -32,10 +34,12 @@ Partial Public Class ExecuteMacro
         ShowUIForm.AutoSize = ShowUIAction.AutoSize
         ShowUIForm.FormBorderStyle = FormBorderStyle.FixedSingle
         ShowUIForm.MaximizeBox = False
-        If Not New Font(ShowUIAction.Font.Name, ShowUIAction.Font.Size, CType(CInt(ShowUIAction.Font.Style), FontStyle),
-                        GraphicsUnit.Point, ShowUIAction.Font.GDICharset) Is ShowUIForm.Font Then
-            ShowUIForm.Font = New Font(ShowUIAction.Font.Name, ShowUIAction.Font.Size, CType(CInt(ShowUIAction.Font.Style), FontStyle),
-                                       GraphicsUnit.Point, ShowUIAction.Font.GDICharset)
+        Dim uiFont As New Font(ShowUIAction.Font.Name, ShowUIAction.Font.Size, CType(CInt(ShowUIAction.Font.Style), FontStyle),
+                               GraphicsUnit.Point, ShowUIAction.Font.GDICharset)
+        If Not uiFont.Equals(ShowUIForm.Font) Then
+            ShowUIForm.Font = uiFont
+        Else
+            uiFont.Dispose()
         End If
 
         If ShowUIAction.BackColor <> Nothing Then
@@ -190,6 +194,7 @@ Partial Public Class ExecuteMacro
         ShowUIForm.ShowDialog()
 
         ShowUIForm.Dispose()
+        formToolTip.Dispose()
         ShowUIForm = Nothing
     End Sub
 
