@@ -8,6 +8,7 @@ Public Class HTMLExport
         ' after the list is rebuilt.
         Dim recentSel As Integer = cbTemplates.SelectedIndex
         cbTemplates.Items.Clear()
+        Extensions.Clear()
         If Not IO.Directory.Exists(Main.MyStartupPath & "HTMLExport") Then
             MsgBox("Could not find HTMLExport folder in Datadirectory!" & vbCrLf & "Make sure this folder exists and has at least 1 template in it (VMhtmlExport*.*)", MsgBoxStyle.OkOnly, "VoiceMacro - Error!")
             DialogResult = DialogResult.Cancel
