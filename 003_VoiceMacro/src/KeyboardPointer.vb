@@ -16,8 +16,9 @@ Public Class KeyboardPointer
         Me.New(culture.KeyboardLayoutId)
     End Sub
 
-    Private Sub New()
+    Protected Overrides Sub Finalize()
         NativeMethods.UnloadKeyboardLayout(pointer)
+        MyBase.Finalize()
     End Sub
 
     Public Function GetKey(ByVal character As Char, ByRef key As Keys) As Boolean
