@@ -123,7 +123,7 @@ Module Modules
     Public Const WS_BORDER As Integer = &H800000
     Public Const WS_CAPTION As Integer = &HC00000
     Public Const WS_THICKFRAME As Integer = &H40000
-    Public Const WS_MINIMIZEBOX As Integer = &H40000
+    Public Const WS_MINIMIZEBOX As Integer = &H20000
     Public Const WS_MAXIMIZEBOX As Integer = &H10000
     Public Const WS_SYSMENU As Integer = &H80000
 
@@ -380,8 +380,12 @@ Module Modules
                     y = ci.ptScreenPos.y - (ii.yHotspot)
                     Dim cursorIcon As Icon = Icon.FromHandle(hicon)
                     bmp = cursorIcon.ToBitmap
+                    NativeMethods.DeleteObject(ii.hbmMask)
+                    NativeMethods.DeleteObject(ii.hbmColor)
+                    NativeMethods.DestroyIcon(hicon)
                     Return bmp
                 End If
+                NativeMethods.DestroyIcon(hicon)
             End If
         End If
         Return Nothing
@@ -550,15 +554,15 @@ Module Modules
         End If
         Dim instanceID As String = System.Guid.NewGuid.ToString
         naudiodelegate(f, MacroAction, instanceID, GUIDP, GUID)
-        ' There is no timeout. The loop ends only when Main reports this instance done, or when
-        ' the thread is aborted.
+        ' There is no timeout. The loop ends only when Main reports this instance done, when Main
+        ' is disposed, or when the thread is aborted.
         If MacroAction.PlaySound.Sync Then
             Do
                 Try
+                    Threading.Thread.Sleep(22)
                     If MainCheckNaudioDonedelegate(f, instanceID) Then
                         Exit Do
                     End If
-                    Threading.Thread.Sleep(22)
                     Application.DoEvents()
                 Catch ex As Threading.ThreadInterruptedException
                     ' An interrupt stops only the sound; polling continues until Main reports the
@@ -566,6 +570,7 @@ Module Modules
                     AbortSound(f, instanceID)
                 Catch ex55 As Threading.ThreadAbortException
                 Catch ex88 As Exception 'specific known: remoting exception
+                    If f.IsDisposed Then Exit Do
                 End Try
             Loop While 1 = 1
         End If
@@ -581,15 +586,16 @@ Module Modules
         If SpeakAction.Sync Then
             Do
                 Try
+                    Threading.Thread.Sleep(22)
                     If MainCheckNaudioDonedelegate(f, instanceID) Then
                         Exit Do
                     End If
-                    Threading.Thread.Sleep(22)
                     Application.DoEvents()
                 Catch ex As Threading.ThreadInterruptedException
                     AbortSound(f, instanceID)
                 Catch ex55 As Threading.ThreadAbortException
                 Catch ex88 As Exception 'specific known: remoting exception
+                    If f.IsDisposed Then Exit Do
                 End Try
             Loop While 1 = 1
         End If
@@ -715,7 +721,7 @@ Module Modules
                         ResizeHeight = ResizeHeight + (border.Top + border.Bottom)
                     End If
                     If Not Move Then
-                        MoveX = pos.Left
+                        MoveX = pos.Left + border.Left
                         MoveY = pos.Top
                     End If
                     Return NativeMethods.MoveWindow(win.hwnd, MoveX - border.Left, MoveY - border.Top, ResizeWidth, ResizeHeight, True)
@@ -843,7 +849,7 @@ Module Modules
         End Try
         Return Nothing
     End Function
-    Private _openwins As List(Of OpenWins)
+    <ThreadStatic> Private _openwins As List(Of OpenWins)
     ''' <summary>
     ''' Always returns True, so enumeration visits every window.
     ''' </summary>
@@ -896,6 +902,7 @@ Module Modules
         Try
             NativeMethods.QueryFullProcessImageName(hProcess, 0, sb, size)
         Catch ex As Exception
+            NativeMethods.CloseHandle(hProcess)
             Return IO.Path.GetFileName(Process.GetProcessById(CInt(ProcessId)).MainModule.FileName)
         End Try
         NativeMethods.CloseHandle(hProcess)
@@ -1122,8 +1129,9 @@ Module Modules
                     ComboBox.SelectionLength = 0
                     If ComboBox.SelectionStart <= olds Then ComboBox.SelectionStart = olds
                 End If
-                ComboBox.Text = ComboBox.Text.Substring(0, ComboBox.SelectionStart) + text + ComboBox.Text.Substring(ComboBox.SelectionStart)
-                ComboBox.SelectionStart = ComboBox.Text.IndexOf(text) + text.Length
+                Dim insertAt As Integer = ComboBox.SelectionStart
+                ComboBox.Text = ComboBox.Text.Substring(0, insertAt) + text + ComboBox.Text.Substring(insertAt)
+                ComboBox.SelectionStart = insertAt + text.Length
         End Select
 
     End Sub
@@ -1680,6 +1688,7 @@ Module Modules
                 result.Add(command.Substring(0, count).Trim)
                 command = command.Substring(count + 1)
                 command = command.TrimEnd(";"c)
+                If command = "" Then Exit Do
                 count = 0
             End If
             If command(count) = "["c Then check = True

@@ -222,6 +222,14 @@ Friend NotInheritable Class NativeMethods
     <DllImport("user32.dll")>
     Public Shared Function GetIconInfo(ByVal hIcon As IntPtr, ByRef piconinfo As Win32Stuff.ICONINFO) As Boolean
     End Function
+
+    <DllImport("user32.dll")>
+    Public Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
+    <DllImport("gdi32.dll")>
+    Public Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
+    End Function
 #End Region
 
 #Region "Processes"

@@ -1,6 +1,6 @@
-/* Stand-in for gdi32.dll's GetPixel (VoiceMacro's NativeMethods) over the X display: a device context
- * is the X window GetWindowDC gave (the root window for the screen) and the pixel is read with
- * XGetImage. The gamma-ramp functions are in gamma.c. */
+/* Stand-in for gdi32.dll's GetPixel and DeleteObject (VoiceMacro's NativeMethods) over the X display:
+ * a device context is the X window GetWindowDC gave (the root window for the screen) and the pixel is
+ * read with XGetImage. The gamma-ramp functions are in gamma.c. */
 #include "win32stub.h"
 #include <X11/Xutil.h>
 
@@ -29,3 +29,6 @@ EXPORT uint32_t GetPixel(HANDLE dc, int x, int y)
     }
     return xend() ? c : 0xFFFFFFFF;
 }
+
+/* No GDI objects are made here (GetIconInfo fails), so there is none to delete. */
+EXPORT WINBOOL DeleteObject(HANDLE obj) { return obj != NULL; }

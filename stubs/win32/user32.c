@@ -896,9 +896,11 @@ EXPORT WINBOOL GetCursorInfo(CURSORINFO *ci)
     return xend();
 }
 
-/* There are no icon objects here: copying or inspecting a cursor icon fails. */
+/* There are no icon objects here: copying or inspecting a cursor icon fails, and there is none to
+ * destroy. */
 EXPORT HANDLE CopyIcon(HANDLE icon) { (void)icon; return NULL; }
 EXPORT WINBOOL GetIconInfo(HANDLE icon, void *info) { (void)icon; (void)info; return 0; }
+EXPORT WINBOOL DestroyIcon(HANDLE icon) { return icon != NULL; }
 
 typedef struct { uint32_t cbSize, dwTime; } LASTINPUTINFO;
 
