@@ -112,6 +112,12 @@ Public Class OSD
         Else
             Modules.SuspendControl(Me)
 
+            For c As Integer = Controls.Count - 1 To 0 Step -1
+                Dim ctl As Control = Controls(c)
+                Dim fnt As Font = ctl.Font
+                ctl.Dispose()
+                If fnt IsNot Font Then fnt.Dispose()
+            Next
             Controls.Clear()
             Width = ShowOSDAction.Width
             Height = ShowOSDAction.Height
@@ -120,7 +126,7 @@ Public Class OSD
                 lbl.AutoSize = False
                 lbl.Text = ShowOSDAction.OSDTextElements(i).Text
                 lbl.Name = "LblOSD"
-                lbl.Tag = "Text " & TestOSD.Controls.Count + 1
+                lbl.Tag = "Text " & Controls.Count + 1
                 lbl.Left = 0
                 ' The form's BackColor is also its TransparencyKey, so label backgrounds painted
                 ' in it show through.
