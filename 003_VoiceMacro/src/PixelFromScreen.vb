@@ -224,8 +224,10 @@ Public Class PixelFromScreen
                 g.CopyFromScreen(ActiveScreen.Bounds.X, ActiveScreen.Bounds.Y, 0, 0, screenshot.Size)
                 g.Dispose()
 
+                Dim oldImage = pbScreenShot.Image
                 pbScreenShot.Size = screenshot.Size
                 pbScreenShot.Image = screenshot
+                If oldImage IsNot Nothing Then oldImage.Dispose()
 
                 Beep()
                 lblHelp.Visible = False
@@ -242,8 +244,13 @@ Public Class PixelFromScreen
                     grph.Clear(Color.Magenta)
                     grph.DrawImage(img, imgRect)
                     grph.Flush()
+                    grph.Dispose()
+                    img.Dispose()
 
-                    pbScreenShot.Image = imgResized.Clone()
+                    Dim oldImage = pbScreenShot.Image
+                    pbScreenShot.Image = imgResized
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
+                    ActiveScreen = Screen.PrimaryScreen
                     lblHelp.Visible = False
                     Beep()
                 End If
@@ -290,8 +297,12 @@ Public Class PixelFromScreen
         Dim src_rect As Rectangle = New Rectangle(ImageCoords.X - 5, ImageCoords.Y - 5, 10, 10)
         Dim des_rect As Rectangle = New Rectangle(0, 0, 40, 40)
         g.DrawImage(screenshot, des_rect, src_rect, GraphicsUnit.Pixel)
+        g.Dispose()
+        screenshot.Dispose()
 
+        Dim oldZoom = pbZoom.Image
         pbZoom.Image = zoomImage
+        If oldZoom IsNot Nothing Then oldZoom.Dispose()
     End Sub
 
 End Class
