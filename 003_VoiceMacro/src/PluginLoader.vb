@@ -22,9 +22,14 @@ Public Module PluginLoader
             Dim assemblies As ICollection(Of Assembly) = New List(Of Assembly)(dllFileNames.Length)
             For Each dllFile In dllFileNames
 
-                ' A DLL that is not a .NET assembly makes GetAssemblyName throw, which ends the
-                ' whole load.
-                Dim asmName As AssemblyName = AssemblyName.GetAssemblyName(dllFile)
+                ' A DLL that is not a .NET assembly makes GetAssemblyName throw, so it is
+                ' skipped.
+                Dim asmName As AssemblyName
+                Try
+                    asmName = AssemblyName.GetAssemblyName(dllFile)
+                Catch ex As System.BadImageFormatException
+                    Continue For
+                End Try
                 Dim asm As Assembly = Assembly.Load(asmName)
 
                 assemblies.Add(asm)

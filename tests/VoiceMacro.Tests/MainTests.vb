@@ -217,13 +217,13 @@ Public Class MainTests
     End Sub
 
     ''' <summary>
-    ''' A file in Plugins that is no .NET assembly makes the loader throw: the program's crash handler
-    ''' (My.Application's) shows a plug-in exception and the start goes on after "continue".
+    ''' A plug-in in Plugins whose Init throws: the program's crash handler (My.Application's) shows a
+    ''' plug-in exception and the start goes on after "continue".
     ''' </summary>
     <Fact>
     Public Sub PluginThatThrowsGoesToTheCrashHandlerAndTheStartGoesOn()
         WriteSavedData("")
-        File.WriteAllText(Directory.CreateDirectory(Folder & "Plugins").FullName & Path.DirectorySeparatorChar & "x.dll", "no assembly")
+        File.Copy(GetType(ThrowingPlugin).Assembly.Location, Directory.CreateDirectory(Folder & "Plugins").FullName & Path.DirectorySeparatorChar & "x.dll")
         ' The program's crash handler is its My.Application's.
         Assert.NotNull(Global.VoiceMacro.My.MyProject.Application)
         Dim user As New Thread(AddressOf ContinueAfterCrash) With {.IsBackground = True}
@@ -281,4 +281,26 @@ Public Class MainTests
         Quit(f)
     End Sub
 
+End Class
+
+''' <summary>A plug-in whose Init throws; a test copies this assembly into a Plugins folder.</summary>
+Public Class ThrowingPlugin
+    Implements vmAPI.vmInterface
+
+    Public Sub Init() Implements vmAPI.vmInterface.Init
+        Throw New InvalidOperationException("the plug-in cannot start")
+    End Sub
+
+    Public Sub Dispose() Implements vmAPI.vmInterface.Dispose
+    End Sub
+
+    Public ReadOnly Property DisplayName As String Implements vmAPI.vmInterface.DisplayName
+    Public ReadOnly Property Description As String Implements vmAPI.vmInterface.Description
+    Public ReadOnly Property ID As String Implements vmAPI.vmInterface.ID
+
+    Public Sub ReceiveParams(Param1 As String, Param2 As String, Param3 As String, Synchron As Boolean) Implements vmAPI.vmInterface.ReceiveParams
+    End Sub
+
+    Public Sub ProfileSwitched(ProfileGUID As String, ProfileName As String) Implements vmAPI.vmInterface.ProfileSwitched
+    End Sub
 End Class
