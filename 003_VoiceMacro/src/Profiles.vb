@@ -327,12 +327,14 @@ Public Class Profiles
                 For j As Integer = 0 To CurrentProfiles.Length - 1
                     If CurrentProfiles(j).GUID = MacroAction.RunOtherMacro.ProfileGUID Then
                         ProfileName = CurrentProfiles(j).ProfileName
-                        For k As Integer = 0 To CurrentProfiles(j).Commands.Length - 1
-                            If CurrentProfiles(j).Commands(k).GUID = MacroAction.RunOtherMacro.MacroGUID Then
-                                MacroName = CurrentProfiles(j).Commands(k).RecocnitionText
-                                Exit For
-                            End If
-                        Next
+                        If CurrentProfiles(j).Commands IsNot Nothing Then
+                            For k As Integer = 0 To CurrentProfiles(j).Commands.Length - 1
+                                If CurrentProfiles(j).Commands(k).GUID = MacroAction.RunOtherMacro.MacroGUID Then
+                                    MacroName = CurrentProfiles(j).Commands(k).RecocnitionText
+                                    Exit For
+                                End If
+                            Next
+                        End If
                         Exit For
                     End If
                 Next
@@ -825,6 +827,7 @@ Public Class Profiles
 
         ' Pastes a further Deepclone of the buffer, so the buffer stays available for more pastes.
         CurrentProfiles(TempCurrentProfile).Commands(CurrentProfiles(TempCurrentProfile).Commands.Length - 1) = CopiedCommand.Deepclone
+        CopiedCommand.GUID = Guid.NewGuid.ToString()
 
         ' True selects and scrolls to the last row, where the paste landed.
         UpdateMacros(True)
@@ -843,7 +846,7 @@ Public Class Profiles
         Dim DR As DialogResult = SaveFileDialog.ShowDialog(Me)
         If DR = Windows.Forms.DialogResult.OK Then
 
-            Main._AppConfig.ImportExportDir = SaveFileDialog.InitialDirectory
+            Main._AppConfig.ImportExportDir = Path.GetDirectoryName(SaveFileDialog.FileName)
 
             'Delete old File
             If System.IO.File.Exists(SaveFileDialog.FileName) Then
@@ -1157,8 +1160,9 @@ Public Class Profiles
                     End If
 
                     ' Only the target window, the name (with " (Import)") and the commands are
-                    ' taken from the file. Other fields of the new entry keep their default
-                    ' values.
+                    ' taken from the file. The entry gets a new GUID; other fields of the new
+                    ' entry keep their default values.
+                    CurrentProfiles(CurrentProfileIndex).GUID = Guid.NewGuid.ToString()
                     CurrentProfiles(CurrentProfileIndex).TargetWindow = Prof.TargetWindow
                     CurrentProfiles(CurrentProfileIndex).ProfileName = Prof.ProfileName & " (Import)"
                     If Prof.Commands IsNot Nothing Then
