@@ -666,19 +666,22 @@ Partial Public Class ProfilesMacros
                 ' CurrentProfileIndex, and unmatched names stay "Not found!".
                 If MacroAction.SetState.ProfileGUID = "[Current profile]" Then
                     tmpProfileName = "[Current profile]"
-                    For i As Integer = 0 To CurrentProfiles(CurrentProfileIndex).Commands.Length - 1
-                        If CurrentProfiles(CurrentProfileIndex).Commands(i).GUID = MacroAction.SetState.MacroGUID Then
-                            If CurrentProfiles(CurrentProfileIndex).Commands(i).Group <> "" Then
-                                tmpProfileName += "(" & CurrentProfiles(CurrentProfileIndex).Commands(i).Group & ")"
+                    If CurrentProfiles(CurrentProfileIndex).Commands IsNot Nothing AndAlso CurrentProfiles(CurrentProfileIndex).Commands.Count > 0 Then
+                        For i As Integer = 0 To CurrentProfiles(CurrentProfileIndex).Commands.Length - 1
+                            If CurrentProfiles(CurrentProfileIndex).Commands(i).GUID = MacroAction.SetState.MacroGUID Then
+                                If CurrentProfiles(CurrentProfileIndex).Commands(i).Group <> "" Then
+                                    tmpProfileName += "(" & CurrentProfiles(CurrentProfileIndex).Commands(i).Group & ")"
+                                End If
+                                tmpMacroName = GetFirstString(CurrentProfiles(CurrentProfileIndex).Commands(i).RecocnitionText, False)
+                                Exit For
                             End If
-                            tmpMacroName = GetFirstString(CurrentProfiles(CurrentProfileIndex).Commands(i).RecocnitionText, False)
-                            Exit For
-                        End If
-                    Next
+                        Next
+                    End If
                 Else
                     For i As Integer = 0 To CurrentProfiles.Length - 1
                         If CurrentProfiles(i).GUID = MacroAction.SetState.ProfileGUID Then
                             tmpProfileName = CurrentProfiles(i).ProfileName
+                            If CurrentProfiles(i).Commands Is Nothing OrElse CurrentProfiles(i).Commands.Count = 0 Then Exit For
                             For i2 As Integer = 0 To CurrentProfiles(i).Commands.Length - 1
                                 If CurrentProfiles(i).Commands(i2).GUID = MacroAction.SetState.MacroGUID Then
                                     If CurrentProfiles(i).Commands(i2).Group <> "" Then
