@@ -109,7 +109,7 @@ Partial Public Class ProfilesMacros
                 btnSave_Click(Me, Nothing)
             End If
 
-        ElseIf e.KeyCode = Keys.F And CInt(e.Modifiers) <> CInt(e.Control) Then
+        ElseIf e.KeyCode = Keys.F And e.Modifiers = Keys.Control Then
             'F
             e.Handled = True
             e.SuppressKeyPress = True
@@ -175,12 +175,14 @@ Partial Public Class ProfilesMacros
             ' On entry DirectEditIndexMacro is a Commands index. Here it becomes the grid row
             ' whose Tag matches, and both values are reset to -1 once used.
             If DirectEditIndexProfile >= 0 Then
+                Dim rowIndex As Integer = dgMacros.Rows.Count
                 For i As Integer = 0 To dgMacros.Rows.Count - 1
                     If dgMacros.Rows(i).Tag = DirectEditIndexMacro Then
-                        DirectEditIndexMacro = i
+                        rowIndex = i
                         Exit For
                     End If
                 Next
+                DirectEditIndexMacro = rowIndex
 
                 If DirectEditIndexMacro >= dgMacros.Rows.Count Then
                     DirectEditIndexProfile = -1
