@@ -590,7 +590,7 @@ Partial Public Class ProfilesMacros
                                         exportStream.WriteLine("            <ClickDuration>" & act.SendVirtualKeys.ClickDuration & "</ClickDuration>")
                                         exportStream.WriteLine("            <ClickDelay>" & act.SendVirtualKeys.ClickDelay & "</ClickDelay>")
                                         exportStream.WriteLine("            <SendToAnotherWindow>" & act.SendVirtualKeys.SendToAnotherWindow.ToString.ToLower & "</SendToAnotherWindow>")
-                                        exportStream.WriteLine("            <TargetWindow>" & act.SendVirtualKeys.TargetWindow & "</TargetWindow>")
+                                        exportStream.WriteLine("            <TargetWindow>" & encodeEntry(act.SendVirtualKeys.TargetWindow) & "</TargetWindow>")
                                         exportStream.WriteLine("          </SendVirtualKeys>")
                                     Case 90 'ShowUI
                                         exportStream.WriteLine("          <ShowUI>")
@@ -814,6 +814,11 @@ Partial Public Class ProfilesMacros
                 ' On failure, the partly written file is deleted and the backup, if any, is
                 ' renamed back to the original name. If nothing existed before the export, the
                 ' target name is simply left empty.
+                Try
+                    exportStream.Close()
+                Catch
+                End Try
+                stream.Close()
                 If IO.File.Exists(SaveFileDialog.FileName) Then
                     FileSystem.Kill(SaveFileDialog.FileName)
                     If IO.File.Exists(SaveFileDialog.FileName & "bak") Then FileSystem.Rename(SaveFileDialog.FileName & "bak", SaveFileDialog.FileName)
