@@ -181,6 +181,7 @@ Partial Public Class ProfilesMacros
             End If
             Profile = Nothing
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             MsgBox(FileName & Chr(13) & Chr(10) & "seems to be corrupt, sorry!", MsgBoxStyle.Information, "VoiceMacro - Error!")
             Return False
         End Try
@@ -470,6 +471,7 @@ Partial Public Class ProfilesMacros
     End Sub
 
     Private Sub tsmSortAZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSortAZ.Click
+        If CurrentProfiles(CurrentProfileIndex).Groups Is Nothing Then Exit Sub
         Array.Sort(CurrentProfiles(CurrentProfileIndex).Groups, New GroupCompare())
         UpdateMacros(False)
     End Sub
@@ -477,6 +479,7 @@ Partial Public Class ProfilesMacros
     Private Sub tsmSortZA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSortZA.Click
         ' A blank name at position 0 is swapped for Chr(255) during the reverse sort. It is
         ' restored only if it ends up at position 0 again.
+        If CurrentProfiles(CurrentProfileIndex).Groups Is Nothing Then Exit Sub
         If CurrentProfiles(CurrentProfileIndex).Groups(0).Name = "" Then CurrentProfiles(CurrentProfileIndex).Groups(0).Name = Chr(255)
         Array.Sort(CurrentProfiles(CurrentProfileIndex).Groups, New GroupCompareRev())
         If CurrentProfiles(CurrentProfileIndex).Groups(0).Name = Chr(255) Then CurrentProfiles(CurrentProfileIndex).Groups(0).Name = ""
