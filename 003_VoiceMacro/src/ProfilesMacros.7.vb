@@ -49,6 +49,7 @@ Partial Public Class ProfilesMacros
             End If
         ElseIf dgMacros.SelectedRows.Count > 1 Then
             btnEditMacro.Enabled = False
+            btnDeleteMacro.Enabled = True
             btnCopy.Enabled = True
             btnAuto.Enabled = False
             btnAutoEx.Enabled = False
@@ -316,7 +317,7 @@ Partial Public Class ProfilesMacros
         If CurrentProfiles(CurrentProfileIndex).Commands Is Nothing Then Exit Sub
         If CurrentProfiles(CurrentProfileIndex).Commands.Count = 0 Then Exit Sub
 
-        Dim _start As Integer = 0
+        Dim _start As Integer = dgMacros.Rows.Count - 1
         If dgMacros.SelectedRows.Count > 0 Then
             If dgMacros.SelectedRows(0).Index = 0 Then Exit Sub
             _start = dgMacros.SelectedRows(0).Index - 1
