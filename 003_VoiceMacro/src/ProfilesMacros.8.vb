@@ -68,9 +68,8 @@ Partial Public Class ProfilesMacros
                     ' it is not deduplicated and is not added whole to the autocomplete source.
                     cbSearch.Items.Add(Item.Description)
                     Dim Words As String() = Item.Description.Split()
-                    ' Only multi-word descriptions add their words to autocomplete; a single word
-                    ' would add nothing beyond the description itself.
-                    If Words.Length > 1 Then
+                    ' Every word goes to autocomplete, so a one-word description reaches it whole.
+                    If Words.Length > 0 Then
                         cbSearch.AutoCompleteCustomSource.AddRange(Words)
                     End If
                 End If
@@ -105,10 +104,10 @@ Partial Public Class ProfilesMacros
                         Case MacroTypes.Open
                             Dropdown = ""
                             If Item.MacroActions(i).OpenFileAction.FileName <> "" Then
-                                cbSearch.Items.Add(Item.MacroActions(i).OpenFileAction.FileName)
+                                cbSearch_AddItem(Item.MacroActions(i).OpenFileAction.FileName)
                             End If
                             If Item.MacroActions(i).OpenFileAction.Arguments <> "" Then
-                                cbSearch.Items.Add(Item.MacroActions(i).OpenFileAction.Arguments)
+                                cbSearch_AddItem(Item.MacroActions(i).OpenFileAction.Arguments)
                             End If
                         Case MacroTypes.PlaySound
                             Dropdown = Item.MacroActions(i).PlaySound.AudioFile
