@@ -2,6 +2,7 @@ Public Class RemapControllers
     Private Controllers As List(Of Short)
     Private _myjoystick As List(Of MyJoystick)
     Private _myjostickIDs As List(Of String)
+    Private _dinput As SharpDX.DirectInput.DirectInput
     ''' <summary>
     ''' This flag is set by Test and cleared by Ok or by closing the form.
     ''' </summary>
@@ -210,6 +211,7 @@ Public Class RemapControllers
     Private Sub GetCurrentControllers()
         _myjoystick = New List(Of MyJoystick)
         Dim dinput As SharpDX.DirectInput.DirectInput = New SharpDX.DirectInput.DirectInput()
+        _dinput = dinput
         For Each deviceInstance As SharpDX.DirectInput.DeviceInstance In dinput.GetDevices(SharpDX.DirectInput.DeviceType.Gamepad, SharpDX.DirectInput.DeviceEnumerationFlags.AllDevices)
             If deviceInstance.InstanceGuid <> Nothing Then
                 Dim myinput As MyJoystick
@@ -344,6 +346,21 @@ Public Class RemapControllers
             Exit Sub
         End If
 
+    End Sub
+
+    Private Sub RemapControllers_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If _myjoystick IsNot Nothing Then
+            For Each j As MyJoystick In _myjoystick
+                If j.Joystick IsNot Nothing Then
+                    j.Joystick.Unacquire()
+                    j.Joystick.Dispose()
+                End If
+            Next
+        End If
+        If _dinput IsNot Nothing Then
+            _dinput.Dispose()
+            _dinput = Nothing
+        End If
     End Sub
 
 End Class
