@@ -228,6 +228,8 @@ Friend Class RemoteListener
             resp.OutputStream.Write(breply, 0, breply.Length)
 
             f.Invoke(New WriteToLogEvent(AddressOf Main.WriteToLog), "Error trying to parse command from " & remip & ": " & content & ", Error: " & e.Message.ToString(), Color.Red, "-1", "E", remip & " sent malformed content!")
+        Finally
+            resp.Close()
         End Try
 
     End Sub
@@ -254,16 +256,17 @@ Friend Class RemoteListener
                     ElseIf es >= 60 Then
                         f.Invoke(New WriteToLogEvent(AddressOf Main.WriteToLog), "Error! Address " & Host & ":" & Port & " is not valid! (Giving up after 5 mins...)", Color.Red, "-1", "!", "Error starting remote listener")
                         es = 0
+                        Aborted = True
                         Exit Sub
                     End If
                     Try
                         For i = 1 To 50
-                            If f.AppIsClosing Or Not _keepGoing Then Exit Sub 'closes gracefully
+                            If f.AppIsClosing Or Not _keepGoing Then Aborted = True : Exit Sub 'closes gracefully
                             Threading.Thread.Sleep(100)
                         Next
 
                     Catch ex As Threading.ThreadInterruptedException
-
+                        Aborted = True
                         Exit Sub
                     End Try
                     es += 1
@@ -296,6 +299,8 @@ Friend Class RemoteListener
                     Catch ex As Exception
                     End Try
                     If Me._keepGoing And Not Me.f.AppIsClosing Then
+                        Listener = New Net.HttpListener
+                        Listener.Prefixes.Add("http://" & Host & ":" & Port & "/")
                         Continue Do
                     Else
                         Aborted = True
