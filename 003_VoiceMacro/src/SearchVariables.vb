@@ -135,7 +135,7 @@ Public Class SearchVariables
                                 dgVariables.Rows(dgVariables.Rows.Count - 1).SetValues(New String() {"Saved", AddMacro.CurrentCommand.MacroActions(i).SetVariable.Name})
                                 cbSearch.Items.Add(AddMacro.CurrentCommand.MacroActions(i).SetVariable.Name)
                             End If
-                        ElseIf cbLocal.Checked Then
+                        ElseIf cbLocal.Checked And Not (AddMacro.CurrentCommand.MacroActions(i).SetVariable.Name.EndsWith("_g") Or AddMacro.CurrentCommand.MacroActions(i).SetVariable.Name.EndsWith("_p") Or AddMacro.CurrentCommand.MacroActions(i).SetVariable.Name.EndsWith("_s")) Then
                             If checkduplicate(AddMacro.CurrentCommand.MacroActions(i).SetVariable.Name) = False Then
                                 dgVariables.Rows.Add(New DataGridViewRow)
                                 dgVariables.Rows(dgVariables.Rows.Count - 1).SetValues(New String() {"Local", AddMacro.CurrentCommand.MacroActions(i).SetVariable.Name})
