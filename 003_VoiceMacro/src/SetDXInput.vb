@@ -92,7 +92,7 @@ Public Class SetDXInput
         ' fails.
         Dim cbtn As ControllerButton = GetButton(lblButton)
         ' Nothing with abortpoll set means the user aborted: clear the flag and keep the old
-        ' assignment. Nothing without it means no device or a polling error.
+        ' assignment. Nothing without it means no device; a polling error shows its cause and sets the flag.
         If cbtn = Nothing And abortpoll Then abortpoll = False Else If cbtn = Nothing Then NoController() : ResetUI() : Exit Sub Else Controller.au = cbtn.Controller : Controller.Button = cbtn.Button
         If Controller.au = 0 Then lblButton.Text = "None" Else lblButton.Text = "Controller " & Controller.au & " > " & GetButtonDesc(Controller.Button, False)
         ResetUI()
@@ -228,7 +228,7 @@ Public Class SetDXInput
         Next
 
         ' With no devices the caller gets Nothing and reports that no controller was found.
-        If joysticks.Count = 0 Then Return Nothing
+        If joysticks.Count = 0 Then directInput.Dispose() : Return Nothing
         Dim p As Long = 0
         ' Ticks are 100 ns units, so 4,000,000 is 0.4 s and 2,000,000 is 0.2 s.
         Dim start As Long = Now.Ticks
@@ -332,9 +332,17 @@ Public Class SetDXInput
                 Next
             End While
         Catch ex As Exception
+            MsgBox(ex.Message, Title:="VoiceMacro error - Controller polling failed")
+            abortpoll = True
+            For Each jx In joysticks
+                jx.Joystick.Unacquire()
+                jx.Joystick.Dispose()
+            Next
+        Finally
+            directInput.Dispose()
         End Try
-        ' Reached only after an exception; the caller reports no controller unless abortpoll is
-        ' set.
+        ' Reached only after an exception; abortpoll is then set, so the caller keeps the old
+        ' assignment.
         Return Nothing
     End Function
 
