@@ -223,7 +223,7 @@ Partial Class SetScheduler
 		'
 		Me.btnCancel.Anchor = System.Windows.Forms.AnchorStyles.Bottom
 		Me.btnCancel.AutoSize = true
-		Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.OK
+		Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
 		Me.btnCancel.Location = New System.Drawing.Point(301, 3)
 		Me.btnCancel.Name = "btnCancel"
 		Me.btnCancel.Size = New System.Drawing.Size(80, 25)
