@@ -27,7 +27,8 @@ Class ToolStripEx : Inherits ToolStrip
             MyBase.WndProc(m)
 
         Catch ex As Exception
-            ' Do nothing as the GotFocus event will not fire.
+            ' Pass the exception on so the failed action is reported.
+            Throw
 
         End Try
 
