@@ -178,10 +178,10 @@ Public Class controlHandler
                 RemoveHandler pb(8).MouseMove, New MouseEventHandler(AddressOf move_mousemove)
                 RemoveHandler pb(8).MouseUp, New MouseEventHandler(AddressOf pbsMouseUp)
 
-                If Not pb(8).ContextMenu Is Nothing Then
-                    RemoveHandler pb(8).ContextMenu.MenuItems(0).Click, New EventHandler(AddressOf SendToBack)
-                    RemoveHandler pb(8).ContextMenu.MenuItems(1).Click, New EventHandler(AddressOf BringToFront)
-                    pb(8).ContextMenu.Dispose()
+                If Not pb(8).ContextMenuStrip Is Nothing Then
+                    RemoveHandler pb(8).ContextMenuStrip.Items(0).Click, New EventHandler(AddressOf BringToFront)
+                    RemoveHandler pb(8).ContextMenuStrip.Items(1).Click, New EventHandler(AddressOf SendToBack)
+                    pb(8).ContextMenuStrip.Dispose()
                 End If
 
                 If Not pb(8).ContextMenu Is Nothing Then pb(8).ContextMenu.Dispose()
@@ -189,6 +189,7 @@ Public Class controlHandler
             End If
 
             For i As Integer = 0 To 3
+                If Not pbl(i) Is Nothing AndAlso Not pbl(i).Image Is Nothing Then pbl(i).Image.Dispose()
                 If Not pbl(i) Is Nothing Then pbl(i).Dispose()
             Next
         End If
@@ -291,9 +292,11 @@ Public Class controlHandler
                         g.DrawLine(aPen, 0, 0, boundingRectangle.Width, 0)
                 End Select
 
-                .Image = img.Clone()
+                .Image = img
+                g.Dispose()
             End With
         Next
+        aPen.Dispose()
 
         Dim mType As Type = activeControl.GetType
         For i As Integer = 1 To 8
@@ -456,7 +459,10 @@ Public Class controlHandler
                         Dim img As New Bitmap(1, boundingRectangle.Height)
                         Dim g = Graphics.FromImage(img)
                         g.DrawLine(aPen, 0, 0, 0, boundingRectangle.Height)
-                        pBox.Image = img.Clone()
+                        g.Dispose()
+                        Dim oldImg = pBox.Image
+                        pBox.Image = img
+                        If Not oldImg Is Nothing Then oldImg.Dispose()
                     End If
                 Case Is = 1
                     pBox.Size = New Size(boundingRectangle.Width, 1)
@@ -465,7 +471,10 @@ Public Class controlHandler
                         Dim img As New Bitmap(boundingRectangle.Width, 1)
                         Dim g = Graphics.FromImage(img)
                         g.DrawLine(aPen, 0, 0, boundingRectangle.Width, 0)
-                        pBox.Image = img.Clone()
+                        g.Dispose()
+                        Dim oldImg = pBox.Image
+                        pBox.Image = img
+                        If Not oldImg Is Nothing Then oldImg.Dispose()
                     End If
                 Case Is = 2
                     pBox.Size = New Size(1, boundingRectangle.Height)
@@ -474,7 +483,10 @@ Public Class controlHandler
                         Dim img As New Bitmap(1, boundingRectangle.Height)
                         Dim g = Graphics.FromImage(img)
                         g.DrawLine(aPen, 0, 0, 0, boundingRectangle.Height)
-                        pBox.Image = img.Clone()
+                        g.Dispose()
+                        Dim oldImg = pBox.Image
+                        pBox.Image = img
+                        If Not oldImg Is Nothing Then oldImg.Dispose()
                     End If
                 Case Is = 3
                     pBox.Size = New Size(boundingRectangle.Width, 1)
@@ -483,11 +495,15 @@ Public Class controlHandler
                         Dim img As New Bitmap(boundingRectangle.Width, 1)
                         Dim g = Graphics.FromImage(img)
                         g.DrawLine(aPen, 0, 0, boundingRectangle.Width, 0)
-                        pBox.Image = img.Clone()
+                        g.Dispose()
+                        Dim oldImg = pBox.Image
+                        pBox.Image = img
+                        If Not oldImg Is Nothing Then oldImg.Dispose()
                     End If
             End Select
             pBox = Nothing
         Next
+        aPen.Dispose()
 
         locations = GetLocations(activeControl)
         For i As Integer = 0 To 8
@@ -701,11 +717,13 @@ Public Class controlHandler
         ' The old selection's overlay is disposed before activeControl changes, because the
         ' handles read activeControl.
         If Not activeControl Is Nothing Then
+            If Not pb(8) Is Nothing AndAlso Not pb(8).ContextMenuStrip Is Nothing Then pb(8).ContextMenuStrip.Dispose()
             For i As Integer = 0 To 8
                 If Not pb(i) Is Nothing Then pb(i).Dispose()
             Next
 
             For u As Integer = 0 To 3
+                If Not pbl(u) Is Nothing AndAlso Not pbl(u).Image Is Nothing Then pbl(u).Image.Dispose()
                 If Not pbl(u) Is Nothing Then pbl(u).Dispose()
             Next
         End If
