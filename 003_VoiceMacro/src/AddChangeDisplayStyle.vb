@@ -228,10 +228,11 @@ Public Class AddChangeDisplayStyle
     End Sub
 
     ''' <summary>
-    ''' The list and text are rebuilt on every open. In edit mode the saved title is added first and
-    ''' skipped later, so it appears only once.
+    ''' The list is rebuilt on every open; a typed text stays. In edit mode the saved title is added
+    ''' first and skipped later, so it appears only once.
     ''' </summary>
     Private Sub cbTarget_DropDown(sender As Object, e As System.EventArgs) Handles cbTarget.DropDown
+        Dim typed As String = Me.cbTarget.Text
         Me.cbTarget.Items.Clear()
         Me.cbTarget.Text = ""
         Dim ActiveTitle As String = ""
@@ -253,7 +254,9 @@ Public Class AddChangeDisplayStyle
             If w.Title <> "" And w.Title <> ActiveTitle Then cbTarget.Items.Add(w.Title)
         Next
 
-        If Not AddNew And ActiveTitle <> "" Then
+        If sender Is cbTarget AndAlso typed <> "" Then
+            cbTarget.Text = typed
+        ElseIf Not AddNew And ActiveTitle <> "" Then
             cbTarget.SelectedText = AddMacro.CurrentCommand.MacroActions(AddMacro.dgSubComds.SelectedRows(0).Index).ChangeDisplayStyle.WindowTitle
         Else
             cbTarget.SelectedIndex = 0
