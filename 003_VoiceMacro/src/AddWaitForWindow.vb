@@ -53,8 +53,10 @@ Public Class AddWaitForWindow
     End Sub
 
     Private Sub cbTarget_DropDown(sender As Object, e As EventArgs) Handles cbTarget.DropDown
+        Dim typed As String = cbTarget.Text
         cbTarget.Items.Clear()
-        ' The text is cleared so the box then shows only the stored title or the first list entry.
+        ' The text is cleared so the box then shows the typed text, the stored title or the first
+        ' list entry.
         cbTarget.Text = ""
         Dim origText As String = ""
         If AddNew = False Then
@@ -68,7 +70,9 @@ Public Class AddWaitForWindow
             ' avoid listing it twice.
             If win.Title <> origText And win.Title <> "Wait for a window then continue with actions" & vbCrLf & "(Use ""OnTimeOut"" and ""End OnTimeOut"" with this action)" Then cbTarget.Items.Add(win.Title)
         Next
-        If AddNew = False And origText <> "" Then
+        If sender Is cbTarget AndAlso typed <> "" Then
+            cbTarget.Text = typed
+        ElseIf AddNew = False And origText <> "" Then
             cbTarget.SelectedText = AddMacro.CurrentCommand.MacroActions(AddMacro.dgSubComds.SelectedRows.Item(0).Index).WaitForWindow.WindowName
         Else
             cbTarget.SelectedIndex = 0
