@@ -47,6 +47,7 @@ Public Class AddCloseWindow
     End Sub
 
     Private Sub cbTarget_DropDown(sender As Object, e As EventArgs) Handles cbTarget.DropDown
+        Dim typed As String = cbTarget.Text
         cbTarget.Items.Clear()
         cbTarget.Text = ""
         Dim editText As String = ""
@@ -64,7 +65,9 @@ Public Class AddCloseWindow
                 cbTarget.Items.Add(OpW.Title)
             End If
         Next
-        If AddNew = False And editText <> "" Then
+        If sender Is cbTarget AndAlso typed <> "" Then
+            cbTarget.Text = typed
+        ElseIf AddNew = False And editText <> "" Then
             cbTarget.SelectedText = AddMacro.CurrentCommand.MacroActions(AddMacro.dgSubComds.SelectedRows(0).Index).CloseWindow.WindowName
         Else
             ' When adding, item 0 is always "[Active window]"; when editing an empty name, it is
