@@ -122,6 +122,7 @@ Public Class AddResizeMoveWindow
     End Sub
 
     Private Sub cbTarget_DropDown(sender As Object, e As EventArgs) Handles cbTarget.DropDown
+        Dim typed As String = cbTarget.Text
         cbTarget.Items.Clear()
         cbTarget.Text = ""
         Dim s As String = ""
@@ -137,7 +138,9 @@ Public Class AddResizeMoveWindow
                 cbTarget.Items.Add(w.Title)
             End If
         Next
-        If Not AddNew And s <> "" Then
+        If sender Is cbTarget AndAlso typed <> "" Then
+            cbTarget.Text = typed
+        ElseIf Not AddNew And s <> "" Then
             cbTarget.SelectedText = AddMacro.CurrentCommand.MacroActions(AddMacro.dgSubComds.SelectedRows(0).Index).ResizeMoveWindow.WindowTitle
         Else
             ' When adding, index 0 is "[Active window]"; when editing with an empty stored title,
