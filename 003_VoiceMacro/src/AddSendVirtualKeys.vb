@@ -90,9 +90,10 @@ Public Class AddSendVirtualKeys
     End Sub
 
     Private Sub cbTarget_DropDown(sender As Object, e As EventArgs) Handles cbTarget.DropDown
+        Dim typed As String = cbTarget.Text
         cbTarget.Items.Clear()
-        ' The list and text are cleared and rebuilt on every drop-down, so the saved target is
-        ' read back from the macro action instead of the box.
+        ' The list and text are cleared and rebuilt on every drop-down; a typed target is put
+        ' back, else the saved target is read back from the macro action.
         cbTarget.Text = ""
         Dim CurrentValue As String = ""
 
@@ -110,7 +111,9 @@ Public Class AddSendVirtualKeys
                 cbTarget.Items.Add(sp.Title)
             End If
         Next
-        If AddNew = False And CurrentValue <> "" Then
+        If typed <> "" Then
+            cbTarget.Text = typed
+        ElseIf AddNew = False And CurrentValue <> "" Then
             cbTarget.SelectedText = CurrentValue
         Else
             cbTarget.SelectedIndex = 0
