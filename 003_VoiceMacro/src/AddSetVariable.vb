@@ -76,15 +76,9 @@ Public Class AddSetVariable
         Dim profilecounter As Integer
         Dim macrocounter As Integer
         Dim actioncounter As Integer
-        Dim ignoreIndex As Integer
 
         Me.cbName.Items.Clear()
         Me.cbName.Text = ""
-
-        ignoreIndex = -1
-        ' Stays -1 when nothing is selected, so no command index matches and only suffixed names
-        ' are collected from profiles.
-        If AddMacro.dgSubComds.SelectedRows.Count > 0 Then ignoreIndex = AddMacro.dgSubComds.SelectedRows(0).Index
 
         ' Built-in names go in first, so FindStringExact skips later entries that repeat them.
         ' That lookup ignores case, so names differing only in case appear once.
@@ -107,10 +101,8 @@ Public Class AddSetVariable
                                 Select Case ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).MacroType
                                     Case Main.eActionType.SetVariable
                                         ' Other commands contribute only names ending in _g or _s,
-                                        ' which the name tooltip describes as global and saved. In
-                                        ' the current profile, the command at ignoreIndex
-                                        ' contributes every name.
-                                        If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).SetVariable.Name.EndsWith("_g") Or ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).SetVariable.Name.EndsWith("_s") Or (macrocounter = ignoreIndex And profilecounter = ProfilesMacros.CurrentProfileIndex) Then
+                                        ' which the name tooltip describes as global and saved.
+                                        If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).SetVariable.Name.EndsWith("_g") Or ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).SetVariable.Name.EndsWith("_s") Then
                                             If Me.cbName.FindStringExact(ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).SetVariable.Name) = -1 Then
                                                 If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).SetVariable.Name <> "" Then
                                                     Me.cbName.Items.Add(ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).SetVariable.Name)
@@ -121,7 +113,7 @@ Public Class AddSetVariable
                                         If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements IsNot Nothing Then
                                             For i = 0 To ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements.Count - 1
                                                 If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable <> "" Then
-                                                    If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable.EndsWith("_g") Or ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable.EndsWith("_s") Or (macrocounter = ignoreIndex And profilecounter = ProfilesMacros.CurrentProfileIndex) Then
+                                                    If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable.EndsWith("_g") Or ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable.EndsWith("_s") Then
                                                         If Me.cbName.FindStringExact(ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable) = -1 Then
                                                             If ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable <> "" Then
                                                                 Me.cbName.Items.Add(ProfilesMacros.CurrentProfiles(profilecounter).Commands(macrocounter).MacroActions(actioncounter).ShowUI.UIElements(i).ResultVariable)
