@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus, editor Cancel, keys after a file dialog, Resize/move button row"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus, editor Cancel, keys after a file dialog, Resize/move button row, window list"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -754,6 +754,28 @@ Public Class EditorTests
         OnOwnThread(AddressOf ShowResizeMoveWindow, AddressOf ButtonRowPlace)
 
         Assert.Equal("", layout)
+    End Sub
+
+    Private Sub ShowFindWindow()
+        ShowActionDialog(Global.VoiceMacro.My.MyProject.Forms.AddFindWindowAndActivate)
+        landed = Global.VoiceMacro.My.MyProject.Forms.AddMacro.CurrentCommand.MacroActions(0).FindWindowAndActivate
+    End Sub
+
+    ''' <summary>A typed pattern, the list opened and closed without a pick, then Ok.</summary>
+    Private Function TypeOpenListAndSave(f As Form) As DialogResult
+        Dim d As AddFindWindowAndActivate = CType(f, AddFindWindowAndActivate)
+        d.cbTarget.Text = "*Notepad*"
+        d.cbTarget.DroppedDown = True
+        d.cbTarget.DroppedDown = False
+        d.btnSave.PerformClick()
+        Return DialogResult.None
+    End Function
+
+    <Fact>
+    Public Sub OpeningTheWindowListKeepsTheTypedTarget()
+        OnOwnThread(AddressOf ShowFindWindow, AddressOf TypeOpenListAndSave)
+
+        Assert.Equal("*Notepad*", landed)
     End Sub
 #End Region
 
