@@ -564,7 +564,7 @@ Public Class EditorTests
     End Sub
 #End Region
 
-#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus, editor Cancel, keys after a file dialog, Resize/move button row, window list"
+#Region "Under Mono: refused Ok, F3 in the search box, pixel picker, placeholder menu, designer focus, editor Cancel, keys after a file dialog, Resize/move button row, window list, OSD lines"
 
     Private stillOpen As Boolean
     Private result As DialogResult
@@ -776,6 +776,31 @@ Public Class EditorTests
         OnOwnThread(AddressOf ShowFindWindow, AddressOf TypeOpenListAndSave)
 
         Assert.Equal("*Notepad*", landed)
+    End Sub
+
+    Private Sub ShowOSDDesigner()
+        ShowActionDialog(Global.VoiceMacro.My.MyProject.Forms.AddOSD)
+    End Sub
+
+    ''' <summary>Nine lines added, then Text 1 and Text 10 chosen in turn and a text typed.</summary>
+    Private Function TypeIntoTheTenthLine(f As Form) As DialogResult
+        Dim d As AddOSD = CType(f, AddOSD)
+        For n As Integer = 2 To 10
+            d.btnAddLine.PerformClick()
+        Next
+        d.cbSelectedText.SelectedIndex = 0
+        d.cbSelectedText.SelectedIndex = 9
+        d.txtText.Text = "ten"
+        Dim osd As Form = Global.VoiceMacro.My.MyProject.Forms.TestOSD
+        landed = osd.Controls(0).Text & "|" & osd.Controls(9).Text
+        Return DialogResult.Cancel
+    End Function
+
+    <Fact>
+    Public Sub TextTypedForTheTenthOSDLineGoesToThatLine()
+        OnOwnThread(AddressOf ShowOSDDesigner, AddressOf TypeIntoTheTenthLine)
+
+        Assert.Equal("OSD Text 1|ten", landed)
     End Sub
 #End Region
 
