@@ -636,8 +636,8 @@ Public Class EditorTests
     Private focused As Boolean
 
     ''' <summary>Opens an action dialog of a new macro in the editor, as "Add New" and the action menu do.</summary>
-    Private Shared Sub ShowActionDialog(d As Form)
-        Editor(Profile("P"))
+    Private Shared Sub ShowActionDialog(d As Form, Optional p As Main.VoiceMacroProfile? = Nothing)
+        Editor(If(p, Profile("P")))
         Global.VoiceMacro.My.MyProject.Forms.AddMacro.CurrentCommand = New Main.Commands With {.GUID = Guid.NewGuid.ToString, .RecocnitionText = "hello"}
         d.GetType.GetField("AddNew").SetValue(d, True)
         d.ShowDialog()
@@ -801,6 +801,53 @@ Public Class EditorTests
         OnOwnThread(AddressOf ShowOSDDesigner, AddressOf TypeIntoTheTenthLine)
 
         Assert.Equal("OSD Text 1|ten", landed)
+    End Sub
+
+    Private tested As String
+
+    ''' <summary>Test with only Move checked, a placeholder left in the unused width.</summary>
+    Private Function TestMoveOnly(f As Form) As DialogResult
+        Dim d As AddResizeMoveWindow = CType(f, AddResizeMoveWindow)
+        d.cbTarget.Text = "no such window"
+        d.cbResize.Checked = False
+        d.cbMove.Checked = True
+        d.txtWidth.Text = "{width_g}"
+        d.txtX.Text = "10"
+        d.txtY.Text = "20"
+        Try
+            d.btnTest.PerformClick()
+            tested = "tested"
+        Catch ex As Exception
+            tested = ex.GetType.Name
+        End Try
+        Return DialogResult.Cancel
+    End Function
+
+    <Fact>
+    Public Sub TestingAMoveIgnoresTheUnusedSizeFields()
+        OnOwnThread(AddressOf ShowResizeMoveWindow, AddressOf TestMoveOnly)
+
+        Assert.Equal("tested", tested)
+    End Sub
+
+    Private listed As Integer = -1
+
+    Private Sub ShowSetStateBesideAMacroWithoutActions()
+        Dim toggle As Main.Commands = Macro("switch")
+        toggle.MacroActions(0).MacroType = Main.MacroType.ToggleOnOff
+        ShowActionDialog(Global.VoiceMacro.My.MyProject.Forms.AddSetState, Profile("P", New Main.Commands With {.GUID = Guid.NewGuid.ToString, .RecocnitionText = "new", .Group = ""}, toggle))
+    End Sub
+
+    Private Function ListedMacros(f As Form) As DialogResult
+        listed = CType(f, AddSetState).dgMacros.Rows.Count
+        Return DialogResult.Cancel
+    End Function
+
+    <Fact>
+    Public Sub SetStateListsTheToggleMacroBesideAMacroWithoutActions()
+        OnOwnThread(AddressOf ShowSetStateBesideAMacroWithoutActions, AddressOf ListedMacros)
+
+        Assert.Equal(1, listed)
     End Sub
 #End Region
 
