@@ -347,6 +347,7 @@ Public Class ExecuteMacroTests
     <Theory>
     <InlineData("2 + 3 * 4", "20")>
     <InlineData("2 * (3 + 4)", "14")>
+    <InlineData("1 + 1 + 1 + 1", "4")>
     <InlineData("10 / 0", "0")>
     <InlineData("SQRT16", "4")>
     <InlineData("x REPLACE[hello,l,L] y", "x heLLo y")>
