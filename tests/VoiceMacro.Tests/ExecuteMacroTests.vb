@@ -251,6 +251,28 @@ Public Class ExecuteMacroTests
         Assert.Equal("2", MacroHost.Var("d_g"))
     End Sub
 
+    <Fact>
+    Public Sub ShowUIWithNoStoredSizeShowsItsWindow()
+        Dim ui As Main.MacroAction = Act(Main.MacroType.ShowUI)
+        ui.ShowUI = New Main.ShowUIAction With {.UIText = "VMT ui", .VarUIText = "", .UIStartPosition = 1, .Font = New Main.UIFont With {.Name = "DejaVu Sans", .Size = 9},
+            .Location = New Main.TextPoint With {.X = "", .Y = ""}, .Size = New Main.TextSize With {.Width = "", .Height = ""}, .UIElements = New List(Of Main.UIElement)}
+        Main.SetVariables("u_g", "", "")
+        Dim cmd As Main.Commands = MacroHost.Add({ui, MacroHost.Parse("set u_g=closed")(0)})
+        Dim th As Thread = MacroHost.OnUI(Function()
+                                              Assert.True(Main.ExecuteMacro(Main.GetActiveProfileGUID, cmd.GUID))
+                                              Return Modules.ExecuteTaskThread(Modules.ExecuteTaskThread.Count - 1)
+                                          End Function)
+        Dim shown As Form = Nothing
+        Assert.True(SpinWait.SpinUntil(Function()
+                                           shown = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(w) w.Name = "vmShowUIWindow")
+                                           Return shown IsNot Nothing AndAlso shown.Visible
+                                       End Function, 5000))
+        shown.Invoke(New MethodInvoker(AddressOf shown.Close))
+        MacroHost.WaitFor(th)
+
+        Assert.Equal("closed", MacroHost.Var("u_g"))
+    End Sub
+
     Private Shared redSquare As Form
     Private Shared pixelMacro As Main.Commands
 
