@@ -253,6 +253,21 @@ Public Class EditorTests
     End Sub
 #End Region
 
+#Region "Macro list"
+
+    <Fact>
+    Public Sub ASetStateOnAProfileWithoutMacrosShowsThatProfileAndNoMacro()
+        Dim lights As Main.VoiceMacroProfile = Profile("Lights")
+        lights.Commands = Nothing
+        Dim m As Main.Commands = Macro("dim")
+        m.MacroActions = {New Main.MacroAction With {.MacroType = Main.MacroType.SetState, .SetState = New Main.SetStateAction With {.ProfileGUID = lights.GUID, .MacroGUID = Guid.NewGuid.ToString, .ToggleSet = True}}}
+        Dim actions As String = Nothing
+        OnOwnThread(Sub() actions = CStr(Editor(Profile("Game", m), lights).dgMacros.Item(1, 0).Value))
+
+        Assert.StartsWith("SetState: Lights/Not found!", actions)
+    End Sub
+#End Region
+
 #Region "Copy and paste"
 
     <Fact>
