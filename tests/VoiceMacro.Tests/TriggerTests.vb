@@ -727,6 +727,7 @@ Public Class TriggerTests
         Assert.Empty(PluginLoader.LoadPlugins(plugins))
         File.Copy(Path.Combine(Output, "vmAPI.dll"), Path.Combine(plugins, "vmAPI.dll"))
         Assert.Empty(PluginLoader.LoadPlugins(plugins))
+        File.Copy(Path.Combine(Output, "libwinmm.so"), Path.Combine(plugins, "native.dll"))
         File.Copy(Path.Combine(Output, "Plugins", "ExamplePlugin.dll"), Path.Combine(plugins, "ExamplePlugin.dll"))
         Assert.Equal({"82e5775f-0961-4a91-8e41-c0e77d9039cb"}, PluginLoader.LoadPlugins(plugins).Select(Function(x) x.ID))
     End Sub
