@@ -367,6 +367,23 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub AVirtualKeysTargetWindowWithAnAmpersandExportsAndImportsBack()
+        Dim m As Main.Commands = Macro("send")
+        m.MacroActions = {New Main.MacroAction With {.MacroType = Main.MacroType.SendVirtualKeys, .SendVirtualKeys = New Main.SendVirtualKeysAction With {.KeyCodes = "65", .SendToAnotherWindow = True, .TargetWindow = "Tom & Jerry"}}}
+        Dim file As String = Path.Combine(Folder, "vkeys.xml")
+        Dim imported As Main.VoiceMacroProfile = Nothing
+        OnOwnThread(Sub()
+                        Dim pm As ProfilesMacros = Editor(Profile("V", m))
+                        Export(pm)
+                        pm.CurrentProfiles = {}
+                        Assert.True(pm.Import(file))
+                        imported = Assert.Single(pm.CurrentProfiles)
+                    End Sub, Function(f) ChooseFile(f, file))
+
+        Assert.Equal("Tom & Jerry", imported.Commands(0).MacroActions(0).SendVirtualKeys.TargetWindow)
+    End Sub
+
+    <Fact>
     Public Sub ExportingAProfileWithoutMacrosWritesNoFile()
         Dim said As List(Of String) = OnOwnThread(Sub() Export(Editor(Profile("Empty"))))
 
