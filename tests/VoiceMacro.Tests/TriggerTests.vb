@@ -669,6 +669,7 @@ Public Class TriggerTests
                                           Assert.Equal("ERR!", Fetch("/getvariable=never_set_g"))
                                           Assert.Equal("ERR!", Fetch("/getvariable=Nowhere,lives_p"))
                                           Assert.Equal("ERR!", Fetch("/runmacro=x"))
+                                          Assert.Equal("Error!", Fetch("/setvariable:novalue"))
                                           ' What a browser asks for besides the command.
                                           Assert.Equal("Error!", Fetch("/favicon.ico"))
                                           Assert.Equal("Connection established!", Fetch("/"))
