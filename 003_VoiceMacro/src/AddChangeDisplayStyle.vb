@@ -176,9 +176,9 @@ Public Class AddChangeDisplayStyle
             ' add the layered extended style (&H80000)
             NativeMethods.SetWindowLong(handle, WindowLongFlags.GWL_EXSTYLE,
                                         NativeMethods.GetWindowLong(handle, WindowLongFlags.GWL_EXSTYLE) Or
-                                                                    &H80000L)
+                                                                    WS_EX_LAYERED)
             ' alpha blending (2)
-            NativeMethods.SetLayeredWindowAttributes((handle), 0, 255 - tbTrancparency.Value, 2)
+            NativeMethods.SetLayeredWindowAttributes((handle), 0, 255 - tbTrancparency.Value, LWA_ALPHA)
         End If
 
         If cbSetTopMost.Checked Then

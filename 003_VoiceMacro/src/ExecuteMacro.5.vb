@@ -143,10 +143,10 @@ Partial Public Class ExecuteMacro
                         For g As Integer = 1 To 10
                             If g = 1 Then GenerateKey(18, False, 2, 0)
                             If Not GetActiveTitle() = win.Title Then
-                                ' -16 is GWL_STYLE and &H20000000 is WS_MINIMIZE; ShowWindow with
+                                ' &H20000000 is WS_MINIMIZE; ShowWindow with
                                 ' 9 (SW_RESTORE) restores a minimized window before it is
                                 ' activated.
-                                Dim style As Long = NativeMethods.GetWindowLong(win.hwnd, -16)
+                                Dim style As Long = NativeMethods.GetWindowLong(win.hwnd, GWL_STYLE)
                                 If (style And &H20000000L) = &H20000000L Then
                                     NativeMethods.ShowWindow(win.hwnd, 9)
                                 End If
@@ -214,7 +214,7 @@ Partial Public Class ExecuteMacro
                     keyHandled = True
                 End If
                 If Not GetActiveTitle() = WindowTitle Then
-                    Dim style As Long = NativeMethods.GetWindowLong(winHandle, -16)
+                    Dim style As Long = NativeMethods.GetWindowLong(winHandle, GWL_STYLE)
                     If (style And &H20000000L) = &H20000000L Then
                         NativeMethods.ShowWindow(winHandle, 9)
                     End If

@@ -116,8 +116,8 @@ Partial Public Class ExecuteMacro
         For Each title As String In WindowTitle.Replace(";;", ChrW(0)).Split(";"c)
             Dim hwnd As IntPtr = GetWindowHandleByTitle(title.Replace(ChrW(0), ";"), exe)
             If hwnd = IntPtr.Zero Then Continue For
-            ' -16 is GWL_STYLE, &H20000000 WS_MINIMIZE, 9 SW_RESTORE.
-            If (NativeMethods.GetWindowLong(hwnd, -16) And &H20000000) <> 0 Then NativeMethods.ShowWindow(hwnd, 9)
+            ' &H20000000 is WS_MINIMIZE, 9 SW_RESTORE.
+            If (NativeMethods.GetWindowLong(hwnd, GWL_STYLE) And &H20000000) <> 0 Then NativeMethods.ShowWindow(hwnd, 9)
             ' Up to 10 tries 100 ms apart; one Alt tap (18) first lets the system hand over focus.
             For i As Integer = 1 To 10
                 If NativeMethods.GetForegroundWindow = hwnd Then Exit For

@@ -209,13 +209,13 @@ Public Class OSD
         ' On Windows the native show has already made the form Visible (WM_SHOWWINDOW). Mono's WinForms
         ' does not take it as the form's own show, so it is shown here to create and paint the labels.
         If Not frm.Visible Then frm.Visible = True
-        NativeMethods.SetWindowPos(frm.Handle.ToInt32, -1, 0, 0, 0, 0, 3 + 16 + 64)
+        NativeMethods.SetWindowPos(frm.Handle.ToInt32, -1, 0, 0, 0, 0, SPF.SWP_NOSIZE Or SPF.SWP_NOMOVE Or SPF.SWP_NOACTIVATE Or SPF.SWP_SHOWWINDOW)
         Hidden = False
     End Sub
     Private Sub HideInactiveTopmost(ByVal frm As Form)
         ' Stopped first so a refresh tick cannot show the window again after it is hidden.
         TimerToFront.Enabled = False
-        NativeMethods.SetWindowPos(frm.Handle.ToInt32, -1, 0, 0, 0, 0, 3 + 16 + 128)
+        NativeMethods.SetWindowPos(frm.Handle.ToInt32, -1, 0, 0, 0, 0, SPF.SWP_NOSIZE Or SPF.SWP_NOMOVE Or SPF.SWP_NOACTIVATE Or SPF.SWP_HIDEWINDOW)
         Hidden = True
     End Sub
 

@@ -195,7 +195,7 @@ Public Class PixelFromScreen
     <System.Diagnostics.DebuggerStepThrough()>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' A hotkey has been pressed:
-        If m.Msg = &H312 Then
+        If m.Msg = Hotkey.WM_HOTKEY Then
             ProcessHotKeyEvent(m.WParam)
         End If
         MyBase.WndProc(m)
