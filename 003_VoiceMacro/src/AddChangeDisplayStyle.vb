@@ -178,17 +178,17 @@ Public Class AddChangeDisplayStyle
                                         NativeMethods.GetWindowLong(handle, WindowLongFlags.GWL_EXSTYLE) Or
                                                                     WS_EX_LAYERED)
             ' alpha blending (2)
-            NativeMethods.SetLayeredWindowAttributes((handle), 0, 255 - tbTrancparency.Value, LWA_ALPHA)
+            NativeMethods.SetLayeredWindowAttributes(handle, 0, 255 - tbTrancparency.Value, LWA_ALPHA)
         End If
 
         If cbSetTopMost.Checked Then
             If rbSet.Checked Then
                 'sets window to be always on top
-                NativeMethods.SetWindowPos(CType(handle, IntPtr), New IntPtr(-1), 0, 0, 0, 0,
+                NativeMethods.SetWindowPos(handle, New IntPtr(-1), 0, 0, 0, 0,
                                            SPF.SWP_NOMOVE Or SPF.SWP_NOSIZE Or SPF.SWP_NOACTIVATE Or SPF.SWP_SHOWWINDOW)
             Else
                 'returns normal z-order
-                NativeMethods.SetWindowPos(CType(handle, IntPtr), New IntPtr(-2), 0, 0, 0, 0,
+                NativeMethods.SetWindowPos(handle, New IntPtr(-2), 0, 0, 0, 0,
                                            SPF.SWP_NOMOVE Or SPF.SWP_NOSIZE Or SPF.SWP_NOACTIVATE Or SPF.SWP_SHOWWINDOW)
             End If
         End If
