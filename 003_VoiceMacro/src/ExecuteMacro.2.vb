@@ -8,7 +8,7 @@ Partial Public Class ExecuteMacro
     ''' Worker-thread entry point. It runs MacroActions from StartFrom, Repeat times, or without end
     ''' when Repeat compares equal to False (zero), and reports to the main window through f.Invoke.
     ''' </summary>
-    Public Sub t()
+    Public Sub Run()
         Try
             If CheckTargetWindow() = False Then
                 Exit Sub

@@ -8,7 +8,7 @@ Partial Public Class ExecuteMacro
 #Region "Command declare"
     ''' <summary>
     ''' Action codes (MacroAction.MacroType) as the runner names them. The codes Main handles share
-    ''' one Case in t(): 5 to 9, 10, 13, 14, 18 to 21, 23, 31, 59, 64 and 68.
+    ''' one Case in Run(): 5 to 9, 10, 13, 14, 18 to 21, 23, 31, 59, 64 and 68.
     ''' </summary>
     Public Enum Commands As Integer
         keymanagement = 1

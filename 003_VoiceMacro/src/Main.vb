@@ -844,7 +844,7 @@ Partial Public Class Main
         Dim em As New ExecuteMacro(Me, actions, repeat, repbck, cmd.OnlyIfTargetWinActive, cmd.ActivateTargetWin, target, exe, cIndex,
                                    pname, name, guidp, cmd.GUID, rotate, wasOn, currentEngineCulti, serverRecognizer, activatedBy,
                                    startFrom, recCommand, prefix, suffix, waitingThread)
-        Dim th As New Threading.Thread(AddressOf em.t) With {.IsBackground = True, .Name = key}
+        Dim th As New Threading.Thread(AddressOf em.Run) With {.IsBackground = True, .Name = key}
         th.SetApartmentState(Threading.ApartmentState.STA)
         Modules.ExecuteTaskThread.RemoveAll(AddressOf ThreadEnded)
         Modules.ExecuteTaskThread.Add(th)
