@@ -61,12 +61,12 @@ Partial Public Class AddMacro
                             i = ParseNumberRange(i.ToString)
                             If i.Contains("ERR!") Then Error_Text = "Error: Voice command Number Range format Is Not valid!"
                             Select Case ext.Check(i)
-                                Case Extraction.A.Error : Error_Text = "Voice command syntax is incorrect (unknown error)!" : Exit For
-                                Case Extraction.A.ExceedsUpperLimit : Error_Text = "Voice commands exceed limit of 10201 per block!" : Exit For
-                                Case Extraction.A.ExceedsBlockLimit : Error_Text = "Voice commands exceed limit of 101 per bracket!" : Exit For
-                                Case Extraction.A.InvalidNumber : Error_Text = "Voice command opening or closing brackets missing!" : Exit For
-                                Case Extraction.A.InvalidOpenClose : Error_Text = "Voice command opening or closing brackets missing!" : Exit For
-                                Case Extraction.A.ContainsEmpty : Error_Text = "Voice command contains empty string! (Remove "";"" at the end)" : Exit For
+                                Case Extraction.CheckResult.Error : Error_Text = "Voice command syntax is incorrect (unknown error)!" : Exit For
+                                Case Extraction.CheckResult.ExceedsUpperLimit : Error_Text = "Voice commands exceed limit of 10201 per block!" : Exit For
+                                Case Extraction.CheckResult.ExceedsBlockLimit : Error_Text = "Voice commands exceed limit of 101 per bracket!" : Exit For
+                                Case Extraction.CheckResult.InvalidNumber : Error_Text = "Voice command opening or closing brackets missing!" : Exit For
+                                Case Extraction.CheckResult.InvalidOpenClose : Error_Text = "Voice command opening or closing brackets missing!" : Exit For
+                                Case Extraction.CheckResult.ContainsEmpty : Error_Text = "Voice command contains empty string! (Remove "";"" at the end)" : Exit For
                             End Select
                             Continue For
                         End If

@@ -1648,13 +1648,13 @@ Module Modules
                 If cmd.Contains("[") And cmd.Contains("]") Then
                     cmd = ParseNumberRange(cmd)
                     Dim extr As New Extraction
-                    Dim type As Extraction.A = extr.Check(cmd)
+                    Dim type As Extraction.CheckResult = extr.Check(cmd)
                     ' A block that fails to expand is logged and adds nothing to the list.
                     Select Case type
-                        Case Extraction.A.Processed
+                        Case Extraction.CheckResult.Processed
                             If extr.Commands IsNot Nothing Then lst.AddRange(extr.Commands.ToList)
-                        Case Extraction.A.NoBrackets
-                        Case Extraction.A.ContainsEmpty
+                        Case Extraction.CheckResult.NoBrackets
+                        Case Extraction.CheckResult.ContainsEmpty
                             Main.WriteToLog("Empty command found in command: " & command, Color.Red, "-1", "!", "VoiceMacro Error!")
                         Case Else
                             Main.WriteToLog("Error generating voice commands list!", Color.Red, "-1", "!", "VoiceMacro Error!")
@@ -1780,7 +1780,7 @@ Module Modules
         Public Commands() As String = {"***BaseConstructorArray***"}
         Public CMDTotalReported As Integer = 0
 
-        Public Enum A
+        Public Enum CheckResult
             [Default] = 0
             Processed = 1 'Good
             NoBrackets = 2
@@ -1792,7 +1792,7 @@ Module Modules
             [Error] = 8 'Bad
         End Enum
 
-        Public Function Check(Text As String) As A
+        Public Function Check(Text As String) As CheckResult
             ' All state is reset so that one instance can check several commands in turn.
             Constructor = New String(101, 101) {}
             Commands = {"***BaseConstructorArray***"}
@@ -1807,7 +1807,7 @@ Module Modules
                     ' Counts are taken by removing the characters. For example, "a [b] [c" has two
                     ' "[" and one "]", which gives InvalidNumber.
                     If OpenCount <> CloseCount Then
-                        Return A.InvalidNumber
+                        Return CheckResult.InvalidNumber
                     Else
                         Dim StringPos As Integer = 0
                         Dim OpenPos As Integer
@@ -1818,7 +1818,7 @@ Module Modules
                             OpenPos = Text.IndexOf("[", StringPos)
                             ClosePos = Text.IndexOf("]", StringPos)
                             If OpenPos > ClosePos Then
-                                Return A.InvalidOpenClose
+                                Return CheckResult.InvalidOpenClose
                             Else
                                 StringPos = ClosePos + 1
                             End If
@@ -1829,7 +1829,7 @@ Module Modules
 
                     Select Case Analyser(Text)
 
-                        Case A.Default
+                        Case CheckResult.Default
 
                             'Check if Command limit isn't exceeded
 
@@ -1848,7 +1848,7 @@ Module Modules
                                     ' Stops before column 102 would be read, which lies past the
                                     ' grid.
                                     If Row >= Constructor.GetLength(0) OrElse RowColCount >= Constructor.GetLength(1) Then
-                                        Return A.ExceedsBlockLimit
+                                        Return CheckResult.ExceedsBlockLimit
                                     End If
                                 Loop
                                 RowLength.Add(RowNum)
@@ -1862,34 +1862,34 @@ Module Modules
                             Next
                             If ExpCount > CommandLimit Then
                                 CMDTotalReported = ExpCount
-                                Return A.ExceedsUpperLimit
+                                Return CheckResult.ExceedsUpperLimit
                             End If
 
-                        Case A.Error
-                            Return A.Error
+                        Case CheckResult.Error
+                            Return CheckResult.Error
 
                         Case Else
-                            Return A.Error
+                            Return CheckResult.Error
 
                     End Select
                     Select Case Process()
 
-                        Case A.Default
-                            Return A.Processed
-                        Case A.Error
-                            Return A.Error
-                        Case A.ContainsEmpty
-                            Return A.ContainsEmpty
+                        Case CheckResult.Default
+                            Return CheckResult.Processed
+                        Case CheckResult.Error
+                            Return CheckResult.Error
+                        Case CheckResult.ContainsEmpty
+                            Return CheckResult.ContainsEmpty
                         Case Else
-                            Return A.Error
+                            Return CheckResult.Error
 
                     End Select
 
                 Else
-                    Return A.NoBrackets
+                    Return CheckResult.NoBrackets
                 End If
             Catch ex As Exception
-                Return A.Error
+                Return CheckResult.Error
             End Try
         End Function
 
@@ -1899,7 +1899,7 @@ Module Modules
         ''' after the last "]" becomes the final row. Writing past index 101 in either direction
         ''' throws and returns Error.
         ''' </summary>
-        Public Function Analyser(Text As String) As A
+        Public Function Analyser(Text As String) As CheckResult
             Text = Text.Trim
             Dim TextLength As Integer = Text.Length
             Dim TextArrayPos As Integer = 0
@@ -1956,10 +1956,10 @@ Module Modules
 
                 Loop
             Catch ex As Exception
-                Return A.Error
+                Return CheckResult.Error
             End Try
 
-            Return A.Default
+            Return CheckResult.Default
 
         End Function
 
@@ -1967,7 +1967,7 @@ Module Modules
         ''' Re-measures the rows, checks the limit again, then folds the rows into Commands as a
         ''' cross product.
         ''' </summary>
-        Public Function Process() As A
+        Public Function Process() As CheckResult
             Try
                 Dim RowCount As Integer = 0
                 Do Until Constructor(RowCount, 0) Is Nothing
@@ -1990,7 +1990,7 @@ Module Modules
                     ExpCount *= Row
                 Next
                 If ExpCount > CommandLimit Then
-                    Return A.Error
+                    Return CheckResult.Error
                 End If
 
                 For Row = 0 To RowCount - 1
@@ -2011,15 +2011,15 @@ Module Modules
                         ' to it. "[a;]" alone gives "a" and "", while "go [a;]" gives "go a" and
                         ' "go".
                         If Commands(i) = "" Or Commands(i) = " " Then
-                            Return A.ContainsEmpty
+                            Return CheckResult.ContainsEmpty
                         End If
                     Next
                 End If
 
             Catch ex As Exception
-                Return A.Error
+                Return CheckResult.Error
             End Try
-            Return A.Default
+            Return CheckResult.Default
         End Function
 
         ''' <summary>
