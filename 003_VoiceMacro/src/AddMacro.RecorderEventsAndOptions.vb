@@ -175,7 +175,7 @@ Partial Public Class AddMacro
         If cbRelativeWinPos.Checked Then
             Dim hwnd = NativeMethods.GetForegroundWindow()
             Dim rec As New Modules.RECT
-            NativeMethods.GetWindowRectY(hwnd, rec)
+            NativeMethods.GetWindowRect(hwnd, rec)
             ' Corner index: 0 is measured from the top-left, 1 from the top-right, 2 from the
             ' bottom-left, 3 from the bottom-right and 4 from the window centre. With window
             ' Left=100 and Right=500, a pointer at X=350 gives 50 for the centre.
@@ -210,7 +210,7 @@ Partial Public Class AddMacro
             If cbRelativeWinPos.Checked Then
                 Dim hwnd = NativeMethods.GetForegroundWindow()
                 Dim rec As New Modules.RECT
-                NativeMethods.GetWindowRectY(hwnd, rec)
+                NativeMethods.GetWindowRect(hwnd, rec)
                 Select Case cbWindowCorner.SelectedIndex
                     Case 0
                         .Position.X = MousePosition.X - rec.Left
@@ -258,7 +258,7 @@ Partial Public Class AddMacro
             If cbRelativeWinPos.Checked Then
                 Dim hwnd = NativeMethods.GetForegroundWindow()
                 Dim rec As New Modules.RECT
-                NativeMethods.GetWindowRectY(hwnd, rec)
+                NativeMethods.GetWindowRect(hwnd, rec)
                 Select Case cbWindowCorner.SelectedIndex
                     Case 0
                         .Position.X = MousePosition.X - rec.Left
@@ -403,7 +403,7 @@ Partial Public Class AddMacro
                 If cbRelativeWinPos.Checked Then
                     Dim hwnd = NativeMethods.GetForegroundWindow()
                     Dim rec As New Modules.RECT
-                    NativeMethods.GetWindowRectY(hwnd, rec)
+                    NativeMethods.GetWindowRect(hwnd, rec)
                     Select Case cbWindowCorner.SelectedIndex
                         Case 0
                             .Position.X = pos.X - rec.Left

@@ -40,7 +40,7 @@ Partial Public Class ExecuteMacro
                 y = CInt(sy)
                 If m.RelativeToWindowPos Then
                     Dim r As RECT
-                    NativeMethods.GetWindowRectY(NativeMethods.GetForegroundWindow, r)
+                    NativeMethods.GetWindowRect(NativeMethods.GetForegroundWindow, r)
                     Select Case m.RelativePosCorner
                         Case MacroCornerSelection.TopLeft : x = r.Left + x : y = r.Top + y
                         Case MacroCornerSelection.TopRight : x = r.Right - x : y = r.Top + y

@@ -673,7 +673,7 @@ ForError:
                             ' and Center gives 10 + 100 + 200 = 310.
                             If MacroActions(j).WaitForPixel.RelativeToWindowPos Then
                                 Dim mrect As RECT
-                                NativeMethods.GetWindowRectY(NativeMethods.GetForegroundWindow, mrect)
+                                NativeMethods.GetWindowRect(NativeMethods.GetForegroundWindow, mrect)
                                 Select Case MacroActions(j).WaitForPixel.RelativePosCorner
                                     Case MacroCornerSelection.TopLeft
                                         valx += mrect.Left

@@ -204,7 +204,7 @@ Partial Public Class ExecuteMacro
                 End Try
             Case "WinPosX", "WinPosY", "WinWidth", "WinHeight"
                 Dim r As RECT
-                NativeMethods.GetWindowRectY(NativeMethods.GetForegroundWindow, r)
+                NativeMethods.GetWindowRect(NativeMethods.GetForegroundWindow, r)
                 Return CStr(If(name = "WinPosX", r.Left, If(name = "WinPosY", r.Top, If(name = "WinWidth", r.Right - r.Left, r.Bottom - r.Top))))
             Case "WinTransparency"
                 Dim t As Integer = 0

@@ -673,7 +673,7 @@ Module Modules
             End If
 
             Dim pos As RECT, border As RECT
-            Dim res As Boolean = NativeMethods.GetWindowRectX(hwnd, pos, border)
+            Dim res As Boolean = NativeMethods.GetWindowRectAndBorder(hwnd, pos, border)
             If Not res Then Return False
 
             If Not Resize Then
@@ -708,7 +708,7 @@ Module Modules
                 End Try
                 If iswinf Then
                     Dim pos As RECT, border As RECT
-                    Dim res As Boolean = NativeMethods.GetWindowRectX(win.hwnd, pos, border)
+                    Dim res As Boolean = NativeMethods.GetWindowRectAndBorder(win.hwnd, pos, border)
                     ' Only the first match is used. A failed rectangle read returns False rather
                     ' than trying the next window.
                     If Not res Then Return False

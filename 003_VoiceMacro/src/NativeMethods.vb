@@ -85,7 +85,7 @@ Friend NotInheritable Class NativeMethods
     End Function
 
     <DllImport("user32.dll", EntryPoint:="GetWindowRect")>
-    Public Shared Function GetWindowRectY(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
+    Public Shared Function GetWindowRect(ByVal hWnd As IntPtr, ByRef lpRect As RECT) As Boolean
     End Function
 
     <DllImport("dwmapi.dll")>
@@ -96,9 +96,9 @@ Friend NotInheritable Class NativeMethods
     ''' pos is the window rectangle; border holds the invisible frame margins around the visible
     ''' frame (left, top, right, bottom), all 0 when the desktop window manager cannot tell them.
     ''' </summary>
-    Public Shared Function GetWindowRectX(ByVal hWnd As IntPtr, ByRef pos As RECT, ByRef border As RECT) As Boolean
+    Public Shared Function GetWindowRectAndBorder(ByVal hWnd As IntPtr, ByRef pos As RECT, ByRef border As RECT) As Boolean
         border = New RECT
-        If Not GetWindowRectY(hWnd, pos) Then Return False
+        If Not GetWindowRect(hWnd, pos) Then Return False
         Dim frame As RECT
         Try
             If DwmGetWindowAttribute(hWnd, DWMWA_EXTENDED_FRAME_BOUNDS, frame, Marshal.SizeOf(frame)) = 0 Then
