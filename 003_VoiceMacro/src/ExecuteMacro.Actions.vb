@@ -111,7 +111,7 @@ Partial Public Class ExecuteMacro
     ''' for a literal ";", "*" or "[Active window]" for the foreground window) to the front,
     ''' restoring it when minimized; honors {SetWinExeName}. False when nothing matches.
     ''' </summary>
-    Private Function FindWindowAndActivateX(ByVal WindowTitle As String) As Boolean
+    Private Function FindWindowAndActivate(ByVal WindowTitle As String) As Boolean
         Dim exe As String = WinExeName()
         For Each title As String In WindowTitle.Replace(";;", ChrW(0)).Split(";"c)
             Dim hwnd As IntPtr = GetWindowHandleByTitle(title.Replace(ChrW(0), ";"), exe)
@@ -242,7 +242,7 @@ Partial Public Class ExecuteMacro
     ''' The alternative method: every character as Unicode input (KEYEVENTF_UNICODE), independent
     ''' of the layout; line breaks are Enter.
     ''' </summary>
-    Private Sub SimulateKeybEntryX(ByVal text As String, ByVal clickDuration As Integer, ByVal clickDelay As Integer)
+    Private Sub SimulateUnicodeEntry(ByVal text As String, ByVal clickDuration As Integer, ByVal clickDelay As Integer)
         If text Is Nothing Then Exit Sub
         For Each ch As Char In text.Replace(vbCrLf, vbCr).Replace(vbLf, vbCr)
             If ch = vbCr Then

@@ -87,7 +87,7 @@ Partial Public Class ExecuteMacro
     End Enum
 #End Region
 
-    Private Function FindWindowAndActivateY(ByVal WindowTitle As String) As Boolean
+    Private Function ActivateTargetWindow(ByVal WindowTitle As String) As Boolean
         Dim WinFound As Boolean = False
         Dim WinFoundTitle As String = ""
         Dim verifyExe As Boolean = True
@@ -254,7 +254,7 @@ Partial Public Class ExecuteMacro
     ''' </summary>
     Private Function CheckTargetWindow()
         If ActivateTargetWin = True Then
-            Dim result As Boolean = FindWindowAndActivateY(TargetWindow)
+            Dim result As Boolean = ActivateTargetWindow(TargetWindow)
             If result = True Then
                 Return True
             Else

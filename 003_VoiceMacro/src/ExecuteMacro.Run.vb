@@ -127,7 +127,7 @@ Partial Public Class ExecuteMacro
                         Case Commands.pause
                             Sleeper(MacroActions(j).Pause)
                         Case Commands.findwindowandactivate
-                            FindWindowAndActivateX(TextPlaceHolder(MacroActions(j).FindWindowAndActivate))
+                            FindWindowAndActivate(TextPlaceHolder(MacroActions(j).FindWindowAndActivate))
                         ' These actions are handed to the main window's ReceiveExecuterEvent as
                         ' stored, with no placeholder resolution here.
                         Case Commands.[Private] To Commands.sortwindow, Commands.sleep, Commands.pwrschm, Commands.commandIDD, Commands.Analyzewave, Commands.commandDDD, Commands.commandDDE, Commands.commandDDF, Commands.GetCurrentPosition, Commands.JoystickMove, Commands.JoystickButton
@@ -536,7 +536,7 @@ ForError:
                                 If Not MacroActions(j).InsertText.UseAlternative Then
                                     SimulateKeybEntry(TextPlaceHolder(MacroActions(j).InsertText.Text), MacroActions(j).InsertText.ClickDuration, MacroActions(j).InsertText.ClickDelay)
                                 Else
-                                    SimulateKeybEntryX(TextPlaceHolder(MacroActions(j).InsertText.Text), MacroActions(j).InsertText.ClickDuration, MacroActions(j).InsertText.ClickDelay)
+                                    SimulateUnicodeEntry(TextPlaceHolder(MacroActions(j).InsertText.Text), MacroActions(j).InsertText.ClickDuration, MacroActions(j).InsertText.ClickDelay)
                                 End If
                             End If
                         Case Commands.ClipboardCom
