@@ -384,8 +384,8 @@ Public Class AddRunOtherMacro
 
     Private Sub btnPrev_Click(sender As System.Object, e As System.EventArgs) Handles btnPrev.Click
 
-        ' With no selection, the backward search checks only row 0.
-        Dim from As Integer = 0
+        ' With no selection, the backward search starts at the last row.
+        Dim from As Integer = dgMacros.Rows.Count - 1
 
         If dgMacros.Rows.Count = 0 Then Exit Sub
 

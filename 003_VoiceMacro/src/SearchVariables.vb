@@ -40,10 +40,10 @@ Public Class SearchVariables
     Private Sub btnPrev_Click(sender As Object, e As EventArgs) Handles btnPrev.Click
         If dgVariables.Rows.Count = 0 Then Exit Sub
 
-        Dim start As Integer = 0
+        Dim start As Integer = dgVariables.Rows.Count - 1
         If dgVariables.SelectedRows.Count > 0 Then
-            ' No wrap-around: on the first row Prev does nothing. With no selection, start stays
-            ' 0, so only row 0 is tested.
+            ' No wrap-around: on the first row Prev does nothing. With no selection, the scan
+            ' begins at the last row.
             If dgVariables.SelectedRows(0).Index = 0 Then Exit Sub
             start = dgVariables.SelectedRows(0).Index - 1
         End If
