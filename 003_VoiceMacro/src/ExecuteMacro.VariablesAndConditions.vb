@@ -466,7 +466,7 @@ Partial Public Class ExecuteMacro
         barr(1) = DoMath(barr(1))
 
         ' Numeric comparison applies only when both sides are numbers. The text operators >>, <<
-        ' and >< have no case here, so "123 >< 2" yields "0".
+        ' and >< compare the text as written, so "123 >< 2" yields "1".
         If IsNumeric(barr(0)) And IsNumeric(barr(1)) Then
             Select Case conditionStr
                 Case " &vMeq "
@@ -481,6 +481,12 @@ Partial Public Class ExecuteMacro
                     If CDbl(barr(0)) >= CDbl(barr(1)) Then Return "1"
                 Case " &vMloe "
                     If CDbl(barr(0)) <= CDbl(barr(1)) Then Return "1"
+                Case " &vMenw "
+                    If barr(0).EndsWith(barr(1)) Then Return "1"
+                Case " &vMstw "
+                    If barr(0).StartsWith(barr(1)) Then Return "1"
+                Case " &vMcnt "
+                    If barr(0).Contains(barr(1)) Then Return "1"
 
             End Select
         Else

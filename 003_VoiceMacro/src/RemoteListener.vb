@@ -210,7 +210,7 @@ Friend Class RemoteListener
                     If _response = Nothing Then _response = "Error!"
                     Dim breply() As Byte = Text.Encoding.UTF8.GetBytes(_response)
                     resp.ContentLength64 = breply.Length
-                    resp.Headers.Add("Access-Control-Allow-Origin: *")
+                    resp.Headers.Add("Access-Control-Allow-Origin: http://" & Host & ":" & Port)
                     resp.ContentType = "text/plain"
                     resp.OutputStream.Write(breply, 0, breply.Length)
 

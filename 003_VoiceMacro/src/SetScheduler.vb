@@ -427,14 +427,14 @@ Public Class SetScheduler
                 Select Case schedule.RepeatUnit
                     Case 0
                         'Second, set the last event to the current time, rounded to seconds
-                        schedule.LastEvent = New Date(nextstart.Year, nextstart.Month, _CurrentTime.Day, _CurrentTime.Hour, _CurrentTime.Minute, _CurrentTime.Second)
+                        schedule.LastEvent = New Date(_CurrentTime.Year, _CurrentTime.Month, _CurrentTime.Day, _CurrentTime.Hour, _CurrentTime.Minute, _CurrentTime.Second)
                         'And set the nextstart to the first event after this
                         nextstart = DateAdd(DateInterval.Second, schedule.RepeatValue, schedule.LastEvent)
                     Case 1
-                        schedule.LastEvent = New Date(nextstart.Year, nextstart.Month, _CurrentTime.Day, _CurrentTime.Hour, _CurrentTime.Minute, 0)
+                        schedule.LastEvent = New Date(_CurrentTime.Year, _CurrentTime.Month, _CurrentTime.Day, _CurrentTime.Hour, _CurrentTime.Minute, 0)
                         nextstart = DateAdd(DateInterval.Minute, schedule.RepeatValue, schedule.LastEvent)
                     Case 2
-                        schedule.LastEvent = New Date(nextstart.Year, nextstart.Month, _CurrentTime.Day, _CurrentTime.Hour, 0, 0)
+                        schedule.LastEvent = New Date(_CurrentTime.Year, _CurrentTime.Month, _CurrentTime.Day, _CurrentTime.Hour, 0, 0)
                         nextstart = DateAdd(DateInterval.Hour, schedule.RepeatValue, schedule.LastEvent)
                 End Select
             End If 'otherising we already defined nextstart from FromToChecked, so nothing to do here
@@ -605,19 +605,20 @@ exit_:
 
     ''' <summary>
     ''' EveryUnit follows cbEveryUnit: 0 days, 1 weeks (7 × EveryValue days), 2 months. The loop
-    ''' steps forward one interval at a time, so it only advances when EveryValue is at least 1.
+    ''' steps forward one interval at a time, so an EveryValue below 1 counts as 1, as
     ''' GetGUIEntries shows 1 in place of 0.
     ''' </summary>
     Private Function GetNextEvent(ByRef schedule As Main.Scheduler, ByVal lastevent As Date, Optional ByVal range As TimeSpan = Nothing) As Date
         Dim result As DateTime
+        Dim every As Integer = Math.Max(1, schedule.EveryValue)
         Do While True
             Select Case schedule.EveryUnit
                 Case 0
-                    result = DateAdd(DateInterval.Day, schedule.EveryValue, lastevent)
+                    result = DateAdd(DateInterval.Day, every, lastevent)
                 Case 1
-                    result = DateAdd(DateInterval.Day, schedule.EveryValue * 7, lastevent)
+                    result = DateAdd(DateInterval.Day, every * 7, lastevent)
                 Case 2
-                    result = DateAdd(DateInterval.Month, schedule.EveryValue, lastevent)
+                    result = DateAdd(DateInterval.Month, every, lastevent)
             End Select
             ' A zero range equals Nothing for TimeSpan and takes the Else branch. With a range, an
             ' occurrence is skipped only once its end (start + range) is before _NowTime, so one

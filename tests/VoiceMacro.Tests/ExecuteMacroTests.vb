@@ -357,6 +357,7 @@ Public Class ExecuteMacroTests
     <InlineData("{w_g} >> World", "1")>
     <InlineData("{w_g} << Hel", "1")>
     <InlineData("{w_g} >< lo W", "1")>
+    <InlineData("123 >< 2", "1")>
     <InlineData("1 = 1 OR 2 = 2 AND 3 = 4", "0")>
     <InlineData("(2 + 3) * 2 = 10 AND (1 = 2 OR 2 = 2)", "1")>
     <InlineData("a=b", "0")>

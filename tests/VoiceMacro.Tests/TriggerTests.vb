@@ -552,6 +552,11 @@ Public Class TriggerTests
             weekly.EveryValue = 1
             s.SetNextStart(weekly)
             Assert.Equal(Date.Today.AddDays(7), weekly.NextEvent)
+            ' A typed 0 counts as 1, the value the dialog shows.
+            Dim every0 As Main.Scheduler = every3
+            every0.EveryValue = 0
+            s.SetNextStart(every0)
+            Assert.Equal(Date.Today.AddDays(1), every0.NextEvent)
         End Using
     End Sub
 
@@ -582,6 +587,15 @@ Public Class TriggerTests
             Assert.Contains(first, {before, Now}.Select(Function(t) t.Date.AddHours(t.Hour).AddMinutes(t.Minute + 5)))
             s.SetNextStart(repeat)
             Assert.Equal(first, repeat.NextEvent)
+            ' An event still running since last month repeats from now too.
+            Dim sinceLastMonth As Main.Scheduler = AllOfToday()
+            sinceLastMonth.RepeatChecked = True
+            sinceLastMonth.RepeatValue = 5
+            sinceLastMonth.RepeatUnit = 1
+            sinceLastMonth.StartDate = Date.Today.AddMonths(-1)
+            sinceLastMonth.ForValue = 24 * 62
+            s.SetNextStart(sinceLastMonth)
+            Assert.Contains(sinceLastMonth.NextEvent, {before, Now}.Select(Function(t) t.Date.AddHours(t.Hour).AddMinutes(t.Minute + 5)))
         End Using
     End Sub
 #End Region
@@ -597,7 +611,7 @@ Public Class TriggerTests
     End Function
 
     ''' <summary>GET on another thread while this one carries out what the listener hands to Main.</summary>
-    Private Shared Function Fetch(path As String) As String
+    Private Shared Function Fetch(path As String, Optional withHeaders As Boolean = False) As String
         Dim answer As String = Nothing
         Dim th As New Thread(Sub()
                                  Dim sw As Stopwatch = Stopwatch.StartNew
@@ -614,7 +628,7 @@ Public Class TriggerTests
                                          Dim request As Byte() = Text.Encoding.ASCII.GetBytes("GET " & path & " HTTP/1.0" & vbCrLf & vbCrLf)
                                          s.Write(request, 0, request.Length)
                                          Dim reply As String = r.ReadToEnd
-                                         answer = reply.Substring(reply.IndexOf(vbCrLf & vbCrLf) + 4)
+                                         answer = If(withHeaders, reply, reply.Substring(reply.IndexOf(vbCrLf & vbCrLf) + 4))
                                      End Using
                                      c.Close()
                                  Catch ex As Exception
@@ -655,6 +669,8 @@ Public Class TriggerTests
         WithRemote({p}, Sub(f)
                             Assert.Equal("Received!", Fetch("/setvariable:greet_g=%22hello%20world%22"))
                             Assert.Equal("hello world", Fetch("/getvariable=greet_g"))
+                            ' Pages from other sites get no leave to read the answer.
+                            Assert.DoesNotContain("Access-Control-Allow-Origin: *", Fetch("/getvariable=greet_g", True))
                             Fetch("/setvariable:lives_p=3")
                             Assert.Equal("3", Fetch("/getvariable=Game,lives_p"))
                             Assert.Equal("3", Fetch("/getvariable=" & p.GUID & ",lives_p"))
