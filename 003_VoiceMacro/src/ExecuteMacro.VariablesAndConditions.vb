@@ -466,8 +466,8 @@ Partial Public Class ExecuteMacro
         barr(1) = DoMath(barr(1))
 
         ' Numeric comparison applies only when both sides are numbers. The text operators >>, <<
-        ' and >< compare the text as written, so "123 >< 2" yields "1".
-        If IsNumeric(barr(0)) And IsNumeric(barr(1)) Then
+        ' and >< always compare the text as written, so "123 >< 2" yields "1".
+        If IsNumeric(barr(0)) And IsNumeric(barr(1)) And Not {" &vMenw ", " &vMstw ", " &vMcnt "}.Contains(conditionStr) Then
             Select Case conditionStr
                 Case " &vMeq "
                     If CDbl(barr(0)) = CDbl(barr(1)) Then Return "1"
@@ -481,12 +481,6 @@ Partial Public Class ExecuteMacro
                     If CDbl(barr(0)) >= CDbl(barr(1)) Then Return "1"
                 Case " &vMloe "
                     If CDbl(barr(0)) <= CDbl(barr(1)) Then Return "1"
-                Case " &vMenw "
-                    If barr(0).EndsWith(barr(1)) Then Return "1"
-                Case " &vMstw "
-                    If barr(0).StartsWith(barr(1)) Then Return "1"
-                Case " &vMcnt "
-                    If barr(0).Contains(barr(1)) Then Return "1"
 
             End Select
         Else
